@@ -1,0 +1,2 @@
+Partial Class DataSetDiversos
+End Class
