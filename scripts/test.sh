@@ -1,0 +1,8 @@
+#!/usr/bin/env bash
+# The test command: setup, build both programs, run both test projects under Xvfb in the pt-PT culture.
+set -e
+cd "$(dirname "$0")/.."
+bash scripts/setup.sh
+dotnet build -nologo -v q GymManagement.slnx
+export LANG=pt_PT.UTF-8 MONO_IOMAP=all
+xvfb-run -a dotnet test --no-build -nologo GymManagement.slnx
