@@ -82,7 +82,7 @@ trataerro:
     End Function
 
 
-    Function LerSettingsBD(vNomeVariavel As String, vDesincripta As Integer) As String
+    Function LerSettingsBD(vNomeVariavel As String, Optional vDesincripta As Integer = 0) As String
         Dim vTextoSQL As String
         Dim vCommand As OleDbCommand
         Dim vResultado As String
@@ -323,6 +323,44 @@ Erro_Carregar:
 
         Return vErro
 
+    End Function
+
+    ' Envia um email a todos os destinatários, com os anexos e o BCC se houver. vAnexos já traz os
+    ' caminhos completos (vPathAnexos é só a pasta de onde vieram).
+    ' Devolve "" quando enviado, senão o texto do erro.
+    Function SendEmail(vMensagem As String, vAssunto As String, vDisplayNome As String, vDestinatarios As ArrayList,
+                       vEmailFrom As String, vEmailUser As String, vEmailPwd As String, vEmailPorta As String, vEmailHost As String,
+                       vPathAnexos As String, vAnexos As ArrayList, vHTML As Boolean, vBCC As String) As String
+        Try
+            Dim client As New SmtpClient
+
+            client.Credentials = New System.Net.NetworkCredential(vEmailUser, vEmailPwd)
+            client.Host = vEmailHost
+            client.Port = vEmailPorta
+            client.EnableSsl = False
+
+            Using Mail As New MailMessage
+                Mail.From = New MailAddress(vEmailFrom, vDisplayNome)
+                For Each vEmail In vDestinatarios
+                    Mail.To.Add(vEmail)
+                Next
+                If vBCC.Length > 0 Then
+                    Mail.Bcc.Add(vBCC)
+                End If
+                Mail.Subject = vAssunto
+                Mail.IsBodyHtml = vHTML
+                Mail.Body = vMensagem
+
+                For Each vAnexo In vAnexos
+                    Mail.Attachments.Add(New System.Net.Mail.Attachment(vAnexo))
+                Next
+
+                client.Send(Mail)
+            End Using
+            Return ""
+        Catch ex As Exception
+            Return ex.Message
+        End Try
     End Function
 
     ' Para validar emails

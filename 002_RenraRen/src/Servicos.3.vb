@@ -73,7 +73,7 @@ Partial Module Servicos
         For Each ServiceCode In vListServicos
             Select Case ServiceCode
                 Case 1
-                    vOK = Service1.Service1(ServiceCode)
+                    vOK = Service1.Inscritos(ServiceCode)
                 Case 2
                     vOK = ServiceFTmensalFP()
                 Case 3
@@ -135,11 +135,11 @@ Partial Module Servicos
                 Case 33
                     vOK = Service33(ServiceCode)
                 Case 34
-                    vOK = Service34.Service34(ServiceCode)
+                    vOK = Service34.f(ServiceCode)
                 Case 35
                     vOK = Service35(ServiceCode)
                 Case 36
-                    vOK = Service36.Service36(ServiceCode)
+                    vOK = Service36.d(ServiceCode)
                 Case 38
                     vOK = Service38.ExportaFaturas(ServiceCode)
             End Select

@@ -233,7 +233,7 @@ Partial Module Servicos
             Arraymy.Add(strSQL)
             Dim mesa, mesExtenso As String
 
-            For x = 1 To 12
+            For x As Integer = 1 To 12
                 v1(x) = 0
             Next
 
