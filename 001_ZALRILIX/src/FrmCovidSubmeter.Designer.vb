@@ -110,9 +110,12 @@ Partial Class FrmCovidSubmeter
         '
         'PictureOpen
         '
-        Me.PictureOpen.Location = New System.Drawing.Point(0, 0)
+        Me.PictureOpen.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.PictureOpen.Image = CType(resources.GetObject("PictureOpen.Image"), System.Drawing.Image)
+        Me.PictureOpen.Location = New System.Drawing.Point(175, 208)
         Me.PictureOpen.Name = "PictureOpen"
-        Me.PictureOpen.Size = New System.Drawing.Size(100, 50)
+        Me.PictureOpen.Size = New System.Drawing.Size(36, 36)
+        Me.PictureOpen.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.PictureOpen.TabIndex = 15
         Me.PictureOpen.TabStop = false
         '

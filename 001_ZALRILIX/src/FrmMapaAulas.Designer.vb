@@ -325,6 +325,17 @@ Partial Class FrmMapaAulas
         Me.LbLimite.Text = "16"
         Me.LbLimite.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
+        'Filtrar
+        '
+        Me.Filtrar.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.Filtrar.Image = CType(resources.GetObject("Filtrar.Image"), System.Drawing.Image)
+        Me.Filtrar.Location = New System.Drawing.Point(450, 58)
+        Me.Filtrar.Name = "Filtrar"
+        Me.Filtrar.Size = New System.Drawing.Size(40, 40)
+        Me.Filtrar.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
+        Me.Filtrar.TabIndex = 23
+        Me.Filtrar.TabStop = False
+        '
         'Label13
         '
         Me.Label13.AutoSize = True

@@ -356,7 +356,7 @@ Public Class FrmMapaAulas
 
     End Sub
 
-    Private Sub DGV1_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGV1.CellContentDoubleClick
+    Private Sub DGV1_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGV1.CellDoubleClick
 
         If e.RowIndex < 0 Or e.ColumnIndex < 0 Then Exit Sub
         ' Cells without a class carry no Tag, so in that case the form receives Nothing.

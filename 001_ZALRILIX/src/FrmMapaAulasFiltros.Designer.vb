@@ -110,6 +110,72 @@ Partial Class FrmMapaAulasFiltros
         Me.Label2.TabIndex = 21
         Me.Label2.Text = "Locais:"
         '
+        'SemVisto3
+        '
+        Me.SemVisto3.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.SemVisto3.Image = CType(resources.GetObject("SemVisto3.Image"), System.Drawing.Image)
+        Me.SemVisto3.Location = New System.Drawing.Point(644, 12)
+        Me.SemVisto3.Name = "SemVisto3"
+        Me.SemVisto3.Size = New System.Drawing.Size(24, 24)
+        Me.SemVisto3.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
+        Me.SemVisto3.TabIndex = 13
+        Me.SemVisto3.TabStop = False
+        '
+        'ComVisto3
+        '
+        Me.ComVisto3.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.ComVisto3.Image = CType(resources.GetObject("ComVisto3.Image"), System.Drawing.Image)
+        Me.ComVisto3.Location = New System.Drawing.Point(620, 12)
+        Me.ComVisto3.Name = "ComVisto3"
+        Me.ComVisto3.Size = New System.Drawing.Size(24, 24)
+        Me.ComVisto3.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
+        Me.ComVisto3.TabIndex = 14
+        Me.ComVisto3.TabStop = False
+        '
+        'SemVisto1
+        '
+        Me.SemVisto1.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.SemVisto1.Image = CType(resources.GetObject("SemVisto1.Image"), System.Drawing.Image)
+        Me.SemVisto1.Location = New System.Drawing.Point(200, 12)
+        Me.SemVisto1.Name = "SemVisto1"
+        Me.SemVisto1.Size = New System.Drawing.Size(24, 24)
+        Me.SemVisto1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
+        Me.SemVisto1.TabIndex = 15
+        Me.SemVisto1.TabStop = False
+        '
+        'ComVisto1
+        '
+        Me.ComVisto1.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.ComVisto1.Image = CType(resources.GetObject("ComVisto1.Image"), System.Drawing.Image)
+        Me.ComVisto1.Location = New System.Drawing.Point(176, 12)
+        Me.ComVisto1.Name = "ComVisto1"
+        Me.ComVisto1.Size = New System.Drawing.Size(24, 24)
+        Me.ComVisto1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
+        Me.ComVisto1.TabIndex = 16
+        Me.ComVisto1.TabStop = False
+        '
+        'SemVisto2
+        '
+        Me.SemVisto2.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.SemVisto2.Image = CType(resources.GetObject("SemVisto2.Image"), System.Drawing.Image)
+        Me.SemVisto2.Location = New System.Drawing.Point(422, 12)
+        Me.SemVisto2.Name = "SemVisto2"
+        Me.SemVisto2.Size = New System.Drawing.Size(24, 24)
+        Me.SemVisto2.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
+        Me.SemVisto2.TabIndex = 17
+        Me.SemVisto2.TabStop = False
+        '
+        'ComVisto2
+        '
+        Me.ComVisto2.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.ComVisto2.Image = CType(resources.GetObject("ComVisto2.Image"), System.Drawing.Image)
+        Me.ComVisto2.Location = New System.Drawing.Point(398, 12)
+        Me.ComVisto2.Name = "ComVisto2"
+        Me.ComVisto2.Size = New System.Drawing.Size(24, 24)
+        Me.ComVisto2.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
+        Me.ComVisto2.TabIndex = 18
+        Me.ComVisto2.TabStop = False
+        '
         'FrmMapaAulasFiltros
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)

@@ -278,6 +278,17 @@ Partial Class FrmMapaAulasInscritos
         Me.LbEspera.Text = "1"
         Me.LbEspera.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
+        'Adicionar
+        '
+        Me.Adicionar.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.Adicionar.Image = CType(resources.GetObject("Adicionar.Image"), System.Drawing.Image)
+        Me.Adicionar.Location = New System.Drawing.Point(1033, 96)
+        Me.Adicionar.Name = "Adicionar"
+        Me.Adicionar.Size = New System.Drawing.Size(40, 40)
+        Me.Adicionar.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
+        Me.Adicionar.TabIndex = 10
+        Me.Adicionar.TabStop = False
+        '
         'FrmMapaAulasInscritos
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)

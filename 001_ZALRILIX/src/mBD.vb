@@ -2,7 +2,6 @@ Imports System.Data.SqlClient
 
 Module mBD
 
-    Public pCentroLocal, pMulticentro As Integer
     Public clY, clX
 
     Public Class BaseDados
@@ -239,7 +238,7 @@ Module mBD
                 vStrCampos = vStrCampos.Substring(0, vStrCampos.Length - 5)
 
                 ''Constroi query
-                vStrValores = " Eliminado=1, Centro=" & pCentroLocal & ", Sinc=0, HoraSinc=GETDATE(), SincWeb=0"
+                vStrValores = " Eliminado=1, Centro=" & ZALRILIX.CentroLocal & ", Sinc=0, HoraSinc=GETDATE(), SincWeb=0"
 
                 vSQL = ""
                 vSQL = vSQL & " update " & vTabela & " set" &

@@ -3,7 +3,7 @@ Imports MySql.Data.MySqlClient
 Module mGenericBD
     Public Function AbreBD() As SqlConnection
         Dim vCnnStr As String
-        vCnnStr = "server=" & pServidor & ";" & "uid=" & pUID & ";" & "pwd=" & pPWD & ";" & "database=" & pDatabase & ""
+        vCnnStr = "server=" & BaseDados.SQLinstancia & ";" & "uid=" & BaseDados.SQLuser & ";" & "pwd=" & BaseDados.SQLpwd & ";" & "database=" & BaseDados.NomeBD & ""
         Try
             Dim vCnn As New SqlConnection(vCnnStr)
             vCnn.Open()
@@ -279,7 +279,7 @@ Module mGenericBD
         Dim Chave As String, I As Integer, Temp As String
         Dim PassChar As String, ChaveChar As String, Result As String
         'Cria a Chave
-        Chave = "<ENCRYPTION_KEY>"
+        Chave = "CHAVE_DO_PROJECTO"
 
         'Encripta
         Temp = ""
@@ -301,7 +301,7 @@ Module mGenericBD
         Dim J As Integer    'Posição na Chave
         'Cria a Chave
 
-        Chave = "<ENCRYPTION_KEY>"
+        Chave = "CHAVE_DO_PROJECTO"
 
         'Desencripta
         Temp = ""
