@@ -1010,6 +1010,7 @@ Module ServicosMG
 
         Do While vReader.Read
 
+            vIDprocessoDivida = vReader("ID_ProcessosDivida")
             vIDcabDoc = vReader("id_cabdoc")
             vLiquidado = vReader("liquidado")
             vIDprocessoDividaNotifica = vReader("ID_ProcessosDividaNotifica")
@@ -1886,7 +1887,7 @@ Module ServicosMG
         vSQL += " proximadata = DATEADD(d, " & vDiasProximoAviso & ", getdate())"
 
         vSQL += " where id_ProcessosDivida="
-        vSQL += vIdProcessoDivida
+        vSQL &= vIdProcessoDivida
 
         vCmd.CommandText = vSQL
 
