@@ -197,7 +197,17 @@ Partial Module Servicos
                 Kill(vAppPath & "\renrarennew.exe")
             End If
 
-            vOK = TransferirDeFTP("RenraRen.exe", "RenraRenNew.exe", "updates@updates.example", "<FTP_PASSWORD>", "ftp://updates.example", vAppPath)
+            ' The update's address and login are service 10's settings (encrypted); without them,
+            ' the fixed update server.
+            Dim vListSettings As ArrayList = CarregarListSettings(10)
+            Dim vEnderecoFTP As String = DesEncripta(LerListSettings(vListSettings, "EnderecoFTP"))
+            Dim vUserFTP As String = DesEncripta(LerListSettings(vListSettings, "UserFTP"))
+            Dim vPwdFTP As String = DesEncripta(LerListSettings(vListSettings, "PwdFTP"))
+            If vEnderecoFTP = "" Then vEnderecoFTP = "ftp://updates.example"
+            If vUserFTP = "" Then vUserFTP = "updates@updates.example"
+            If vPwdFTP = "" Then vPwdFTP = "<FTP_PASSWORD>"
+
+            vOK = TransferirDeFTP("RenraRen.exe", "RenraRenNew.exe", vUserFTP, vPwdFTP, vEnderecoFTP, vAppPath)
             If vOK Then
                 If File.Exists(vAppPath & "\renrarenold.exe") Then
                     Kill(vAppPath & "\renrarenold.exe")
