@@ -36,6 +36,11 @@ mkdir -p "$HC_RUN/ftp"
 if ! (exec 3<>/dev/tcp/127.0.0.1/2121) 2>/dev/null; then
   (setsid /usr/bin/python3 -m pyftpdlib -i 127.0.0.1 -p 2121 -w -d "$HC_RUN/ftp" -u hc -P hc >>"$HC_RUN/ftp.log" 2>&1 &)
 fi
+# HTTP receiver for the outside web services (stubs/HttpReceiver): logs each request to http.log
+if ! (exec 3<>/dev/tcp/127.0.0.1/8089) 2>/dev/null; then
+  dotnet build -v q -nologo stubs/HttpReceiver/HttpReceiver.vbproj -o "$HC_RUN/http" >/dev/null
+  (setsid mono "$HC_RUN/http/HttpReceiver.exe" http://127.0.0.1:8089/ "$HC_RUN/http.log" >>"$HC_RUN/http.out" 2>&1 &)
+fi
 
 # CUPS with the PDF printer
 if ! lpstat -r >/dev/null 2>&1 || lpstat -r 2>&1 | grep -q "not running"; then
@@ -57,6 +62,7 @@ if ! mysql -uroot -e "USE HC" 2>/dev/null && ls sql/sqlserver/*.sql >/dev/null 2
   dotnet build -v q -nologo stubs/SqlServer/SqlLoader.vbproj -o "$HC_RUN/loader" >/dev/null
   mysql -uroot -e "CREATE DATABASE HC CHARACTER SET utf8mb4"
   for f in sql/sqlserver/*.sql; do
-    mono "$HC_RUN/loader/SqlLoader.exe" "Provider=SQLOLEDB;server=127.0.0.1;uid=hc;pwd=hc;database=HC" "$f"
+    mono "$HC_RUN/loader/SqlLoader.exe" "Provider=SQLOLEDB;server=127.0.0.1;uid=hc;pwd=hc;database=HC" "$f" \
+      || { mysql -uroot -e "DROP DATABASE HC"; echo "schema $f failed to load" >&2; exit 1; }
   done
 fi
