@@ -7,21 +7,25 @@ ROOT=$PWD
 export HC_RUN=${HC_RUN:-/tmp/hc-run}
 mkdir -p "$HC_RUN"
 
-PKGS="mono-complete xvfb xauth mariadb-server mariadb-client python3-aiosmtpd python3-pyftpdlib cups printer-driver-cups-pdf"
+PKGS="mono-complete xvfb xauth mariadb-server mariadb-client python3-aiosmtpd python3-pyftpdlib cups printer-driver-cups-pdf xdotool"
 MISSING=""
 for p in $PKGS; do dpkg -s "$p" >/dev/null 2>&1 || MISSING="$MISSING $p"; done
+command -v npm >/dev/null || MISSING="$MISSING npm"
 if [ -n "$MISSING" ]; then
   apt-get update -qq
   DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $MISSING >/dev/null
 fi
 
 # MariaDB on 127.0.0.1 with the table names folded to lower case (the code spells one table in several cases)
-if ! mysqladmin -uroot ping >/dev/null 2>&1; then
-  cat > /etc/mysql/mariadb.conf.d/99-hc.cnf <<'CNF'
+cat > /etc/mysql/mariadb.conf.d/99-hc.cnf <<'CNF'
 [mysqld]
 bind-address = 127.0.0.1
 lower_case_table_names = 1
 CNF
+if mysqladmin -uroot ping >/dev/null 2>&1 && [ "$(mysql -uroot -N -e 'select @@lower_case_table_names')" != 1 ]; then
+  mysqladmin -uroot shutdown; sleep 2
+fi
+if ! mysqladmin -uroot ping >/dev/null 2>&1; then
   mkdir -p /run/mysqld && chown mysql:mysql /run/mysqld
   (mysqld_safe >/dev/null 2>&1 &)
   for i in $(seq 1 60); do mysqladmin -uroot ping >/dev/null 2>&1 && break; sleep 1; done

@@ -2,6 +2,7 @@ Imports System.Data.SqlClient
 
 Module mBD
 
+    Public pCentroLocal, pMulticentro As Integer
     Public clY, clX
 
     Public Class BaseDados
