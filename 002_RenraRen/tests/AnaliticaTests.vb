@@ -17,24 +17,6 @@ Public Class AnaliticaTests
         RenraRen.Main.pCentroLocal = C
     End Sub
 
-    ' The servicerun row of the service for unit 61, active and due, with its settings.
-    Private Shared Sub Agendar(vId As Integer, ParamArray vSettings() As String)
-        TestDb.Exec("renraren_unit", "insert into servicerun (Id_service, NumUnidade, Ativo, Periodo, LastExecute) values (@p0, @p1, 1, 60, '2000-01-01')", vId, C)
-        Dim vRun As Integer = TestDb.Scalar("renraren_unit", "select max(ID_ServiceRun) from servicerun where Id_service=@p0 and NumUnidade=@p1", vId, C)
-        For i = 0 To vSettings.Length - 1 Step 2
-            TestDb.Exec("renraren_unit", "insert into servicesettings (Id_ServiceRun, NomeSetting, Valor) values (@p0, @p1, @p2)", vRun, vSettings(i), vSettings(i + 1))
-        Next
-    End Sub
-
-    ' Runs the service as the dispatcher does and checks that its run was stamped.
-    Private Shared Sub Executar(vId As Integer)
-        Dim vAntes As Date = Now.AddSeconds(-1)
-        Servicos.ExecutaServico(New ArrayList From {vId})
-        Dim vUltima As Date = TestDb.Scalar("renraren_unit", "select LastExecute from servicerun where Id_service=@p0 and NumUnidade=@p1", vId, C)
-        Assert.True(vUltima >= vAntes, "lastexecute do serviço " & vId & " não foi carimbado")
-        Assert.Equal(GetType(Base).Assembly.GetName().Version.ToString, "" & TestDb.Scalar("renraren_unit", "select VersaoRenraRen from servicerun where Id_service=@p0 and NumUnidade=@p1", vId, C))
-    End Sub
-
     ' The published rows of one result, by ordem.
     Private Shared Function Publicado(vIdQuery As Integer, Optional vCentro As Integer = C) As List(Of String)
         Dim vLista As New List(Of String)
@@ -134,10 +116,10 @@ Public Class AnaliticaTests
                             vL(2), vL(3), vL(4), vL(5))
                 vNumero += 1
             Next
-            Agendar(1)
+            Agendar(1, C, #1/1/2000#)
             Ligar()
 
-            Executar(1)
+            Assert.True(Executar(1, C))
 
             Assert.Equal(1, TestDb.Scalar("HC", "select count(*) from HistoricoStatus where CodCliente=961004 and Eliminado=1 and ContaAtivo=0"))
             Assert.Equal({vM0.Year & "," & vM0.Month & "," & AnoMes(vM0) & ",1,0,1,1,0,0,0,0,1,0,0,0,0,0,0,0",
@@ -172,10 +154,10 @@ Public Class AnaliticaTests
                 TestDb.Exec("HC", "insert into recibos (TipoDocumento, Serie, Numero, Data, Tipo, Debito, Valor_Euro, Eliminado, CentroLocal) values ('FR', 1, @p0, @p1, @p2, @p3, @p4, @p5, 61)",
                             vR(4), vR(0), vR(1), vR(2), vR(3), vR(5))
             Next
-            Agendar(2)
+            Agendar(2, C, #1/1/2000#)
             Ligar()
 
-            Executar(2)
+            Assert.True(Executar(2, C))
 
             Assert.Equal({"2025,3,2025 - Mar,Cartao,35.00", "2025,3,2025 - Mar,Numerario,60.50", "2025,4,2025 - Abr,Cartao,12.30"}.ToList(), Publicado(6))
         Finally
@@ -207,10 +189,10 @@ Public Class AnaliticaTests
             Historico(961004, New Date(P, 1, 2), 1, 0)
             Historico(961004, New Date(P, 5, 20), 0, 1)                 ' before PrimeiroMes
             Historico(961005, New Date(P, 6, 20), 0, 1)
-            Agendar(3, "PrimeiroMes", P & "-06-01")
+            Agendar(3, C, #1/1/2000#, "PrimeiroMes", P & "-06-01")
             Ligar()
 
-            Executar(3)
+            Assert.True(Executar(3, C))
 
             Assert.Equal({"2,55,30," & P & ",6," & P & "-Jun", "1,,50," & P & ",7," & P & "-Jul"}.ToList(), Publicado(5))
         Finally
@@ -238,10 +220,10 @@ Public Class AnaliticaTests
             For Each vE In vEntradas
                 TestDb.Exec("HC", "insert into Entradas (Atleta, Data, Hora_Entrada, Hora_Saida, Eliminado, CentroLocal) values (@p0, @p1, '1900-01-01 10:00', '1900-01-01 11:00', @p2, 61)", vE(0), vE(1), vE(2))
             Next
-            Agendar(7)
+            Agendar(7, C, #1/1/2000#)
             Ligar()
 
-            Executar(7)
+            Assert.True(Executar(7, C))
 
             Assert.Equal({P & ",5," & P & "-Mai,3,2,1,4,3,1", P & ",6," & P & "-Jun,1,1,0,1,1,0"}.ToList(), SemPrimeiro(Publicado(7)))
         Finally
@@ -262,10 +244,10 @@ Public Class AnaliticaTests
                 TestDb.Exec("HC", "insert into Entradas (Atleta, Data, Hora_Entrada, Hora_Saida, CentroLocal) values (961001, @p0, @p1, @p2, 61)", vDomingo, "1900-01-01 " & vH(0), vH(1))
             Next
             TestDb.Exec("HC", "insert into Entradas (Atleta, Data, Hora_Entrada, Hora_Saida, Eliminado, CentroLocal) values (961001, @p0, '1900-01-01 10:00', '1900-01-01 10:30', 1, 61)", vDomingo)
-            Agendar(8)
+            Agendar(8, C, #1/1/2000#)
             Ligar()
 
-            Executar(8)
+            Assert.True(Executar(8, C))
 
             Dim vMes = AnoMes(vDomingo) & ",1,"
             Assert.Equal({vMes & "10,3,2,1,1,10:45", vMes & "11,1,1,2,0,11:15", vMes & "12,3,1,1,0,12:45", vMes & "23,3,1,1,0,23:45"}.ToList(), Publicado(8))
@@ -292,10 +274,10 @@ Public Class AnaliticaTests
             For Each vM In vMarcacoes
                 TestDb.Exec("HC", "insert into CCMarcacoes (CodigoCliente, Data, CodigoAula, Desmarcado, Eliminado, CentroLocal) values (@p0, @p1, @p2, @p3, @p4, 61)", vM(0), vM(1), vM(2), vM(3), vM(4))
             Next
-            Agendar(21)
+            Agendar(21, C, #1/1/2000#)
             Ligar()
 
-            Executar(21)
+            Assert.True(Executar(21, C))
 
             Assert.Equal({"2025,3,2025-Mar,Pilates,3,2,1.5", "2025,3,2025-Mar,Step Avancado,1,1,1", "2025,4,2025-Abr,Step Avancado,2,1,2"}.ToList(), SemUltimo(Publicado(9)))
         Finally
@@ -325,10 +307,10 @@ Public Class AnaliticaTests
                 TestDb.Exec("HC", "insert into LinhasDoc (ID_LinhasDoc, id_CabDoc, LinhaDoc, id_Artigo, TotcomIVA, TotIVA, TotsemIVA) values (@p0, @p1, @p2, @p3, @p4, @p5, @p4 - @p5)", vId, vL(0), vL(1), vL(2), vL(3), vL(4))
                 vId += 1
             Next
-            Agendar(29)
+            Agendar(29, C, #1/1/2000#)
             Ligar()
 
-            Executar(29)
+            Assert.True(Executar(29, C))
 
             Dim vLinhasPub = Publicado(101, 1).Where(Function(x) x.StartsWith("2019,")).Select(Function(x) x.Split(","c)).ToList()
             Dim vTotais = vLinhasPub.Select(Function(x) String.Join(",", x.Take(5)) & "," & Double.Parse(x(5), Globalization.CultureInfo.InvariantCulture).ToString(Globalization.CultureInfo.InvariantCulture)).OrderBy(Function(x) x).ToList()
@@ -372,10 +354,10 @@ Public Class AnaliticaTests
                 TestDb.Exec("HC", "insert into pagamentos_totais (Cliente, Modalidade, Id_Justificacao, Estado, NCtotalE, Data1, Data2, CentroLocal) values (@p0, @p1, @p2, @p3, @p4, @p5, @p6, 61)",
                             vP(0), vP(1), vP(2), vP(3), vP(4), vP(5), vP(6))
             Next
-            Agendar(36)
+            Agendar(36, C, #1/1/2000#)
             Ligar()
 
-            Executar(36)
+            Assert.True(Executar(36, C))
 
             Dim vNomes = {"", "Janeiro", "Fevereiro", "Março", "Abril", "Maio", "Junho", "Julho", "Agosto", "Setembro", "Outubro", "Novembro", "Dezembro"}
             Dim vEsperado As New List(Of String)
@@ -436,7 +418,7 @@ Public Class AnaliticaTests
             Historico(961001, New Date(P, 5, 1, 0, 1, 0), 0, 1)         ' 1 day, 30 years
             Historico(961002, New Date(P, 4, 1, 18, 0, 0), 1, 0)
             Historico(961002, New Date(P, 5, 1, 10, 0, 0), 0, 1)        ' 30 days, 29 years
-            Agendar(3)
+            Agendar(3, C, #1/1/2000#)
             Ligar()
 
             Assert.True(Servicos.Service3(3))

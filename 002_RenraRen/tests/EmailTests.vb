@@ -1,4 +1,3 @@
-Imports System.Text.RegularExpressions
 Imports RenraRen
 
 ' E-mail services 19, 25, 27 and 31: each runs through ExecutaServico, as ServiceManager runs a due
@@ -27,27 +26,8 @@ Public Class EmailTests
     Private Shared Sub Limpar()
         TestDb.Exec("HC", "delete from CCMarcacoesWeb where ID between 973000 and 973999; delete from CCAulas where IDA between 9830 and 9839;" &
                     " delete from Atletas where Codigo between 97300 and 97399 or Codigo between 973000 and 973999; delete from Status where ID_Status between 9830 and 9839")
-        TestDb.Exec("renraren_unit", "delete from servicesettings where Id_ServiceRun in (select ID_ServiceRun from servicerun where NumUnidade=73 or ID_ServiceRun=97331);" &
-                    " delete from servicerun where NumUnidade=73 or ID_ServiceRun=97331")
-    End Sub
-
-    ' The servicerun row of the service with its settings (name, value, ...). In unit 1, which a
-    ' RenraRen running here serves, the row (97331) is not yet due, so that only the test runs it.
-    Private Shared Sub Agendar(vId As Integer, vUnidade As Integer, ParamArray vSettings() As String)
-        TestDb.Exec("renraren_unit", "insert into servicerun (ID_ServiceRun, Id_service, NumUnidade, Ativo, Periodo, LastExecute) values (@p0, @p1, @p2, 1, 60, @p3)",
-                    If(vUnidade = 1, CObj(97331), DBNull.Value), vId, vUnidade, If(vUnidade = 1, Now.AddMinutes(-5), New Date(2000, 1, 1)))
-        Dim vRun As Integer = If(vUnidade = 1, 97331, TestDb.Scalar("renraren_unit", "select max(ID_ServiceRun) from servicerun where Id_service=@p0 and NumUnidade=@p1", vId, vUnidade))
-        For i = 0 To vSettings.Length - 1 Step 2
-            TestDb.Exec("renraren_unit", "insert into servicesettings (Id_ServiceRun, NomeSetting, Valor) values (@p0, @p1, @p2)", vRun, vSettings(i), vSettings(i + 1))
-        Next
-    End Sub
-
-    ' Runs the service as the dispatcher does and checks that its run was stamped.
-    Private Shared Sub Executar(vId As Integer, Optional vUnidade As Integer = C)
-        Dim vAntes As Date = Now.AddSeconds(-1)
-        Servicos.ExecutaServico(New ArrayList From {vId})
-        Dim vUltima As Date = TestDb.Scalar("renraren_unit", "select LastExecute from servicerun where Id_service=@p0 and NumUnidade=@p1 order by ID_ServiceRun desc limit 1", vId, vUnidade)
-        Assert.True(vUltima >= vAntes, "lastexecute do serviço " & vId & " não foi carimbado")
+        TestDb.Exec("renraren_unit", "delete from servicesettings where Id_ServiceRun in (select ID_ServiceRun from servicerun where NumUnidade=73 or (NumUnidade=1 and Id_service=31));" &
+                    " delete from servicerun where NumUnidade=73 or (NumUnidade=1 and Id_service=31)")
     End Sub
 
     Private Shared Function E(v As String) As String
@@ -60,7 +40,7 @@ Public Class EmailTests
 
 #Region "Service 19"
     Private Shared Sub Agendar19(vMaximo As String, vTeste As String, Optional vAnexos As String = "")
-        Agendar(19, C, "EmailFrom", E("clube73@example.test"), "EmailDisplay", E("Ginásio Teste"), "EmailHost", E("127.0.0.1"), "EmailPorta", "2525",
+        Agendar(19, C, #1/1/2000#, "EmailFrom", E("clube73@example.test"), "EmailDisplay", E("Ginásio Teste"), "EmailHost", E("127.0.0.1"), "EmailPorta", "2525",
                 "Anexos", E(vAnexos), "EmailUser", E(""), "EmailPwd", E("x"), "EmailSubject", E("Ative a app do ginásio"),
                 "GinasioMensagem", E("Olá {NomeCliente}, conta {CodigoConta}, senha {SenhaAtivacao}, e-mail {Email}: {LinkApple} {LinkGoogle}"),
                 "Query", E("select email, codigo, nome, webcodigo from Atletas where Codigo between 97300 and 97399 and emailapp = 0 order by Codigo"),
@@ -83,7 +63,7 @@ Public Class EmailTests
         Agendar19("10", "", vGuia)
         Dim vMarca = CorreioRecebido.Marca()
 
-        Executar(19)
+        Assert.True(Executar(19, C))
 
         Dim vMensagens = CorreioRecebido.Recebidas(vMarca)
         Assert.Equal({"ana73@example.test", "bruno73@example.test"}, vMensagens.Select(Function(m) m.Para))
@@ -106,7 +86,7 @@ Public Class EmailTests
         Agendar19("2", "")
         Dim vMarca = CorreioRecebido.Marca()
 
-        Executar(19)
+        Assert.True(Executar(19, C))
 
         Assert.Equal({"carla73@example.test"}, CorreioRecebido.Recebidas(vMarca).Select(Function(m) m.Para))
         Dim vFalhado = EmailApp(97311)
@@ -129,8 +109,8 @@ Public Class EmailTests
         Agendar31("teste73@example.test")
         Dim vMarca = CorreioRecebido.Marca()
 
-        Executar(19)
-        Executar(31, 1)
+        Assert.True(Executar(19, C))
+        Assert.True(Executar(31, 1))
 
         Dim vMensagens = CorreioRecebido.Recebidas(vMarca)
         Assert.Equal({"teste73@example.test", "teste73@example.test", "teste73@example.test"}, vMensagens.Select(Function(m) m.Para))
@@ -150,17 +130,17 @@ Public Class EmailTests
                     " (973101, 973101, 'Carla Melo', '912000001', 0, 0, 0), (973102, 973102, 'Com Gestor', '912000002', 5, 0, 0)," &
                     " (973103, 973103, 'Inativo', '912000003', 0, 1, 0), (973104, 973104, 'Sem Telemovel', NULL, 0, 0, 0)," &
                     " (973105, 973105, 'Apagado', '912000005', 0, 0, 1), (973106, 0, 'Prospect', '912000006', 0, 0, 0)")
-        Agendar(25, C, "EmailDestino", E("gestao73@example.test"), "EmailFrom", E("clube73@example.test"), "EmailHost", E("127.0.0.1"),
+        Agendar(25, C, #1/1/2000#, "EmailDestino", E("gestao73@example.test"), "EmailFrom", E("clube73@example.test"), "EmailHost", E("127.0.0.1"),
                 "EmailPort", E("2525"), "EmailPwd", E("x"))
         Dim vMarca = CorreioRecebido.Marca()
 
-        Executar(25)
+        Assert.True(Executar(25, C))
 
         Dim vMensagem = CorreioRecebido.Recebidas(vMarca).Single()
         Assert.Equal("gestao73@example.test", vMensagem.Para)
         Assert.Equal("Clientes sem gestor de treino atribuído", vMensagem.Assunto)
         Assert.Contains("Segue anexo Excel com clientes que ainda não têm Gestor de Treino associado.", vMensagem.Texto)
-        Dim vLinhas = CorreioRecebido.Folha(vMensagem.Anexos("SemGestorTreinoAtribuido.xlsx"), "SG")
+        Dim vLinhas = Folha(vMensagem.Anexos("SemGestorTreinoAtribuido.xlsx"), "SG")
         Dim vEsperado = {New String() {"numcliente", "nome", "telemovel"}}.Concat(
             TestDb.Tabela("HC", "select numcliente, nome, telemovel from Atletas where inactivo=0 and numcliente>0 and eliminado=0 and id_userProf=0 order by numcliente").Rows.Cast(Of DataRow).
             Select(Function(r) New String() {"" & r(0), "" & r(1), "" & r(2)})).ToList()
@@ -182,17 +162,17 @@ Public Class EmailTests
                     " (973203, 973201, @p2, '1900-01-01 10:00', 9831, 1, 0, 720, @p3, 73), (973204, 973201, @p0, '1900-01-01 11:00', 9831, 1, 0, 720, 'Desmarcado pelo cliente', 73)," &
                     " (973205, 973201, @p0, '1900-01-01 12:00', 9831, 1, 0, 720, @p3, 1), (973206, 973201, @p0, '1900-01-01 13:00', 9831, 0, 0, 720, @p3, 73)",
                     Today, Today.AddDays(-1), Today.AddDays(-3), vAuto)
-        Agendar(27, C, "EmailDestino", E("rececao73@example.test"), "EmailFrom", E("clube73@example.test"), "EmailHost", E("127.0.0.1"),
+        Agendar(27, C, #1/1/2000#, "EmailDestino", E("rececao73@example.test"), "EmailFrom", E("clube73@example.test"), "EmailHost", E("127.0.0.1"),
                 "EmailPort", E("2525"), "EmailPwd", E("x"))
         Dim vMarca = CorreioRecebido.Marca()
 
-        Executar(27)
+        Assert.True(Executar(27, C))
 
         Dim vMensagem = CorreioRecebido.Recebidas(vMarca).Single()
         Assert.Equal("rececao73@example.test", vMensagem.Para)
         Assert.Equal("Clientes que não compareceram à aula marcada", vMensagem.Assunto)
         Assert.Contains("Segue anexo Excel com clientes que não compareceram à aula que marcaram", vMensagem.Texto)
-        Dim vLinhas = CorreioRecebido.Folha(vMensagem.Anexos("ClientesComFaltaAula.xlsx"), "Folha1")
+        Dim vLinhas = Folha(vMensagem.Anexos("ClientesComFaltaAula.xlsx"), "Folha1")
         Assert.Equal({New String() {"numcliente", "nome", "telemovel", "email", "Aula", "Dia", "Hora"},
                       New String() {"97321", "Duarte Sá", "913000001", "duarte73@example.test", "Body Pump", Today.AddDays(-1).ToOADate().ToString(), "07:05"},
                       New String() {"97321", "Duarte Sá", "913000001", "duarte73@example.test", "Zumba", Today.ToOADate().ToString(), "02:30"}}, vLinhas)
@@ -216,7 +196,7 @@ Public Class EmailTests
     End Sub
 
     Private Shared Sub Agendar31(vTeste As String)
-        Agendar(31, 1, "EmailFrom", E("clube73@example.test"), "EmailDisplay", E("Clube Teste"), "EmailHost", E("127.0.0.1"), "EmailPorta", "2525",
+        Agendar(31, 1, Now.AddMinutes(-5), "EmailFrom", E("clube73@example.test"), "EmailDisplay", E("Clube Teste"), "EmailHost", E("127.0.0.1"), "EmailPorta", "2525",
                 "EmailUser", E(""), "EmailPwd", E("x"), "EmailTeste", vTeste, "MensagemA", "Parabéns, {NomeCliente}!", "MensagemI", "Volte, {NomeCliente}.",
                 "AssuntoA", "Feliz aniversário", "AssuntoI", "Temos saudades suas")
     End Sub
@@ -229,7 +209,7 @@ Public Class EmailTests
         Agendar31("")
         Dim vMarca = CorreioRecebido.Marca()
 
-        Executar(31, 1)
+        Assert.True(Executar(31, 1))
 
         Dim vMensagens = CorreioRecebido.Recebidas(vMarca).Where(Function(m) m.Para.EndsWith("73@example.test")).OrderBy(Function(m) m.Para).ToList()
         Assert.Equal({"eva73@example.test", "gil73@example.test"}, vMensagens.Select(Function(m) m.Para))
@@ -240,107 +220,3 @@ Public Class EmailTests
 #End Region
 
 End Class
-
-' A message the SMTP receiver printed to its log (aiosmtpd prints each one between
-' "MESSAGE FOLLOWS" and "END MESSAGE"), with its text and attachments decoded.
-Public Class MensagemRecebida
-    Public De As String = ""
-    Public Para As String = ""
-    Public Assunto As String = ""
-    Public Texto As String = ""
-    Public Anexos As New Dictionary(Of String, Byte())
-End Class
-
-Public Module CorreioRecebido
-    Private ReadOnly vLog As String = Path.Combine(If(Environment.GetEnvironmentVariable("HC_RUN"), "/tmp/hc-run"), "smtp.log")
-
-    ' Where the log ends now: the messages after it are the ones a test caused.
-    Public Function Marca() As Long
-        Return New FileInfo(vLog).Length
-    End Function
-
-    Public Function Recebidas(vDesde As Long) As List(Of MensagemRecebida)
-        Dim vBytes = File.ReadAllBytes(vLog)
-        Dim vTexto = System.Text.Encoding.UTF8.GetString(vBytes, CInt(vDesde), vBytes.Length - CInt(vDesde)).Replace(vbCr, "")
-        Dim vLista As New List(Of MensagemRecebida)
-        For Each vBloco In vTexto.Split({"---------- MESSAGE FOLLOWS ----------" & vbLf}, StringSplitOptions.None).Skip(1)
-            vBloco = vBloco.Substring(0, vBloco.IndexOf("------------ END MESSAGE ------------"))
-            If vBloco.StartsWith("mail options:") Then vBloco = vBloco.Substring(vBloco.IndexOf(vbLf & vbLf) + 2)
-            Dim vCab = Cabecalhos(vBloco)
-            Dim vM As New MensagemRecebida With {.De = Palavras(vCab("from")), .Para = Palavras(vCab("to")), .Assunto = Palavras(vCab("subject"))}
-            Parte(vBloco, vM)
-            vLista.Add(vM)
-        Next
-        Return vLista
-    End Function
-
-    Private Function Cabecalhos(vEntidade As String) As Dictionary(Of String, String)
-        Dim vCab As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-        Dim vFim = vEntidade.IndexOf(vbLf & vbLf)
-        Dim vTexto = Regex.Replace(If(vFim < 0, vEntidade, vEntidade.Substring(0, vFim)), "\n[ \t]+", " ")
-        For Each vLinha In vTexto.Split(ChrW(10))
-            Dim vDois = vLinha.IndexOf(":"c)
-            If vDois > 0 Then vCab(vLinha.Substring(0, vDois).Trim()) = vLinha.Substring(vDois + 1).Trim()
-        Next
-        Return vCab
-    End Function
-
-    ' A MIME entity: a multipart's parts in turn; a part with a file name is an attachment, any other is text.
-    Private Sub Parte(vEntidade As String, vM As MensagemRecebida)
-        Dim vCab = Cabecalhos(vEntidade)
-        Dim vFim = vEntidade.IndexOf(vbLf & vbLf)
-        Dim vCorpo = If(vFim < 0, "", vEntidade.Substring(vFim + 2))
-        Dim vTipo = If(vCab.ContainsKey("content-type"), vCab("content-type"), "text/plain")
-        If vTipo.StartsWith("multipart/", StringComparison.OrdinalIgnoreCase) Then
-            Dim vFronteira = "--" & Regex.Match(vTipo, "boundary=""?([^"";]+)").Groups(1).Value
-            For Each vSub In vCorpo.Split({vFronteira}, StringSplitOptions.None).Skip(1)
-                If vSub.StartsWith("--") Then Exit For
-                Parte(vSub.Substring(1), vM)
-            Next
-            Exit Sub
-        End If
-        Dim vDados As Byte()
-        Select Case If(vCab.ContainsKey("content-transfer-encoding"), vCab("content-transfer-encoding").ToLowerInvariant(), "")
-            Case "base64" : vDados = Convert.FromBase64String(Regex.Replace(vCorpo, "\s", ""))
-            Case "quoted-printable" : vDados = Qp(vCorpo.Replace("=" & vbLf, "").TrimEnd(ChrW(10)))
-            Case Else : vDados = System.Text.Encoding.UTF8.GetBytes(vCorpo.TrimEnd(ChrW(10)))
-        End Select
-        Dim vNome = Regex.Match(If(vCab.ContainsKey("content-disposition"), vCab("content-disposition"), "") & ";" & vTipo, "name=""?([^"";]+)")
-        If vNome.Success Then
-            vM.Anexos(Palavras(vNome.Groups(1).Value)) = vDados
-        Else
-            vM.Texto &= System.Text.Encoding.UTF8.GetString(vDados)
-        End If
-    End Sub
-
-    ' Header words encoded as =?charset?B|Q?...?= (RFC 2047).
-    Private Function Palavras(v As String) As String
-        v = Regex.Replace(v, "\?=\s+=\?", "?==?")
-        Return Regex.Replace(v, "=\?([^?]+)\?([QqBb])\?([^?]*)\?=",
-            Function(m) System.Text.Encoding.GetEncoding(m.Groups(1).Value).GetString(
-                If(m.Groups(2).Value.ToUpperInvariant() = "B", Convert.FromBase64String(m.Groups(3).Value), Qp(m.Groups(3).Value.Replace("_", " ")))))
-    End Function
-
-    Private Function Qp(v As String) As Byte()
-        Dim vBytes As New List(Of Byte)
-        Dim i = 0
-        While i < v.Length
-            If v(i) = "="c AndAlso i + 2 < v.Length Then
-                vBytes.Add(Convert.ToByte(v.Substring(i + 1, 2), 16)) : i += 3
-            Else
-                vBytes.AddRange(System.Text.Encoding.UTF8.GetBytes(v(i).ToString())) : i += 1
-            End If
-        End While
-        Return vBytes.ToArray()
-    End Function
-
-    ' The rows of one sheet of an XLSX, each cell as its stored text.
-    Public Function Folha(vDados As Byte(), vNomeFolha As String) As List(Of String())
-        Using vStream As New MemoryStream(vDados), vDoc = DocumentFormat.OpenXml.Packaging.SpreadsheetDocument.Open(vStream, False)
-            Dim vFolha = vDoc.WorkbookPart.Workbook.Descendants(Of DocumentFormat.OpenXml.Spreadsheet.Sheet)().First(Function(s) s.Name.Value = vNomeFolha)
-            Dim vParte As DocumentFormat.OpenXml.Packaging.WorksheetPart = vDoc.WorkbookPart.GetPartById(vFolha.Id.Value)
-            Return vParte.Worksheet.Descendants(Of DocumentFormat.OpenXml.Spreadsheet.Row)().Select(
-                Function(r) r.Elements(Of DocumentFormat.OpenXml.Spreadsheet.Cell)().Select(Function(c) If(c.CellValue Is Nothing, "", c.CellValue.Text)).ToArray()).ToList()
-        End Using
-    End Function
-End Module

@@ -38,26 +38,9 @@ Public Class FicheirosTests
                     " delete from servicerun where NumUnidade=72")
     End Sub
 
-    ' The servicerun row of the service, active and due, with its settings (name, value, ...).
-    Private Shared Sub Agendar(vId As Integer, vUnidade As Integer, ParamArray vSettings() As String)
-        TestDb.Exec("renraren_unit", "insert into servicerun (Id_service, NumUnidade, Ativo, Periodo, LastExecute) values (@p0, @p1, 1, 60, '2000-01-01')", vId, vUnidade)
-        Dim vRun As Integer = TestDb.Scalar("renraren_unit", "select max(ID_ServiceRun) from servicerun where Id_service=@p0 and NumUnidade=@p1", vId, vUnidade)
-        For i = 0 To vSettings.Length - 1 Step 2
-            TestDb.Exec("renraren_unit", "insert into servicesettings (Id_ServiceRun, NomeSetting, Valor) values (@p0, @p1, @p2)", vRun, vSettings(i), vSettings(i + 1))
-        Next
-    End Sub
-
     ' FTP settings of the local receiver under the names a service reads, encrypted.
     Private Shared Function Ftp(vEndereco As String, vUser As String, vPwd As String, Optional vPwdFTP As String = "hc") As String()
         Return {vEndereco, Main.Encripta("ftp://127.0.0.1:2121"), vUser, Main.Encripta("hc"), vPwd, Main.Encripta(vPwdFTP)}
-    End Function
-
-    ' Runs the service as the dispatcher does; True when its run was stamped (lastexecute and version).
-    Private Shared Function Executar(vId As Integer) As Boolean
-        Dim vAntes As Date = Now.AddSeconds(-1)
-        Servicos.ExecutaServico(New ArrayList From {vId})
-        Dim vLinha = TestDb.Tabela("renraren_unit", "select LastExecute, VersaoRenraRen from servicerun where Id_service=@p0 and NumUnidade=@p1", vId, C).Rows(0)
-        Return vLinha(0) >= vAntes AndAlso "" & vLinha(1) = My.Application.Info.Version.ToString
     End Function
 
     Private Shared Function NoFtp(vNome As String) As String
@@ -86,10 +69,10 @@ Public Class FicheirosTests
                     " (972001, 9820, '1900-01-01 09:30', 2, 9820, 9820, 9820, 0, 72), (972002, 9820, '1900-01-01 18:00', 4, 9821, 0, 9820, 0, 72)," &
                     " (972003, 9820, '1900-01-01 10:00', 3, 9821, 0, 9820, 1, 72), (972004, 9821, '1900-01-01 11:00', 5, 9820, 0, 9820, 0, 72)," &
                     " (972005, 9820, '1900-01-01 12:00', 6, 9820, 0, 9820, 0, 1)")
-        Agendar(4, C, Ftp("EnderecoFTP", "UserFTP", "PwdFTP"))
+        Agendar(4, C, #1/1/2000#, Ftp("EnderecoFTP", "UserFTP", "PwdFTP"))
         Dim vEnviado = NoFtp("072_AULAS.txt")
 
-        Assert.True(Executar(4))
+        Assert.True(Executar(4, C))
 
         Dim vEsperado = {"72;2;09:30;Sala Azul;Pilates;Rui Prof;", "72;4;18:00;Sala Azul;Yoga;;"}
         Assert.Equal(vEsperado, File.ReadAllLines(Local("072_AULAS.txt")).OrderBy(Function(x) x, StringComparer.Ordinal))
@@ -108,10 +91,10 @@ Public Class FicheirosTests
         Atleta(972104, 0, "Prospect")
         TestDb.Exec("HC", "insert into Entradas (Atleta, Data, CentroLocal) values (972101, '2026-10-01 09:00', 72), (972101, '2026-11-02 10:15', 72);" &
                     " insert into Entradas (Atleta, Data, CentroLocal, Eliminado) values (972101, '2026-12-01 08:00', 72, 1)")
-        Agendar(5, C, Ftp("EnderecoFTP", "UserFTP", "PwdFTP"))
+        Agendar(5, C, #1/1/2000#, Ftp("EnderecoFTP", "UserFTP", "PwdFTP"))
         Dim vEnviado = NoFtp("HC072.xml")
 
-        Assert.True(Executar(5))
+        Assert.True(Executar(5, C))
 
         Assert.Equal(File.ReadAllText(Local("HC072.xml")), File.ReadAllText(vEnviado))
         Dim vXml As New XmlDocument
@@ -137,9 +120,9 @@ Public Class FicheirosTests
         Atleta(972201, 97221, "Carla Dias", vEmail:="carla72@example.test")
         Atleta(972202, 97222, "Duarte Luz", vEliminado:=1, vInactivo:=1, vSexo:="M")
         Atleta(972203, -5, "Prospect")
-        Agendar(11, C, "PathFicheiro", Main.Encripta(vPasta), "NomeFicheiro", Main.Encripta("clientes72.txt"))
+        Agendar(11, C, #1/1/2000#, "PathFicheiro", Main.Encripta(vPasta), "NomeFicheiro", Main.Encripta("clientes72.txt"))
 
-        Assert.True(Executar(11))
+        Assert.True(Executar(11, C))
 
         Dim vLinhas = File.ReadAllLines(vFicheiro)
         Assert.Equal(CInt(TestDb.Scalar("HC", "select count(*) from Atletas where NumCliente>0")), vLinhas.Length)
@@ -164,11 +147,11 @@ Public Class FicheirosTests
                     " (972301, 9820, @p0, NULL, 0, 0), (972302, 9821, NULL, @p1, 1, 0), (972303, 9820, @p2, NULL, 0, 0)," &
                     " (972304, 9822, @p1, NULL, 0, 0), (972305, 9820, @p1, NULL, 0, 0)",
                     Today.AddDays(-3), Today.AddDays(10), Today.AddDays(-10))
-        Agendar(14, C, "IncluiUsers", "1", "NomeFicheiroFTP", Main.Encripta("BWH72.txt"), "EnderecoFTP_BWH", Main.Encripta("ftp://127.0.0.1:2121"),
+        Agendar(14, C, #1/1/2000#, "IncluiUsers", "1", "NomeFicheiroFTP", Main.Encripta("BWH72.txt"), "EnderecoFTP_BWH", Main.Encripta("ftp://127.0.0.1:2121"),
                 "UserFTP_BWH", Main.Encripta("hc"), "Pwd_BWH", Main.Encripta("hc"))
         Dim vEnviado = NoFtp("BWH72.txt")
 
-        Assert.True(Executar(14))
+        Assert.True(Executar(14, C))
 
         Dim vMeus = File.ReadAllLines(vEnviado).Where(Function(x) x.Split(";"c)(7).StartsWith("97230") OrElse x.Contains(";u72;")).OrderBy(Function(x) x, StringComparer.Ordinal).ToArray()
         Assert.Equal({"1234;AB72X; Sousa;Ana ;2;30;111111111;972301", ";CD72Y;Rui;;998;0;111000000;972302", ";u72;Rui Prof;rprof;99;0;111111111;-1"}, vMeus)
@@ -178,10 +161,10 @@ Public Class FicheirosTests
     <Fact>
     Public Sub Servico32_EnviaListaDoEstacionamentoPorFtp()
         Estacionamento()
-        Agendar(32, C, {"NomeFicheiro", Main.Encripta("PARK72.txt"), "Output", "1"}.Concat(Ftp("EnderecoFTP", "UserFTP", "PwdFTP")).ToArray())
+        Agendar(32, C, #1/1/2000#, {"NomeFicheiro", Main.Encripta("PARK72.txt"), "Output", "1"}.Concat(Ftp("EnderecoFTP", "UserFTP", "PwdFTP")).ToArray())
         Dim vEnviado = NoFtp("PARK72.txt")
 
-        Assert.True(Executar(32))
+        Assert.True(Executar(32, C))
 
         Dim vLinhas = File.ReadAllLines(vEnviado)
         Assert.Equal(CInt(TestDb.Scalar("HC", "select count(*) from xPark")), vLinhas.Length)
@@ -203,12 +186,12 @@ Public Class FicheirosTests
         Atleta(972501, 97251, "Filipa Rosa")
         Atleta(972502, 97252, "Gil Nunes", vSexo:="M")
         Atleta(972503, 97253, "Helena Paz")
-        Agendar(35, C, {"NomeFicheiro1", Main.Encripta("Q72.csv"), "Output1", "1",
+        Agendar(35, C, #1/1/2000#, {"NomeFicheiro1", Main.Encripta("Q72.csv"), "Output1", "1",
                 "Query1", Main.Encripta("select top 2 NumCliente, Nome + ' (' + Sexo + ')' as NomeSexo, LEN(Nome) from Atletas where Codigo between 972501 and 972599 order by NumCliente")
                 }.Concat(Ftp("EnderecoFTP", "UserFTP", "PwdFTP")).ToArray())
         Dim vEnviado = NoFtp("Q72.csv")
 
-        Assert.True(Executar(35))
+        Assert.True(Executar(35, C))
 
         Assert.Equal({"97251;Filipa Rosa (F);11", "97252;Gil Nunes (M);9"}, File.ReadAllLines(vEnviado))
     End Sub
@@ -219,13 +202,13 @@ Public Class FicheirosTests
         Estacionamento()
         Dim vEmail = {"EmailFrom", Main.Encripta("clube72@example.test"), "EmailPwd", Main.Encripta("x"), "EmailPort", Main.Encripta("2525"),
                       "EmailHost", Main.Encripta("127.0.0.1"), "EmailDestino", Main.Encripta("parque72@example.test"), "EmailBCC", Main.Encripta(""), "Mensagem", "Segue a lista."}
-        Agendar(32, C, {"NomeFicheiro", Main.Encripta("PARK72m.txt"), "Output", "2"}.Concat(vEmail).ToArray())
-        Agendar(35, C, {"NomeFicheiro1", Main.Encripta("Q72m.csv"), "Output1", "2",
+        Agendar(32, C, #1/1/2000#, {"NomeFicheiro", Main.Encripta("PARK72m.txt"), "Output", "2"}.Concat(vEmail).ToArray())
+        Agendar(35, C, #1/1/2000#, {"NomeFicheiro1", Main.Encripta("Q72m.csv"), "Output1", "2",
                 "Query1", Main.Encripta("select NumCliente, Nome from Atletas where Codigo = 972401")}.Concat(vEmail).ToArray())
         Dim vMarca = CorreioRecebido.Marca()
 
-        Assert.True(Executar(32))
-        Assert.True(Executar(35))
+        Assert.True(Executar(32, C))
+        Assert.True(Executar(35, C))
 
         Dim vMensagens = CorreioRecebido.Recebidas(vMarca)
         Assert.Equal(2, vMensagens.Count)
@@ -245,13 +228,13 @@ Public Class FicheirosTests
         TestDb.Exec("HC", "insert into CCModelos (IDM, Nome, Predefinida) values (9820, 'Inverno', 1); insert into CCAulas (IDA, Nome) values (9820, 'Pilates');" &
                     " insert into CCGrelha (IDG, Modelo, Hora, DiaSemana, Aula, CentroLocal) values (972001, 9820, '1900-01-01 09:30', 2, 9820, 72)")
         Estacionamento()
-        Agendar(4, C, Ftp("EnderecoFTP", "UserFTP", "PwdFTP", "errada"))
-        Agendar(32, C, {"NomeFicheiro", Main.Encripta("PARK72f.txt"), "Output", "1"}.Concat(Ftp("EnderecoFTP", "UserFTP", "PwdFTP", "errada")).ToArray())
+        Agendar(4, C, #1/1/2000#, Ftp("EnderecoFTP", "UserFTP", "PwdFTP", "errada"))
+        Agendar(32, C, #1/1/2000#, {"NomeFicheiro", Main.Encripta("PARK72f.txt"), "Output", "1"}.Concat(Ftp("EnderecoFTP", "UserFTP", "PwdFTP", "errada")).ToArray())
         Dim vAulas = NoFtp("072_AULAS.txt")
         Dim vParque = NoFtp("PARK72f.txt")
 
-        Assert.True(Executar(4))
-        Assert.False(Executar(32))
+        Assert.True(Executar(4, C))
+        Assert.False(Executar(32, C))
 
         Assert.False(File.Exists(vAulas))
         Assert.False(File.Exists(vParque))
@@ -279,9 +262,14 @@ Public Class FicheirosTests
         Dim vNova = vAtual.Concat(Text.Encoding.ASCII.GetBytes("versao72")).ToArray()
         Directory.CreateDirectory(Path.Combine(vFtp, "updates72"))
         File.WriteAllBytes(Path.Combine(vFtp, "updates72", "RenraRen.exe"), vNova)
+        ' The repository's root: the folder above this one that holds GymManagement.slnx.
+        Dim vRaiz = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        While Not File.Exists(Path.Combine(vRaiz.FullName, "GymManagement.slnx"))
+            vRaiz = vRaiz.Parent
+        End While
         TestDb.Exec("renraren_unit", "drop database if exists renraren_unit72; create database renraren_unit72")
         Try
-            TestDb.Exec("renraren_unit72", File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../sql/mysql/renraren_unit.sql")) &
+            TestDb.Exec("renraren_unit72", File.ReadAllText(Path.Combine(vRaiz.FullName, "sql/mysql/renraren_unit.sql")) &
                         vbLf & "insert into servicerun (ID_ServiceRun, Id_service, NumUnidade, Ativo, Periodo, LastExecute) values (10, 10, 1, 1, 60, '2000-01-01');" &
                         " insert into servicesettings (Id_ServiceRun, NomeSetting, Valor) values (10, 'EnderecoFTP', @p0), (10, 'UserFTP', @p1), (10, 'PwdFTP', @p1)",
                         Main.Encripta("ftp://127.0.0.1:2121/updates72"), Main.Encripta("hc"))

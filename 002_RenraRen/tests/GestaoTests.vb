@@ -1,7 +1,5 @@
 Imports System.Globalization
 Imports System.Text
-Imports DocumentFormat.OpenXml.Packaging
-Imports DocumentFormat.OpenXml.Spreadsheet
 Imports RenraRen
 
 ' RenraRen's business services (ServicosMG) 6, 9, 12, 13, 23, 26 and 28 run through the dispatcher
@@ -13,7 +11,6 @@ Public Class GestaoTests
 
     Private Const vUnidade As Integer = 9610
     Private Const vPasta As String = "/tmp/hc-gestao"
-    Private Const vSmtpLog As String = "/tmp/hc-run/smtp.log"
     Private ReadOnly vHoje As Date = Today
     Private ReadOnly vInicioSmtp As Long
     Private vInicio As Date
@@ -26,7 +23,7 @@ Public Class GestaoTests
         Limpar()
         If Directory.Exists(vPasta) Then Directory.Delete(vPasta, True)
         Directory.CreateDirectory(vPasta)
-        vInicioSmtp = If(File.Exists(vSmtpLog), New FileInfo(vSmtpLog).Length, 0)
+        vInicioSmtp = CorreioRecebido.Marca()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -56,7 +53,7 @@ Public Class GestaoTests
     ' is marked sent with the error.
     <Fact>
     Public Sub Servico6_EnviaExpedicoesPendentesComFicheiros()
-        Servico(6, Email(6))
+        Agendar(6, vUnidade, Now.AddHours(-1), Email(6))
         TestDb.Exec("HC", "insert into TipoExpedicao (ID_TipoExpedicao, Mensagem, Local, AssuntoEmail, DisplayNome, FormatoHTML) values (9601, @p0, @p1, 'Documentos do ginasio', 'Ginasio Teste', 1)",
                     "Caro {NomeCliente} ({ContribuinteCliente}), seguem: {Ficheiros}", vPasta & "/exped")
         TestDb.Exec("HC", "insert into Paises (ID_Pais, PaisAlf, Descricao) values (9600, 'PT', 'Portugal')")
@@ -72,7 +69,7 @@ Public Class GestaoTests
             File.WriteAllText(vPasta & "/exped/" & vFicheiro, "conteudo de " & vFicheiro)
         Next
 
-        Executar(6)
+        Assert.True(Executar(6, vUnidade, vInicio))
 
         Dim vExp = Linhas("select ID_Expedicao, Enviado, DataEnvio, MensagemEnviada, Destinatarios, LogErro from Expedicao where ID_Expedicao between 9601 and 9605 order by ID_Expedicao")
         Assert.Equal({True, True, True, False, True}, vExp.Select(Function(r) r("Enviado")).Cast(Of Boolean).ToArray())
@@ -90,9 +87,9 @@ Public Class GestaoTests
         Assert.Equal(2, vMails.Count)
         Assert.Equal("ana.docs@cliente.example", vMails(0).Para)
         Assert.Equal("Documentos do ginasio", vMails(0).Assunto)
-        Assert.Equal("Caro Ana Expedicao (501000001), seguem: FT 1.pdf<br />RE 1.pdf", vMails(0).Corpo)
-        Assert.Equal("conteudo de 9601/FT 1.pdf", vMails(0).Anexos("FT 1.pdf"))
-        Assert.Equal("conteudo de 9601/RE 1.pdf", vMails(0).Anexos("RE 1.pdf"))
+        Assert.Equal("Caro Ana Expedicao (501000001), seguem: FT 1.pdf<br />RE 1.pdf", vMails(0).Texto)
+        Assert.Equal("conteudo de 9601/FT 1.pdf", Encoding.UTF8.GetString(vMails(0).Anexos("FT 1.pdf")))
+        Assert.Equal("conteudo de 9601/RE 1.pdf", Encoding.UTF8.GetString(vMails(0).Anexos("RE 1.pdf")))
         Assert.Equal("bruno@cliente.example", vMails(1).Para)
         Assert.Equal({"FT 2.pdf"}, vMails(1).Anexos.Keys.ToArray())
     End Sub
@@ -102,7 +99,7 @@ Public Class GestaoTests
     ' an open process is given and queues the next; a process whose document was paid is closed.
     <Fact>
     Public Sub Servico9_AbreProcessosEDaAvisos()
-        Servico(9)
+        Agendar(9, vUnidade, Now.AddHours(-1))
         TiposDoc()
         TestDb.Exec("HC", "insert into NotificacoesTipos (ID_NotificacoesTipos, Descricao, DiasAbertura) values (9691, 'Cobranca', 5);" &
             " insert into NotificacoesTiposFase (id_NotificacoesTipos, Fase, DiasProximoAviso, Assunto) values (9691, 1, 15, 'Aviso 1'), (9691, 2, 30, 'Aviso 2');" &
@@ -125,7 +122,7 @@ Public Class GestaoTests
             " insert into ProcessosDividaNotifica (Id_ProcessosDivida, Fase, ProximoAviso, Notificado, DataNotifica) values (9694, 1, now() - interval 25 day, 1, now() - interval 25 day)," &
             " (9694, 2, now() - interval 1 day, 0, NULL), (9695, 2, now() - interval 1 day, 0, NULL)")
 
-        Executar(9)
+        Assert.True(Executar(9, vUnidade, vInicio))
 
         Dim vNovo = Linhas("select * from ProcessosDivida where id_Cliente between 9691 and 9693")
         Assert.Single(vNovo)
@@ -153,7 +150,7 @@ Public Class GestaoTests
     ' months are only built when missing): overheads (article type 10) and goods, debits and credits.
     <Fact>
     Public Sub Servico12_EscreveMapasDeComprasDoMes()
-        Servico(12, "PathExportLocal", Main.Encripta(vPasta & "/toc"))
+        Agendar(12, vUnidade, Now.AddHours(-1), "PathExportLocal", Main.Encripta(vPasta & "/toc"))
         TiposDoc()
         Dim vAnterior = vHoje.AddMonths(-1)
         For vAno = 2020 To vHoje.Year
@@ -176,12 +173,12 @@ Public Class GestaoTests
         Documento(961301, 9611, 9612, 32, vAnterior, vAnterior, 12.3)
         LinhaDoc(961301, 961301, 9611, 10, 2.3, 23, "Gas")
 
-        Executar(12)
+        Assert.True(Executar(12, vUnidade, vInicio))
 
         Dim vDirMes = vPasta & "/toc/" & vHoje.ToString("yyyy") & "/" & vHoje.ToString("MM") & "/" & vHoje.ToString("yyyyMM")
         Dim vNomeMes = GetMesExtenso(vHoje.Month, 1)
         Dim vNome As String = ""
-        Dim vFolha = Folha(vDirMes & "_OBS.xlsx", vNome)
+        Dim vFolha = Folha(File.ReadAllBytes(vDirMes & "_OBS.xlsx"), Nothing, vNome)
         Assert.Equal(vNomeMes & "_OBS", vNome)
         Assert.Equal({"Rubrica", "Código artigo", "Descrição artigo", "Fornecedor", "Nome", "NIF", "Tipo documento", "Série", "Nº doc", "Data", "Total sem IVA", "Total IVA", "Total com IVA", "Taxa IVA", "Dedução IVA", "IVA dedutível", "Mercado"}, vFolha(0))
         Assert.Equal(2, vFolha.Count)
@@ -189,17 +186,17 @@ Public Class GestaoTests
         Assert.Equal({100D, 23D, 123D, 23D, 50D, 11.5D}, vFolha(1).Skip(10).Take(6).Select(Function(v) Num(v)).ToArray())
         Assert.Equal("", vFolha(1)(16))
 
-        vFolha = Folha(vDirMes & "_MERC.xlsx", vNome)
+        vFolha = Folha(File.ReadAllBytes(vDirMes & "_MERC.xlsx"), Nothing, vNome)
         Assert.Equal(vNomeMes & "_Mercadorias", vNome)
         Assert.Equal({"Mercadorias", "SUPL", "Proteina"}, vFolha(1).Take(3).ToArray())
         Assert.Equal(46D, Num(vFolha(1)(15)))
-        vFolha = Folha(vDirMes & "_MERC_creditos.xlsx", vNome)
+        vFolha = Folha(File.ReadAllBytes(vDirMes & "_MERC_creditos.xlsx"), Nothing, vNome)
         Assert.Equal(vNomeMes & "_Mercadorias créditos", vNome)
         Assert.Equal({"Proteina devolvida", "712", "Fornecedor UE", "ES12345678", "Nota Credito Compra"}, vFolha(1).Skip(2).Take(5).ToArray())
         Assert.Equal("Intracomunitário", vFolha(1)(16))
-        Assert.Single(Folha(vDirMes & "_OBS_creditos.xlsx", vNome))
+        Assert.Single(Folha(File.ReadAllBytes(vDirMes & "_OBS_creditos.xlsx"), Nothing, vNome))
 
-        vFolha = Folha(vPasta & "/toc/" & vAnterior.ToString("yyyy") & "/" & vAnterior.ToString("MM") & "/" & vAnterior.ToString("yyyyMM") & "_OBS.xlsx", vNome)
+        vFolha = Folha(File.ReadAllBytes(vPasta & "/toc/" & vAnterior.ToString("yyyy") & "/" & vAnterior.ToString("MM") & "/" & vAnterior.ToString("yyyyMM") & "_OBS.xlsx"), Nothing, vNome)
         Assert.Equal(GetMesExtenso(vAnterior.Month, 1) & "_OBS", vNome)
         Assert.Equal({"Gas", "712"}, {vFolha(1)(2), vFolha(1)(3)})
         Assert.Equal(1.15D, Num(vFolha(1)(15)))
@@ -245,10 +242,10 @@ Public Class GestaoTests
 
     <Fact>
     Public Sub Servico13_LancaPrestacoesEFaturaComHash()
-        Servico(13)
+        Agendar(13, vUnidade, Now.AddHours(-1))
         Prestacoes()
 
-        Executar(13)
+        Assert.True(Executar(13, vUnidade, vInicio))
 
         Dim vSeguinte = vHoje.AddMonths(-1).AddMonths(1)
         Dim vPeriodo = New Date(vHoje.AddMonths(-1).Year, vHoje.AddMonths(-1).Month, 1).AddMonths(1)
@@ -337,10 +334,10 @@ Public Class GestaoTests
 
     <Fact>
     Public Sub Servico23_AbreProcessosEEnviaAvisoDaFase()
-        Servico(23, Email(23))
+        Agendar(23, vUnidade, Now.AddHours(-1), Email(23))
         Cobrancas()
 
-        Executar(23)
+        Assert.True(Executar(23, vUnidade, vInicio))
 
         Dim vNovo = Linhas("select * from ProcessosDivida where id_Parcelares in (9631, 9634)")
         Assert.Single(vNovo)
@@ -360,16 +357,16 @@ Public Class GestaoTests
         Assert.Equal(2, vMails.Count)
         Assert.Equal({"ana.divida@cliente.example", "Aviso 1"}, {vMails(0).Para, vMails(0).Assunto})
         Dim vTabela = "DOCUMENTO                DATA DOC.   DATA VENCIMENTO      VALOR    DIAS ATRASO<br>"
-        Assert.Equal("Caro Ana Divida (501000031):<br>" & vTabela & LinhaDivida(101, vHoje.AddDays(-40), "61,50") & LinhaDivida(102, vHoje.AddDays(-10), "61,50"), vMails(0).Corpo)
+        Assert.Equal("Caro Ana Divida (501000031):<br>" & vTabela & LinhaDivida(101, vHoje.AddDays(-40), "61,50") & LinhaDivida(102, vHoje.AddDays(-10), "61,50"), vMails(0).Texto)
         Assert.Equal({"bruno.divida@cliente.example", "Aviso 2"}, {vMails(1).Para, vMails(1).Assunto})
-        Assert.Equal("Segundo aviso a Bruno Divida<br>" & vTabela & LinhaDivida(103, vHoje.AddDays(-50), "30,00"), vMails(1).Corpo)
+        Assert.Equal("Segundo aviso a Bruno Divida<br>" & vTabela & LinhaDivida(103, vHoje.AddDays(-50), "30,00"), vMails(1).Texto)
     End Sub
 
     ' Service 26: one workbook per account with the year's movements, in month and order sequence,
     ' with the signed value and the day's balance; an account without movements is left with no file.
     <Fact>
     Public Sub Servico26_EscreveMovimentosDoAnoPorConta()
-        Servico(26, "PathExportLocal", Main.Encripta(vPasta & "/mov"), "ExportaAno", "2025")
+        Agendar(26, vUnidade, Now.AddHours(-1), "PathExportLocal", Main.Encripta(vPasta & "/mov"), "ExportaAno", "2025")
         Directory.CreateDirectory(vPasta & "/mov/2025")
         File.WriteAllText(vPasta & "/mov/2025/MOVIMENTOS_Vazia Teste.xlsx", "antigo")
         Cliente(9661, "Cliente Mov", "501000661")
@@ -384,17 +381,17 @@ Public Class GestaoTests
             " (9661, '2026-01-02', '2026-01-02', '2026-01-02', 'RE 14', 9661, 0, 'C', 9661, 5, 1)," &
             " (9662, '2025-06-01', '2025-06-01', '2025-06-01', 'Comissao', 9661, 1, 'F', 9661, 12, 1)")
 
-        Executar(26)
+        Assert.True(Executar(26, vUnidade, vInicio))
 
         Dim vNome As String = ""
-        Dim vFolha = Folha(vPasta & "/mov/2025/MOVIMENTOS_Caixa Teste.xlsx", vNome)
+        Dim vFolha = Folha(File.ReadAllBytes(vPasta & "/mov/2025/MOVIMENTOS_Caixa Teste.xlsx"), Nothing, vNome)
         Assert.Equal("Movimentos", vNome)
         Assert.Equal({"Data Doc", "Data Mov", "Data Valor", "Documento", "Tipo Mov", "Ent Tipo", "Ent Num", "Ent Nome", "NIF", "Valor", "Saldo"}, vFolha(0))
         Assert.Equal(4, vFolha.Count)
         Assert.Equal({CStr(#2/8/2025#), CStr(#2/10/2025#), CStr(#2/10/2025#), "RE 12", "Numerario", "C", "661", "Cliente Mov", "501000661"}, vFolha(1).Take(9).ToArray())
         Assert.Equal({"FT 7", "F", "761", "Fornecedor Mov", "502000661"}, {vFolha(2)(3), vFolha(2)(5), vFolha(2)(6), vFolha(2)(7), vFolha(2)(8)})
         Assert.Equal({100D, 90D, -30D, 90D, 50.5D, 140.5D}, vFolha.Skip(1).SelectMany(Function(l) l.Skip(9)).Select(Function(v) Num(v)).ToArray())
-        vFolha = Folha(vPasta & "/mov/2025/MOVIMENTOS_Banco Teste.xlsx", vNome)
+        vFolha = Folha(File.ReadAllBytes(vPasta & "/mov/2025/MOVIMENTOS_Banco Teste.xlsx"), Nothing, vNome)
         Assert.Equal({-12D, -12D}, vFolha(1).Skip(9).Select(Function(v) Num(v)).ToArray())
         Assert.False(File.Exists(vPasta & "/mov/2025/MOVIMENTOS_Vazia Teste.xlsx"))
     End Sub
@@ -404,7 +401,7 @@ Public Class GestaoTests
     ' are left out.
     <Fact>
     Public Sub Servico28_AvisaDocumentosVencidos()
-        Servico(28, Email(28))
+        Agendar(28, vUnidade, Now.AddHours(-1), Email(28))
         TiposDoc()
         Cliente(9681, "Ana Atraso", "501000081", "ana.atraso@cliente.example")
         Cliente(9682, "Bruno Nao Avisar", "501000082", "bruno.atraso@cliente.example")
@@ -421,14 +418,14 @@ Public Class GestaoTests
         Documento(968401, 9603, 9684, 87, vHoje.AddDays(-60), vHoje.AddDays(-60), 25)
         Documento(968501, 9603, 9685, 88, vHoje.AddDays(-29), vHoje.AddDays(-29), 25)
 
-        Executar(28)
+        Assert.True(Executar(28, vUnidade, vInicio))
 
         Dim vMails = Mensagens()
         Assert.Equal(2, vMails.Count)
         Assert.Equal({"ana.atraso@cliente.example", "dora.docs@cliente.example"}, vMails.Select(Function(m) m.Para).ToArray())
         For Each vMail In vMails
             Assert.Equal("Documentos vencidos", vMail.Assunto)
-            Assert.Equal("Estimado Cliente, encontram-se vencido o documento abaixo discriminado.", vMail.Corpo)
+            Assert.Equal("Estimado Cliente, encontram-se vencido o documento abaixo discriminado.", vMail.Texto)
         Next
     End Sub
 
@@ -463,7 +460,7 @@ Public Class GestaoTests
     ' year has no series stops the run with nothing invoiced and the service not stamped.
     <Fact>
     Public Sub Fatura_CadeiaDeHashESerie()
-        Servico(13)
+        Agendar(13, vUnidade, Now.AddHours(-1))
         TiposDoc()
         Cliente(9651, "Eva Hash", "501000651")
         TestDb.Exec("HC", "insert into series (id_TipoDoc, Serie, Descricao) values (1, 201801, 'GestaoTests'), (1, 201901, 'GestaoTests');" &
@@ -498,7 +495,7 @@ Public Class GestaoTests
     ' workflow's last phase, or not yet due, is not picked.
     <Fact>
     Public Sub Cobrancas_AvancoDeFase()
-        Servico(23, Email(23))
+        Agendar(23, vUnidade, Now.AddHours(-1), Email(23))
         TiposDoc()
         TestDb.Exec("HC", "insert into NotificacoesTipos (ID_NotificacoesTipos, Descricao, DiasAbertura) values (9671, 'Sem termo', 5);" &
             " insert into NotificacoesTiposFase (id_NotificacoesTipos, Fase, DiasProximoAviso, Assunto, DisplayNome, Mensagem, FormatoHTML) values" &
@@ -517,7 +514,7 @@ Public Class GestaoTests
             " (9671, 9671, 9671, 9671, 967101, now() - interval 9 day, 1, now() - interval 1 day, 0), (9672, 9672, 9671, 9672, 967201, now() - interval 9 day, 1, now() - interval 1 day, 0)," &
             " (9673, 9673, 9671, 9673, 967301, now() - interval 9 day, 3, now() - interval 1 day, 0), (9674, 9674, 9671, 9674, 967401, now() - interval 9 day, 1, now() + interval 2 day, 0)")
 
-        Executar(23)
+        Assert.True(Executar(23, vUnidade, vInicio))
 
         Assert.Equal({2, 1, 3, 1}, Linhas("select ProximaFase from ProcessosDivida where ID_ProcessosDivida between 9671 and 9674 order by ID_ProcessosDivida").Select(Function(r) CInt(r(0))).ToArray())
         Assert.Equal(0, CInt(TestDb.Scalar("HC", "select count(*) from ProcessosDivida where id_Cliente between 9671 and 9674 and ID_ProcessosDivida > 9674")))
@@ -525,33 +522,15 @@ Public Class GestaoTests
         Dim vMails = Mensagens()
         Assert.Single(vMails)
         Assert.Equal("arquivo@ginasio.example", vMails(0).Para)
-        Assert.Equal("Erro no envio de notificação ao cliente: Ana Email Errado" & vbCr & "Processo: 9671" & vbCr & vbCr & "PODE FALTAR EMAIL VÁLIDO NO CLIENTE", vMails(0).Corpo)
+        Assert.Equal("Erro no envio de notificação ao cliente: Ana Email Errado" & vbCr & "Processo: 9671" & vbCr & vbCr & "PODE FALTAR EMAIL VÁLIDO NO CLIENTE", vMails(0).Texto)
     End Sub
 
 #Region "Helpers"
-    ' The service's row in this unit (active, last run an hour ago with a day's period: not due, so
-    ' no ServiceManager running elsewhere starts it) and its settings, name/value pairs.
-    Private Sub Servico(vId As Integer, ParamArray vSettings() As String)
-        TestDb.Exec("renraren_unit", "insert into servicerun (Id_service, NumUnidade, Ativo, Periodo, LastExecute) values (@p0, @p1, 1, 1440, now() - interval 1 hour)", vId, vUnidade)
-        Dim vIdRun = TestDb.Scalar("renraren_unit", "select max(ID_ServiceRun) from servicerun where Id_service=@p0 and NumUnidade=@p1", vId, vUnidade)
-        For i = 0 To vSettings.Length - 1 Step 2
-            TestDb.Exec("renraren_unit", "insert into servicesettings (Id_ServiceRun, NomeSetting, Valor) values (@p0, @p1, @p2)", vIdRun, vSettings(i), vSettings(i + 1))
-        Next
-    End Sub
-
     Private Function Email(vId As Integer) As String()
         Dim vPorta As String = If(vId = 28, Main.Encripta("2525"), "2525")
         Return {"EmailFrom", Main.Encripta("cobrancas@ginasio.example"), "EmailPwd", Main.Encripta("x"), "EmailPort", vPorta,
                 "EmailHost", Main.Encripta("127.0.0.1"), "EmailBCC", Main.Encripta("arquivo@ginasio.example"), "EmailUser", Main.Encripta("cobrancas")}
     End Function
-
-    ' Runs the service through the dispatcher and checks that its run was stamped.
-    Private Sub Executar(vId As Integer)
-        vInicio = Now.AddSeconds(-1)
-        ExecutaServico(New ArrayList From {vId})
-        Dim vUltima = TestDb.Scalar("renraren_unit", "select LastExecute from servicerun where Id_service=@p0 and NumUnidade=@p1", vId, vUnidade)
-        Assert.True(vUltima >= vInicio, "lastexecute de " & vId & " por carimbar: " & vUltima & " (unidade " & pCentroLocal & ")")
-    End Sub
 
     Private Function Linhas(vSQL As String, ParamArray vValores() As Object) As DataRow()
         Return TestDb.Tabela("HC", vSQL, vValores).Rows.Cast(Of DataRow).ToArray()
@@ -584,90 +563,9 @@ Public Class GestaoTests
                     vId, vDoc, vArtigo, vDescricao, vSemIVA, vTaxa, vIVA)
     End Sub
 
-    Public Class Mensagem
-        Public Para As String = ""
-        Public Assunto As String = ""
-        Public Corpo As String = ""
-        Public Anexos As New Dictionary(Of String, String)
-    End Class
-
-    ' The messages from the services' sender that the local SMTP receiver logged since the test
-    ' began, their text parts and attachments decoded.
-    Private Function Mensagens() As List(Of Mensagem)
-        Dim vLista As New List(Of Mensagem)
-        Dim vTexto As String
-        Using vFs As New FileStream(vSmtpLog, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-            vFs.Position = vInicioSmtp
-            vTexto = New StreamReader(vFs, Encoding.UTF8).ReadToEnd().Replace(vbCrLf, vbLf)
-        End Using
-        For Each vBloco In vTexto.Split({"---------- MESSAGE FOLLOWS ----------" & vbLf}, StringSplitOptions.RemoveEmptyEntries)
-            Dim vFim = vBloco.IndexOf("------------ END MESSAGE ------------")
-            If vFim < 0 Then Continue For
-            Dim vMsg As New Mensagem
-            Dim vCabecalhos As Dictionary(Of String, String) = Nothing
-            Dim vCorpo = Parte(vBloco.Substring(0, vFim), vCabecalhos)
-            If Not vCabecalhos.ContainsKey("from") OrElse Not vCabecalhos("from").Contains("<cobrancas@ginasio.example>") Then Continue For
-            vMsg.Para = If(vCabecalhos.ContainsKey("to"), vCabecalhos("to"), "")
-            vMsg.Assunto = If(vCabecalhos.ContainsKey("subject"), vCabecalhos("subject"), "")
-            Dim vTipo = If(vCabecalhos.ContainsKey("content-type"), vCabecalhos("content-type"), "text/plain")
-            If vTipo.StartsWith("multipart") Then
-                Dim vFronteira = "--" & vTipo.Substring(vTipo.IndexOf("boundary=") + 9).Trim(""""c)
-                For Each vPedaco In vCorpo.Split({vFronteira}, StringSplitOptions.None).Skip(1)
-                    If vPedaco.StartsWith("--") Then Exit For
-                    Dim vCab As Dictionary(Of String, String) = Nothing
-                    Dim vConteudo = Descodificar(Parte(vPedaco.TrimStart(vbLf(0)), vCab), vCab)
-                    Dim vDisp = If(vCab.ContainsKey("content-disposition"), vCab("content-disposition"), "")
-                    If vDisp.Contains("filename=") Then
-                        vMsg.Anexos(vDisp.Substring(vDisp.IndexOf("filename=") + 9).Trim(""""c)) = vConteudo
-                    Else
-                        vMsg.Corpo &= vConteudo
-                    End If
-                Next
-            Else
-                vMsg.Corpo = Descodificar(vCorpo, vCabecalhos)
-            End If
-            vLista.Add(vMsg)
-        Next
-        Return vLista
-    End Function
-
-    ' Splits header lines (unfolded, names in lower case) from the body.
-    Private Function Parte(vTexto As String, ByRef vCabecalhos As Dictionary(Of String, String)) As String
-        vCabecalhos = New Dictionary(Of String, String)
-        Dim vLinhas = vTexto.Split(vbLf(0))
-        Dim i = 0
-        Dim vUltimo = ""
-        While i < vLinhas.Length AndAlso (vLinhas(i) = "" OrElse vLinhas(i).Contains(" options:")) AndAlso vCabecalhos.Count = 0
-            i += 1
-        End While
-        While i < vLinhas.Length AndAlso vLinhas(i) <> ""
-            If (vLinhas(i).StartsWith(" ") OrElse vLinhas(i).StartsWith(vbTab)) AndAlso vUltimo <> "" Then
-                vCabecalhos(vUltimo) &= " " & vLinhas(i).Trim()
-            ElseIf vLinhas(i).Contains(":") Then
-                vUltimo = vLinhas(i).Substring(0, vLinhas(i).IndexOf(":")).ToLowerInvariant()
-                vCabecalhos(vUltimo) = vLinhas(i).Substring(vLinhas(i).IndexOf(":") + 1).Trim()
-            End If
-            i += 1
-        End While
-        Return String.Join(vbLf, vLinhas.Skip(i + 1))
-    End Function
-
-    Private Function Descodificar(vTexto As String, vCab As Dictionary(Of String, String)) As String
-        Dim vCodificacao = If(vCab.ContainsKey("content-transfer-encoding"), vCab("content-transfer-encoding").ToLowerInvariant(), "")
-        If vCodificacao = "base64" Then Return Encoding.UTF8.GetString(Convert.FromBase64String(vTexto.Replace(vbLf, "").Trim()))
-        Return vTexto.TrimEnd(vbLf(0))
-    End Function
-
-    ' The workbook's sheet name and its rows, each the text of its cells in order.
-    Private Function Folha(vFicheiro As String, ByRef vNome As String) As List(Of String())
-        Dim vLinhas As New List(Of String())
-        Using vDoc = SpreadsheetDocument.Open(vFicheiro, False)
-            vNome = vDoc.WorkbookPart.Workbook.Sheets.Elements(Of Sheet)().First().Name
-            For Each vRow In vDoc.WorkbookPart.WorksheetParts.First().Worksheet.Descendants(Of Row)()
-                vLinhas.Add(vRow.Elements(Of Cell)().Select(Function(c) If(c.CellValue Is Nothing, "", c.CellValue.Text)).ToArray())
-            Next
-        End Using
-        Return vLinhas
+    ' The messages from the services' sender that the local SMTP receiver logged since the test began.
+    Private Function Mensagens() As List(Of MensagemRecebida)
+        Return CorreioRecebido.Recebidas(vInicioSmtp).Where(Function(m) m.De.Contains("<cobrancas@ginasio.example>")).ToList()
     End Function
 
     Private Shared Function Num(vTexto As String) As Decimal

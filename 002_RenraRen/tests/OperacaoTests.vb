@@ -1,6 +1,3 @@
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Threading.Tasks
 Imports RenraRen
 
 ' RenraRen's club-operation services 15, 16, 18, 20, 24, 30, 33, 34 and 38, each run through the
@@ -62,27 +59,6 @@ Public Class OperacaoTests
         If vMais <> "" Then TestDb.Exec("HC", "update Atletas set " & vMais & " where Codigo=@p0", vCodigo)
     End Sub
 
-    ' The service's servicerun row for the unit, active, with its settings (name, value ...). It last
-    ' ran 10 minutes ago, so no RenraRen running on this machine takes it meanwhile.
-    Private Function Agendar(vId As Integer, ParamArray vSettings() As String) As Integer
-        TestDb.Exec("renraren_unit", "insert into servicerun (Id_service, NumUnidade, Ativo, Periodo, LastExecute) values (@p0, @p1, 1, 1440, @p2)", vId, pCentroLocal, Now.AddMinutes(-10))
-        Dim vRun As Integer = TestDb.Scalar("renraren_unit", "select max(ID_ServiceRun) from servicerun where Id_service=@p0 and NumUnidade=@p1", vId, pCentroLocal)
-        For i = 0 To vSettings.Length - 1 Step 2
-            TestDb.Exec("renraren_unit", "insert into servicesettings (Id_ServiceRun, NomeSetting, Valor) values (@p0, @p1, @p2)", vRun, vSettings(i), vSettings(i + 1))
-        Next
-        Return vRun
-    End Function
-
-    ' Runs the service as ServiceManager does; True when its run was stamped (lastexecute, version).
-    Private Function Executar(vId As Integer, vRun As Integer) As Boolean
-        Dim vAntes As Date = Now.AddSeconds(-1)
-        Servicos.ExecutaServico(New ArrayList From {vId})
-        Dim vLinha = TestDb.Tabela("renraren_unit", "select LastExecute, VersaoRenraRen from servicerun where ID_ServiceRun=@p0", vRun).Rows(0)
-        If CDate(vLinha("LastExecute")) < vAntes Then Return False
-        Assert.Equal(My.Application.Info.Version.ToString, "" & vLinha("VersaoRenraRen"))
-        Return True
-    End Function
-
     Private Function Linhas(vSQL As String, ParamArray vValores() As Object) As List(Of DataRow)
         Return TestDb.Tabela("HC", vSQL, vValores).Rows.Cast(Of DataRow).ToList()
     End Function
@@ -98,7 +74,7 @@ Public Class OperacaoTests
     ' day, so run it at least two hours after midnight.)
     <Fact>
     Public Sub Servico15_BloqueiaOTorniqueteDeQuemEstaDentroHaMaisTempo()
-        Dim vRun = Agendar(15, "MinutosMaximo", "90", "GrupoBloquear", "97")
+        Agendar(15, pCentroLocal, Now.AddMinutes(-10), "MinutosMaximo", "90", "GrupoBloquear", "97")
         TestDb.Exec("HC", "insert into Modalidades (Codigo, Descricao, Grupo) values (9701, 'Livre Trânsito', 97), (9702, 'Natação', 98)")
         Atleta(9701, "Ana Demorada")
         Atleta(9702, "Bruno Recente")
@@ -112,7 +88,7 @@ Public Class OperacaoTests
         TestDb.Exec("HC", "insert into TornBloqueios (ID_TornBloqueios, id_Cliente, NomeOperador, DataRegisto, HoraSinc) values (@p0, 9704, 'Rita', now() - interval 1 day, now())",
                     CInt(TestDb.Scalar("HC", "select coalesce(max(ID_TornBloqueios), 0) + 1 from TornBloqueios")))
 
-        Assert.True(Executar(15, vRun))
+        Assert.True(Executar(15, pCentroLocal))
 
         Dim vHoraLida As Date = TestDb.Scalar("HC", "select Hora_Entrada from Entradas_Temp where Atleta=9701")
         Dim vMensagem = "Cliente com frequência superior a 90 minutos. Entrou às " & vHoraLida
@@ -133,10 +109,10 @@ Public Class OperacaoTests
     ' cores of [Default] and, with PP=1, of [DefaultAV] terminal 0, logs both, and switches itself off.
     <Fact>
     Public Sub Servico16_AplicaAChaveAsCoresEDesligaSe()
-        Dim vRun = Agendar(16, "Chave", "03x07-02y11-05z01-QWERTY", "ChaveExecutada", "", "PP", "1")
+        Dim vRun = Agendar(16, pCentroLocal, Now.AddMinutes(-10), "Chave", "03x07-02y11-05z01-QWERTY", "ChaveExecutada", "", "PP", "1")
         TestDb.Exec("HC", "update `Default` set cores='ABCDEFGHIJKLMNOPQRSTUVWXYZ0123'; update DefaultAV set cores='abcdefghijklmnopqrstuvwxyz4567' where id_terminais=0")
 
-        Assert.True(Executar(16, vRun))
+        Assert.True(Executar(16, pCentroLocal))
 
         ' Characters 3 and 7 of the key's text go to positions 8-9, 2 and 11 to 27-28, 5 and 1 to
         ' 20-21; position 4 becomes 1.
@@ -150,7 +126,7 @@ Public Class OperacaoTests
     ' Service 18 turns on the web account of the unit's active members whose e-mail is valid.
     <Fact>
     Public Sub Servico18_AtivaAContaWebDeQuemTemEmailValido()
-        Dim vRun = Agendar(18)
+        Agendar(18, pCentroLocal, Now.AddMinutes(-10))
         Atleta(9711, "Ana Valida", "Email='ana.silva@ginasio.pt', Sinc=1, SincWeb=1")
         Atleta(9712, "Bruno Arrobas", "Email='bruno@@ginasio.pt', Sinc=1, SincWeb=1")
         Atleta(9713, "Carla JaTem", "Email='carla@ginasio.pt', webUser=1, Sinc=1, SincWeb=1")
@@ -159,7 +135,7 @@ Public Class OperacaoTests
         Atleta(9716, "Filipe Prospect", "Email='filipe@ginasio.pt', NumCliente=0, Sinc=1, SincWeb=1")
         Atleta(9717, "Gil Curto", "Email='g@p.', Sinc=1, SincWeb=1")
 
-        Assert.True(Executar(18, vRun))
+        Assert.True(Executar(18, pCentroLocal))
 
         Dim vAtletas = Linhas("select Codigo, webUser, SincWeb, Sinc from Atletas where Codigo between 9711 and 9717 order by Codigo")
         Assert.Equal({"9711 True False False", "9712 False True True", "9713 True True True", "9714 False True True", "9715 False True True", "9716 False True True", "9717 False True True"},
@@ -187,7 +163,7 @@ Public Class OperacaoTests
     <Fact>
     Public Sub Servico20_NotificaATendenciaDasVisitasNosPrimeirosDiasDoMes()
         pCentroLocal = 1
-        Dim vRun = Agendar(20, "TextoPositivo", "Mais treinos, parabéns!", "TextoNegativo", "Sentimos a sua falta.", "TextoMantem", "Continue assim.")
+        Agendar(20, pCentroLocal, Now.AddMinutes(-10), "TextoPositivo", "Mais treinos, parabéns!", "TextoNegativo", "Sentimos a sua falta.", "TextoMantem", "Continue assim.")
         Dim vMesA = New Date(Today.Year, Today.Month, 1).AddMonths(-2)
         Dim vMesB = vMesA.AddMonths(1)
         Dim vVisitas = New Dictionary(Of Integer, Date()) From {
@@ -209,7 +185,7 @@ Public Class OperacaoTests
             Next
         Next
 
-        Dim vCarimbado = Executar(20, vRun)
+        Dim vCarimbado = Executar(20, pCentroLocal)
 
         Dim vNotif = Linhas("select cliente_id, message, msgType, headernotif_ID, msgSendDate, msgEndDate, Imagem, CentroLocal, Centro, Sinc, SincWeb, notif_ID from NotificacoesWeb where cliente_id between 9721 and 9726 order by cliente_id")
         If Now.Day > 5 Then
@@ -233,7 +209,7 @@ Public Class OperacaoTests
     <Fact>
     Public Sub Servico24_LembraAsMarcacoesDeAmanha()
         pCentroLocal = 1
-        Dim vRun = Agendar(24, "Tabela", "Marc", "EnvioCodigo", "5;Amanhã tem treino PT às <hh:mm>.;10:00", "EnvioCodigo", "6;Aula de amanhã às <hh:mm>;09:30")
+        Agendar(24, pCentroLocal, Now.AddMinutes(-10), "Tabela", "Marc", "EnvioCodigo", "5;Amanhã tem treino PT às <hh:mm>.;10:00", "EnvioCodigo", "6;Aula de amanhã às <hh:mm>;09:30")
         Dim vAmanha = Agora().Date.AddDays(1)
         For Each vCodigo In {9731, 9732, 9733, 9734, 9735}
             Atleta(vCodigo, "Cliente " & vCodigo)
@@ -241,7 +217,7 @@ Public Class OperacaoTests
         TestDb.Exec("HC", "insert into Marc (Cliente, Hora1, Servico, DesmarcouUser, Eliminado) values (9731, @p0, 5, 0, 0), (9732, @p1, 6, 0, 0), (9733, @p2, 5, 0, 0), (9734, @p0, 5, 1, 0), (9735, @p0, 5, 0, 1), (9732, @p3, 7, 0, 0)",
                     vAmanha.AddHours(18).AddMinutes(30), vAmanha.AddHours(7).AddMinutes(5), vAmanha.AddDays(1).AddHours(18), vAmanha.AddHours(12))
 
-        Assert.True(Executar(24, vRun))
+        Assert.True(Executar(24, pCentroLocal))
 
         Dim vHoje = vAmanha.AddDays(-1)
         Dim vNotif = Linhas("select cliente_id, message, msgSendDate, msgEndDate, Imagem from NotificacoesWeb where cliente_id between 9731 and 9735 order by cliente_id")
@@ -254,14 +230,14 @@ Public Class OperacaoTests
     <Fact>
     Public Sub Servico24_ComOutraTabelaLembraOsAlertasDeAmanha()
         pCentroLocal = 1
-        Dim vRun = Agendar(24, "Tabela", "", "EnvioCodigo", "3;Avaliação física amanhã às <hh:mm>;11:15")
+        Agendar(24, pCentroLocal, Now.AddMinutes(-10), "Tabela", "", "EnvioCodigo", "3;Avaliação física amanhã às <hh:mm>;11:15")
         Dim vAmanha = Agora().Date.AddDays(1)
         Atleta(9736, "Ana Alerta")
         Atleta(9737, "Bruno Hoje")
         TestDb.Exec("HC", "insert into Alertas (Descricao, Cliente, Data, Hora, Servico) values ('Avaliação', 9736, @p0, '1900-01-01 16:45', 3), ('Avaliação', 9737, @p1, '1900-01-01 16:45', 3)",
                     vAmanha, vAmanha.AddDays(-1))
 
-        Assert.True(Executar(24, vRun))
+        Assert.True(Executar(24, pCentroLocal))
 
         Dim vNotif = Linhas("select cliente_id, message, msgSendDate from NotificacoesWeb where cliente_id between 9736 and 9737")
         Assert.Equal({"9736|Avaliação física amanhã às 16:45|" & vAmanha.AddDays(-1).AddHours(11).AddMinutes(15)},
@@ -275,7 +251,7 @@ Public Class OperacaoTests
     <Fact>
     Public Sub Servico30_AtribuiOPlanoDoTemplateFemininoOuMasculino()
         pCentroLocal = 1
-        Dim vRun = Agendar(30, "TemplateF", "9701", "TemplateM", "9702", "UserID", "7")
+        Agendar(30, pCentroLocal, Now.AddMinutes(-10), "TemplateF", "9701", "TemplateM", "9702", "UserID", "7")
         TestDb.Exec("HC", "insert into Status (ID_Status, Descricao, Inactivo) values (9701, 'Ativo', 0), (9702, 'Suspenso', 1)")
         TestDb.Exec("HC", "insert into FichaTreinoTemplateCab (ID_FTTCab, Nome, NumDiasValidade, id_ProgramaTreino, CargaDefault, NumSessoes, UsaCiclos, NumCiclos) values" &
                     " (9701, 'Feminino', 30, 41, 2.5, 12, 1, 3), (9702, 'Masculino', 60, 42, 5, 8, 0, 4)")
@@ -293,7 +269,7 @@ Public Class OperacaoTests
         Atleta(9745, "Eva Prospect", "Sexo='F', NumCliente=0")
         TestDb.Exec("HC", "insert into FichaTreino (ID_FichaTreino, id_Cliente, NumFicha) values (970001, 9743, 1)")
 
-        Assert.True(Executar(30, vRun))
+        Assert.True(Executar(30, pCentroLocal))
 
         Dim vPlanos = Linhas("select * from FichaTreino where id_Cliente between 9741 and 9745 order by id_Cliente, ID_FichaTreino")
         Assert.Equal({9741, 9742, 9743}, vPlanos.Select(Function(r) CInt(r("id_Cliente"))).ToArray)
@@ -327,41 +303,24 @@ Public Class OperacaoTests
     ' user and password settings decoded.
     <Fact>
     Public Sub Servico33_EnviaOsKPIsAoServidorDaSetting()
-        Dim vPorta As New TcpListener(IPAddress.Loopback, 0)
-        vPorta.Start()
-        Dim vUrl = "http://127.0.0.1:" & CType(vPorta.LocalEndpoint, IPEndPoint).Port & "/fitnesskpi/"
-        vPorta.Stop()
-        Dim vRecetor As New HttpListener
-        vRecetor.Prefixes.Add(vUrl)
-        vRecetor.Start()
-        Dim vPedido = Task.Run(Function()
-                                   Dim vContexto = vRecetor.GetContext()
-                                   Dim vCorpo = New IO.StreamReader(vContexto.Request.InputStream).ReadToEnd()
-                                   Dim vRes = vContexto.Request.HttpMethod & "|" & vContexto.Request.Headers("Authorization") & "|" & vCorpo
-                                   vContexto.Response.StatusCode = 200
-                                   vContexto.Response.Close()
-                                   Return vRes
-                               End Function)
-        Try
-            Dim vRun = Agendar(33, "User", Main.Encripta("clube9700"), "Pwd", Main.Encripta("segredo"), "Servidor", Main.Encripta(vUrl), "IdUnidade", "9700")
+        Using vRecetor As New RecetorHttp("/fitnesskpi/")
+            Agendar(33, pCentroLocal, Now.AddMinutes(-10), "User", Main.Encripta("clube9700"), "Pwd", Main.Encripta("segredo"), "Servidor", Main.Encripta(vRecetor.Url), "IdUnidade", "9700")
 
-            Assert.True(Executar(33, vRun))
+            Assert.True(Executar(33, pCentroLocal))
 
-            Assert.True(vPedido.Wait(5000))
-            Dim vPartes = vPedido.Result.Split("|"c)
+            Assert.True(vRecetor.Pedido.Wait(5000))
+            Dim vPartes = vRecetor.Pedido.Result
             Assert.Equal("POST", vPartes(0))
             Assert.Equal("Basic " & Convert.ToBase64String(Text.Encoding.UTF8.GetBytes("clube9700:segredo")), vPartes(1))
             Assert.Contains("""idUnidade"":""9700""", vPartes(2))
-        Finally
-            vRecetor.Close()
-        End Try
+        End Using
     End Sub
 
     ' Service 34 copies the unit's five longest-waiting changed clients (SincDB=0, oldest HoraSinc
     ' first) to MySQL clientes, inserting new ones and updating known ones, and marks them SincDB=1.
     <Fact>
     Public Sub Servico34_ReplicaCincoClientesAlteradosParaOMySQL()
-        Dim vRun = Agendar(34)
+        Agendar(34, pCentroLocal, Now.AddMinutes(-10))
         For i = 1 To 6
             Atleta(9750 + i, "Cliente " & i, "HoraSinc='2001-01-0" & i & "'")
         Next
@@ -371,7 +330,7 @@ Public Class OperacaoTests
         Atleta(9758, "Outra Unidade", "Centro=1, CentroLocal=1, HoraSinc='2000-01-01'")
         TestDb.Exec("renraren_unit", "insert into clientes (IDcliente, Nome, Email) values (9752, 'Nome Antigo', 'antigo@x.pt')")
 
-        Assert.True(Executar(34, vRun))
+        Assert.True(Executar(34, pCentroLocal))
 
         Dim vSinc = Linhas("select Codigo, SincDB from Atletas where Codigo between 9751 and 9758 order by Codigo")
         Assert.Equal({True, True, True, True, True, False, True, False}, vSinc.Select(Function(r) CBool(r(1))).ToArray)
@@ -396,13 +355,13 @@ Public Class OperacaoTests
         ' ZALRILIX's place is taken by a script that writes down the switches it was given.
         File.WriteAllText(vPasta & "/ZALRILIX.exe", "#!/bin/sh" & vbLf & "printf '%s\n' ""$@"" > " & vPasta & "/switches.txt" & vbLf)
         Process.Start("chmod", "+x " & vPasta & "/ZALRILIX.exe").WaitForExit()
-        Dim vRun = Agendar(38, "MaximoFicheiros", "3", "PathZALRILIX", vPasta, "PathServidor", "/srv/hc")
+        Agendar(38, pCentroLocal, Now.AddMinutes(-10), "MaximoFicheiros", "3", "PathZALRILIX", vPasta, "PathServidor", "/srv/hc")
         TestDb.Exec("HC", "insert into recibos (TipoDocumento, Serie, Numero, Data, DocExportado, Anulado, Eliminado, CentroLocal) values" &
                     " ('FR', 9702, 1, now(), 0, 0, 0, 9700), ('FR', 9701, 5, now(), 1, 0, 0, 9700), ('FR', 9701, 6, now(), NULL, 0, 0, 9700), ('FS', 9701, 7, now(), 0, 0, 1, 9700)," &
                     " ('NC', 9701, 8, now(), 0, 1, 0, 9700), ('RE', 9701, 9, now(), 0, 0, 0, 9700), ('FS', 9701, 10, now(), 0, 0, 0, 9700), ('NC', 9701, 11, now(), 0, 0, 0, 9700)," &
                     " ('FR', 9701, 12, now(), 0, 0, 0, 9700), ('FR', 9701, 4, now(), 0, 0, 0, 1)")
 
-        Assert.True(Executar(38, vRun))
+        Assert.True(Executar(38, pCentroLocal))
 
         For i = 1 To 50
             If File.Exists(vPasta & "/switches.txt") Then Exit For

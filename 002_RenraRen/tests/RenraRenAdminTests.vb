@@ -1,6 +1,3 @@
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Threading.Tasks
 Imports System.Windows.Forms
 Imports RenraRen
 
@@ -224,25 +221,13 @@ Public Class RenraRenAdminTests
     <Fact>
     Public Sub RA6_ServiceManager_CorreEMarcaSoOsServicosDevidosDestaUnidade()
         Dim vCentroAntes = Main.pCentroLocal
-        Dim vPorta As New TcpListener(IPAddress.Loopback, 0)
-        vPorta.Start()
-        Dim vUrl = "http://127.0.0.1:" & CType(vPorta.LocalEndpoint, IPEndPoint).Port & "/kpi/"
-        vPorta.Stop()
-        Dim vRecetor As New HttpListener
-        vRecetor.Prefixes.Add(vUrl)
-        vRecetor.Start()
-        Dim vPedido = Task.Run(Function()
-                                   Dim vContexto = vRecetor.GetContext()
-                                   vContexto.Response.StatusCode = 200
-                                   vContexto.Response.Close()
-                                   Return vContexto.Request.HttpMethod
-                               End Function)
+        Dim vRecetor As New RecetorHttp("/kpi/")
         Try
             LimparUnidades()
             Dim vAntes = Now.AddMinutes(-90)
             Dim vDevido = InserirServico(33, vUnidade, 1, 60, vAntes)
             TestDb.Exec("renraren_unit", "insert into servicesettings (Id_ServiceRun, NomeSetting, Valor) values (@p0, 'User', @p1), (@p0, 'Pwd', @p1), (@p0, 'Servidor', @p2), (@p0, 'IdUnidade', '9001')",
-                        vDevido, Main.Encripta("hc"), Main.Encripta(vUrl))
+                        vDevido, Main.Encripta("hc"), Main.Encripta(vRecetor.Url))
             Dim vNaoDevido = InserirServico(99, vUnidade, 1, 1440, vAntes)
             Dim vInativo = InserirServico(98, vUnidade, 0, 60, vAntes)
             Dim vOutraUnidade = InserirServico(97, 9002, 1, 60, vAntes)
@@ -251,8 +236,8 @@ Public Class RenraRenAdminTests
 
             Servicos.ServiceManager()
 
-            Assert.True(vPedido.Wait(5000))
-            Assert.Equal("POST", vPedido.Result)
+            Assert.True(vRecetor.Pedido.Wait(5000))
+            Assert.Equal("POST", vRecetor.Pedido.Result(0))
             Dim vRun = TestDb.Tabela("renraren_unit", "select ID_ServiceRun, LastExecute, VersaoRenraRen from servicerun where NumUnidade in (9001, 9002) order by ID_ServiceRun")
             Dim vLinha = Function(vId As Integer) vRun.Rows.Cast(Of DataRow).First(Function(r) CInt(r("ID_ServiceRun")) = vId)
             Assert.InRange(CDate(vLinha(vDevido)("LastExecute")), Now.AddMinutes(-1), Now)
@@ -263,7 +248,7 @@ Public Class RenraRenAdminTests
             Next
         Finally
             Main.pCentroLocal = vCentroAntes
-            vRecetor.Close()
+            vRecetor.Dispose()
             LimparUnidades()
         End Try
     End Sub
