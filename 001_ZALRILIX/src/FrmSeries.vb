@@ -27,7 +27,7 @@ Public Class FrmSeries
             Dim byteArray() As Byte = System.Text.Encoding.UTF8.GetBytes(XmltxtSend)
 
             '' Open connection , Again remember to insert your credentials
-            Dim mUrl = "https://servicos.portaldasfinancas.gov.pt:722/SeriesWSService"
+            Dim mUrl = Geral.GetEndereco("UrlSeriesAT", "https://servicos.portaldasfinancas.gov.pt:722/SeriesWSService")
             Dim request As WebRequest =
                 WebRequest.Create(mUrl)
             ' The SOAPAction header selects the series-query operation on this endpoint.

@@ -249,6 +249,15 @@ Module mGeral
 
         End Function
 
+        ''' <summary>
+        ''' The address in the setting vFuncao (the local receiver on a test machine), or vPredefinido,
+        ''' the service's own address, when there is none.
+        ''' </summary>
+        Public Shared Function GetEndereco(ByVal vFuncao As String, ByVal vPredefinido As String) As String
+            Dim vEndereco As String = "" & GetSettings(vFuncao, "")
+            Return If(vEndereco = "", vPredefinido, vEndereco)
+        End Function
+
         Public Shared Function VerificaRequisitosImpressaoVenda(ByVal vTerminal) As Boolean
 
             Try
@@ -366,6 +375,8 @@ Module mGeral
                 If Not GravarImpressora(vTipoImpressora, vretorno) Then
                     vretorno = ""
                 End If
+                ' GravarImpressora closes the connection (FecharBD); the caller goes on reading settings.
+                AbrirBD()
             Else
                 vretorno = ""
             End If
@@ -522,7 +533,7 @@ Module mGeral
                 InsertArray.Add("Imprimir" + vbTab + "1")
                 InsertArray.Add("Origem" + vbTab + "1")
                 InsertArray.Add("Auto" + vbTab + "1")
-                InsertArray.Add("Centro" + vbTab + ZALRILIX.CentroLocal)
+                InsertArray.Add("Centro" + vbTab & ZALRILIX.CentroLocal)
                 InsertArray.Add("Sinc" + vbTab + "0")
                 InsertArray.Add("HoraSinc" + vbTab + "GETDATE()")
                 StrSQLInsert = BaseDados.GetStringInsert(InsertArray, "CRM")

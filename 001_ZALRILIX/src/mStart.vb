@@ -105,7 +105,7 @@ Public Module mStart
     ''' <summary>
     ''' Runs the job that who names (the README lists them).
     ''' </summary>
-    Private Sub ExecutaTrabalho(ByVal vWho As String)
+    Friend Sub ExecutaTrabalho(ByVal vWho As String)
         Select Case vWho
             Case "mapaaulas"
                 Application.Run(FrmMapaAulas)
@@ -126,8 +126,7 @@ Public Module mStart
             Case "analisefaturacao"
                 AnaliseFaturacao()
             Case "printvenda"
-                If Geral.VerificaRequisitosImpressaoVenda(ZALRILIX.Terminal) = False Then End
-                If (Val(HC6.Output) And 2) = 2 Then Email.GetEmailDocs(True, True, "Vendas")
+                ImprimirVendas()
             Case "aniversarios"
                 Geral.Aniversario(HC6.Query)
             Case "series"
@@ -146,6 +145,7 @@ Public Module mStart
         Aulas.GetDadosAula(HC6.IDG)
         If Aulas.VerificaMarcIDG(HC6.Query, HC6.IDG, vData) + Aulas.VerificaMarcIDGApp(HC6.Query, HC6.IDG, vData) + Aulas.VerificaReservaFixa(HC6.Query, HC6.IDG) > 0 Then
             MsgBox("O cliente já está marcado nesta aula.", MsgBoxStyle.Information, "Marcação de aula")
+            Exit Sub
         ElseIf HC6.Estado = "0" Then
             Aulas.InserirMarcacao(HC6.Query, HC6.IDG, vData, "Marcar")
         Else
@@ -194,5 +194,58 @@ Public Module mStart
         FrmAnaliseFaturacaoResumo.SetDados(vDados)
         Application.Run(FrmAnaliseFaturacaoResumo)
     End Sub
+
+    ''' <summary>
+    ''' The sales documents RenraRen's service 38 hands over: numbers numdocumentos ("15;16") of
+    ''' series serie, query their description ("Fatura Recibo"). Each is printed from its lines on
+    ''' the terminal's printer (output 1), e-mailed to its client as a PDF (output 2), or both (3),
+    ''' and marked exported.
+    ''' </summary>
+    Private Sub ImprimirVendas()
+        If Geral.VerificaRequisitosImpressaoVenda(ZALRILIX.Terminal) = False Then End
+        Dim vEnvia As Boolean = (Val(HC6.Output) And 2) = 2 AndAlso Email.GetEmailDocs(True, True, "Vendas")
+        For Each vNumero As String In HC6.NumDocumentos.Split(";"c)
+            Dim vDados As New DataSetVendas
+            Dim vAdaptador As New OleDbDataAdapter(ComandoDocumento("select recibos.Numero, recibos.Serie, recibos.Data as DataRecibo, pagamentos_totais.ID_PagTotais as Registo, " &
+                "pagamentos_totais.Descricao as NomeProduto, pagamentos_totais.Quantidade, pagamentos_totais.TaxaIVA, pagamentos_totais.Total, pagamentos_totais.TotalSemIVA, " &
+                "pagamentos_totais.LinhaDoc, pagamentos_totais.MotivoIsencaoIVA, pagamentos_totais.ValorUnitario as Unitario, recibos.Nome as NomeRecibo, " &
+                "recibos.Morada as MoradaRecibo, recibos.Codigo_Postal as CodigoPostalRecibo, recibos.Localidade as LocalidadeRecibo, recibos.Contribuinte as ContribuinteRecibo, " &
+                "recibos.Lugar as LugarRecibo, recibos.HashControl as HASHCONTROL, users.Nome as Operador, pagamentos_totais.TipoCatIVA, pagamentos_totais.TotalIVA, " &
+                "FormasPagamento.Nome as NomeFormaPag, recibos.Obs, Atletas.NumCliente as NumeroCliente, Atletas.NumSocio, pagamentos_totais.ValorUnitSemIVA, " &
+                "pagamentos_totais.Data1, pagamentos_totais.Data2, pagamentos_totais.Caderneta, pagamentos_totais.ApresentaPeriodo " &
+                "from recibos inner join pagamentos_totais on pagamentos_totais.id_Recibo = recibos.ID_Recibo left join users on recibos.CodOperador = users.id_user " &
+                "left join FormasPagamento on recibos.Tipo = FormasPagamento.Codigo left join Atletas on recibos.Cliente = Atletas.Codigo", vNumero,
+                " and pagamentos_totais.Eliminado = 0 order by pagamentos_totais.LinhaDoc"))
+            vAdaptador.Fill(vDados.Venda)
+            If vDados.Venda.Rows.Count = 0 Then Continue For
+            For Each vLinha As DataSetVendas.VendaRow In vDados.Venda.Rows
+                vLinha.TipoDocDesc = HC6.Query
+            Next
+
+            Dim vRpt As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+            vRpt.SummaryInfo.ReportTitle = HC6.Query & " " & HC6.Serie & "-" & vNumero
+            vRpt.SetDataSource(vDados.Venda)
+            If (Val(HC6.Output) And 1) = 1 Then
+                vRpt.PrintOptions.PrinterName = If(PropriedadesImpressao.TipoImpressaoVenda = "2", PropriedadesImpressao.ImpressoraA4, PropriedadesImpressao.ImpressoraRolo)
+                vRpt.PrintToPrinter(Val(PropriedadesImpressao.NumVias), False, 0, 0)
+            End If
+            Dim vEmailCliente As String = "" & ComandoDocumento("select Atletas.Email from recibos inner join Atletas on recibos.Cliente = Atletas.Codigo", vNumero, "").ExecuteScalar
+            If vEnvia And vEmailCliente <> "" Then
+                Dim vAnexo As String = vRpt.SummaryInfo.ReportTitle & ".pdf"
+                vRpt.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, Path.Combine(Path.GetTempPath, vAnexo))
+                Email.EnviarEmail(vEmailCliente, Path.GetTempPath, vAnexo)
+            End If
+            ComandoDocumento("update recibos set DocExportado = 1", vNumero, "").ExecuteNonQuery()
+        Next
+    End Sub
+
+    ''' <summary>vSQL on document vNumero of the series (of this centre), then vResto.</summary>
+    Private Function ComandoDocumento(ByVal vSQL As String, ByVal vNumero As String, ByVal vResto As String) As OleDbCommand
+        Dim vCmd As New OleDbCommand(vSQL & " where recibos.Serie = ? and recibos.Numero = ? and recibos.CentroLocal = ?" & vResto, BaseDados.SQLconexao)
+        vCmd.Parameters.AddWithValue("@serie", HC6.Serie)
+        vCmd.Parameters.AddWithValue("@numero", vNumero)
+        vCmd.Parameters.AddWithValue("@centro", ZALRILIX.CentroLocal)
+        Return vCmd
+    End Function
 
 End Module

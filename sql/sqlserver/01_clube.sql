@@ -15,6 +15,13 @@ INSERT INTO settings (NomeFuncao, Valor, id_Terminal) VALUES ('CentroLocal', '1'
 GO
 INSERT INTO settings (NomeFuncao, Valor, id_Terminal) VALUES ('MultiCentro', '0', NULL)
 GO
+-- Addresses of the outside web services ZALRILIX posts to (push notifications, the tax
+-- authority's series service), here the local HTTP receiver; without a row the code's own
+-- address is used.
+INSERT INTO settings (NomeFuncao, Valor, id_Terminal) VALUES ('UrlNotificacoes', 'http://127.0.0.1:8089/hc/php/registar_notificacoes.php', NULL)
+GO
+INSERT INTO settings (NomeFuncao, Valor, id_Terminal) VALUES ('UrlSeriesAT', 'http://127.0.0.1:8089/SeriesWSService', NULL)
+GO
 
 -- Program defaults; cores is the 30-character string service 16 rewrites with the activation key.
 CREATE TABLE [Default] (
