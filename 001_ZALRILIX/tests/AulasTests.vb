@@ -122,8 +122,8 @@ Public Class AulasTests
                 vForm = Aberto("FrmMapaAulasInscritos")
                 If vForm Is Nothing Then Return False
                 Dim vInscritos As DataGridView = Controlo(vForm, "DGinscritos")
-                Assert.Equal({"C|501|Maria Teste|" & Idade("1990-05-20") & "|911111111",
-                              "P|77|João Teste|" & Idade("2000-12-31") & "|922222222"}, Linhas(vInscritos).OrderBy(Function(l) l))
+                Assert.Equal({"C|501|Maria Teste|" & Idade(#1990-05-20#) & "|911111111",
+                              "P|77|João Teste|" & Idade(#2000-12-31#) & "|922222222"}, Linhas(vInscritos).OrderBy(Function(l) l))
                 Assert.Equal({"Espera Três|25|963333333"}, Linhas(Controlo(vForm, "DGespera")).Select(Function(l) String.Join("|", l.Split("|"c).Skip(1).Take(3))))
                 Clicar(Controlo(vForm, "Adicionar"))
                 Return True
@@ -188,7 +188,7 @@ Public Class AulasTests
 
     <Fact>
     Public Sub Z4_MarcarAulaNaRececcaoGravaAMarcacaoEImprimeASenha()
-        Dim vAntes = PdfsImpressos()
+        Dim vAntes = Pdfs()
         mStart.LerArgumentos({"query/:" & mGenericBD.Encripta("9101"), "idg/:9104", "data/:" & vHoje, "estado/:0"})
         Conduzir("marcaraula",
             Function()
@@ -203,7 +203,7 @@ Public Class AulasTests
         Assert.Equal("18:00:00", vLinha("Hora").ToString)
         Assert.Equal("18:00:00", vLinha("HoraSaiu").ToString)
         Assert.Equal({1, 1, 1, 1, 1, 9102, 9102, 9101, 3, 3, 3}, {"Entrou", "Saiu", "Terminado", "Reserva", "ReservaConfirmada", "NumSala", "Professor", "CodigoAula", "DiaSemana", "CentroLocal", "Centro"}.Select(Function(c) Convert.ToInt32(vLinha(c))))
-        Assert.True(EsperarPdf(vAntes))
+        Assert.True(Esperar(Function() Pdfs.Except(vAntes).Any))
     End Sub
 
     ' ---- Rules --------------------------------------------------------------------------------
@@ -283,44 +283,6 @@ Public Class AulasTests
 
     ' ---- Driving the program ------------------------------------------------------------------
 
-    ' Runs the job as mStart does, while a timer plays the receptionist: each step runs until it
-    ' returns True; dialogs are opened by posted clicks so that the next step runs inside them.
-    Private Sub Conduzir(vWho As String, ParamArray vPassos() As Func(Of Boolean))
-        Dim vIndice As Integer = 0
-        Dim vErro As Exception = Nothing
-        Dim vLimite As Date = Now.AddSeconds(60)
-        Dim vTimer As New Timer With {.Interval = 250}
-        AddHandler vTimer.Tick,
-            Sub()
-                Try
-                    If vErro Is Nothing Then
-                        If Now > vLimite Then Throw New TimeoutException("passo " & vIndice)
-                        If vIndice < vPassos.Length AndAlso vPassos(vIndice)() Then vIndice += 1
-                        If vIndice = vPassos.Length Then vTimer.Stop()
-                    Else
-                        ' After a failure the open windows are closed one a tick, the topmost first.
-                        Dim vAbertos = Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible).ToList
-                        If vAbertos.Count = 0 Then vTimer.Stop() Else vAbertos.Last.Close()
-                    End If
-                Catch ex As Exception
-                    vErro = ex
-                End Try
-            End Sub
-        vTimer.Start()
-        mStart.ExecutaTrabalho(vWho)
-        vTimer.Stop()
-        If vErro IsNot Nothing Then Throw New Exception(vErro.Message, vErro)
-        Assert.Equal(vPassos.Length, vIndice)
-    End Sub
-
-    Private Shared Function Aberto(vNome As String) As Form
-        Return Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Name = vNome AndAlso f.Visible)
-    End Function
-
-    Private Shared Function Controlo(vForm As Form, vNome As String) As Control
-        Return vForm.Controls.Find(vNome, True)(0)
-    End Function
-
     ' A click posted to the control's form, as the mouse would.
     Private Shared Sub Clicar(vControlo As Control)
         Dim vOnClick = GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
@@ -329,23 +291,6 @@ Public Class AulasTests
 
     Private Shared Function Linhas(vGrelha As DataGridView) As String()
         Return vGrelha.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) "" & c.FormattedValue))).ToArray
-    End Function
-
-    Private Shared Function Idade(vNascimento As String) As Integer
-        Return Math.Floor((Date.Today - Date.Parse(vNascimento, Globalization.CultureInfo.InvariantCulture)).Days / 365.25)
-    End Function
-
-    Private Shared Function PdfsImpressos() As String()
-        Dim vPasta = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
-        Return If(Directory.Exists(vPasta), Directory.GetFiles(vPasta, "*.pdf"), {})
-    End Function
-
-    Private Shared Function EsperarPdf(vAntes As String()) As Boolean
-        For i = 1 To 60
-            If PdfsImpressos.Except(vAntes).Any Then Return True
-            Threading.Thread.Sleep(500)
-        Next
-        Return False
     End Function
 
 End Class

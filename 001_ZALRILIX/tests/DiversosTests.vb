@@ -53,7 +53,7 @@ Public Class DiversosTests
                 Thread.Sleep(700)
                 Xdo("type --delay 20 """ & vCertificado & """")
                 Xdo("key Return")
-                Esperar(Function() File.Exists(Path.Combine(vServidor, "Arquivo", "9201", "CTFs", "CTF9201.png")))
+                Assert.True(Esperar(Function() File.Exists(Path.Combine(vServidor, "Arquivo", "9201", "CTFs", "CTF9201.png"))))
                 Clicar(520, 300)                            ' Ok
                 Responder("Confirmação de operação")
             End Sub)
@@ -110,10 +110,10 @@ Public Class DiversosTests
                     "(920101, 9201, 9201, 'Aula de hoje cancelada', '2026-12-14 10:30:00'), (920102, 9201, 9202, 'Olá, até amanhã', '2026-12-15 08:00:00')")
         Dim vInicio = TamanhoLog()
         Correr("who/:notificacoes", "numdocumentos/:9202", "titulonotificacao/:Aviso do clube")
-        Assert.DoesNotContain("registar_notificacoes", LogDesde(vInicio))
+        Assert.DoesNotContain("registar_notificacoes", LerDesde(vLogHttp, vInicio))
 
         Correr("who/:notificacoes", "numdocumentos/:9201", "titulonotificacao/:Aviso do clube")
-        Dim vPedido = LogDesde(vInicio).Split({"=== "}, StringSplitOptions.RemoveEmptyEntries).Single(Function(p) p.Contains("POST /hc/php/registar_notificacoes.php"))
+        Dim vPedido = LerDesde(vLogHttp, vInicio).Split({"=== "}, StringSplitOptions.RemoveEmptyEntries).Single(Function(p) p.Contains("POST /hc/php/registar_notificacoes.php"))
         Assert.Contains("Content-Type: application/json; charset=utf-8", vPedido)
         Dim vJson = JObject.Parse(vPedido.Substring(vPedido.IndexOf("{")))
         Assert.Equal(1, CInt(vJson("centrolocal")))
@@ -157,7 +157,7 @@ Public Class DiversosTests
                 vForm.Close()
                 Return True
             End Function)
-        Dim vPedido = LogDesde(vInicio).Split({"=== "}, StringSplitOptions.RemoveEmptyEntries).Single(Function(p) p.Contains("POST /SeriesWSService"))
+        Dim vPedido = LerDesde(vLogHttp, vInicio).Split({"=== "}, StringSplitOptions.RemoveEmptyEntries).Single(Function(p) p.Contains("POST /SeriesWSService"))
         Assert.Contains("Content-Type: text/xml; charset=utf-8", vPedido)
         Assert.Contains("SOAPAction: http://at.gov.pt/SeriesWS/consultarSeriesRequest", vPedido)
         Assert.Contains("<wss:UsernameToken><wss:Username>USERNAME_PLACEHOLDER</wss:Username>", vPedido)
@@ -202,10 +202,10 @@ Public Class DiversosTests
     ' The window with this title (xdotool matches the title's ASCII letters).
     Private Shared Function Janela(vTitulo As String) As String
         Dim vJanela As String = ""
-        Esperar(Function()
-                    vJanela = Xdo("search --onlyvisible --name ""^" & Padrao(vTitulo) & "$""")
-                    Return vJanela <> ""
-                End Function)
+        Assert.True(Esperar(Function()
+                                vJanela = Xdo("search --onlyvisible --name ""^" & Padrao(vTitulo) & "$""")
+                                Return vJanela <> ""
+                            End Function), vTitulo)
         Return vJanela.Split(ControlChars.Lf).Last
     End Function
 
@@ -221,65 +221,15 @@ Public Class DiversosTests
         Dim vJanela = Janela(vTitulo)
         Thread.Sleep(700)
         Xdo("key Return")
-        Esperar(Function() Not Xdo("search --onlyvisible --name ""^" & Padrao(vTitulo) & "$""").Contains(vJanela))
+        Assert.True(Esperar(Function() Not Xdo("search --onlyvisible --name ""^" & Padrao(vTitulo) & "$""").Contains(vJanela)), vTitulo)
     End Sub
 
     Private Shared Function Padrao(vTitulo As String) As String
         Return String.Concat(vTitulo.Select(Function(c) If(AscW(c) > 127, ".+", c.ToString)))
     End Function
 
-    Private Shared Sub Esperar(vCondicao As Func(Of Boolean))
-        Dim vLimite = Now.AddSeconds(30)
-        While Not vCondicao()
-            If Now > vLimite Then Throw New TimeoutException
-            Thread.Sleep(250)
-        End While
-    End Sub
-
     Private Shared Function TamanhoLog() As Long
         Return If(File.Exists(vLogHttp), New FileInfo(vLogHttp).Length, 0)
-    End Function
-
-    Private Shared Function LogDesde(vInicio As Long) As String
-        Using vLeitor As New FileStream(vLogHttp, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-            vLeitor.Seek(vInicio, SeekOrigin.Begin)
-            Return New StreamReader(vLeitor).ReadToEnd
-        End Using
-    End Function
-
-    ' Runs the job in this process as mStart does, while a timer does the user's steps.
-    Private Shared Sub Conduzir(vWho As String, ParamArray vPassos() As Func(Of Boolean))
-        Dim vIndice As Integer = 0
-        Dim vErro As Exception = Nothing
-        Dim vLimite As Date = Now.AddSeconds(60)
-        Dim vTimer As New Windows.Forms.Timer With {.Interval = 250}
-        AddHandler vTimer.Tick,
-            Sub()
-                Try
-                    If Now > vLimite Then Throw New TimeoutException("passo " & vIndice)
-                    If vIndice < vPassos.Length AndAlso vPassos(vIndice)() Then vIndice += 1
-                    If vIndice = vPassos.Length Then vTimer.Stop()
-                Catch ex As Exception
-                    vTimer.Stop()
-                    vErro = ex
-                    For Each vForm In Application.OpenForms.Cast(Of Form).Reverse.ToList
-                        vForm.Close()
-                    Next
-                End Try
-            End Sub
-        vTimer.Start()
-        mStart.ExecutaTrabalho(vWho)
-        vTimer.Stop()
-        If vErro IsNot Nothing Then Throw New Exception(vErro.Message, vErro)
-        Assert.Equal(vPassos.Length, vIndice)
-    End Sub
-
-    Private Shared Function Aberto(vNome As String) As Form
-        Return Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Name = vNome AndAlso f.Visible)
-    End Function
-
-    Private Shared Function Idade(vNascimento As Date) As Integer
-        Return Math.Floor((Today - vNascimento).Days / 365.25)
     End Function
 
 End Class

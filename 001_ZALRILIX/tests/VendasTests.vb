@@ -229,64 +229,10 @@ Public Class VendasTests
 
     ' ---- Driving the program ------------------------------------------------------------------
 
-    Private Shared Sub Conduzir(vWho As String, ParamArray vPassos() As Func(Of Boolean))
-        Dim vIndice As Integer = 0
-        Dim vErro As Exception = Nothing
-        Dim vLimite As Date = Now.AddSeconds(60)
-        Dim vTimer As New Windows.Forms.Timer With {.Interval = 250}
-        AddHandler vTimer.Tick,
-            Sub()
-                Try
-                    If Now > vLimite Then Throw New TimeoutException("passo " & vIndice)
-                    If vIndice < vPassos.Length AndAlso vPassos(vIndice)() Then vIndice += 1
-                    If vIndice = vPassos.Length Then vTimer.Stop()
-                Catch ex As Exception
-                    vTimer.Stop()
-                    vErro = ex
-                    For Each vForm In Application.OpenForms.Cast(Of Form).Reverse.ToList
-                        vForm.Close()
-                    Next
-                End Try
-            End Sub
-        vTimer.Start()
-        mStart.ExecutaTrabalho(vWho)
-        vTimer.Stop()
-        If vErro IsNot Nothing Then Throw New Exception(vErro.Message, vErro)
-        Assert.Equal(vPassos.Length, vIndice)
-    End Sub
-
     ' Shows a form modally and does vPasso in it once it is up.
     Private Shared Sub Mostrar(vForm As Form, vPasso As Action)
         AddHandler vForm.Shown, Sub() vForm.BeginInvoke(vPasso)
         vForm.ShowDialog()
     End Sub
-
-    Private Shared Function Aberto(vNome As String) As Form
-        Return Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Name = vNome AndAlso f.Visible)
-    End Function
-
-    Private Shared Function Controlo(vForm As Form, vNome As String) As Control
-        Return vForm.Controls.Find(vNome, True)(0)
-    End Function
-
-    Private Shared Function Pdfs() As String()
-        Dim vPasta = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
-        Return If(Directory.Exists(vPasta), Directory.GetFiles(vPasta, "*.pdf"), {})
-    End Function
-
-    Private Shared Function Esperar(vCondicao As Func(Of Boolean)) As Boolean
-        For i = 1 To 60
-            If vCondicao() Then Return True
-            Thread.Sleep(500)
-        Next
-        Return False
-    End Function
-
-    Private Shared Function LerDesde(vFicheiro As String, vInicio As Long) As String
-        Using vLeitor As New FileStream(vFicheiro, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-            vLeitor.Seek(vInicio, SeekOrigin.Begin)
-            Return New StreamReader(vLeitor).ReadToEnd
-        End Using
-    End Function
 
 End Class
