@@ -262,23 +262,6 @@ Namespace Global.System.Data.OleDb
         Public Sub Close()
             mFechado = True
         End Sub
-
-        ' DataTable.Load(reader): the rows still to read, as a DataTableReader.
-        Public Shared Widening Operator CType(pLeitor As OleDbDataReader) As DataTableReader
-            Dim vTabela As New DataTable
-            For i = 0 To pLeitor.mRes.Nomes.Count - 1
-                Dim vTipo As Type = GetType(Object)
-                For Each vLinha In pLeitor.mRes.Linhas
-                    If vLinha(i) IsNot Nothing AndAlso Not IsDBNull(vLinha(i)) Then vTipo = vLinha(i).GetType() : Exit For
-                Next
-                vTabela.Columns.Add(pLeitor.mRes.Nomes(i), vTipo)
-            Next
-            For j = pLeitor.mLinha + 1 To pLeitor.mRes.Linhas.Count - 1
-                vTabela.Rows.Add(pLeitor.mRes.Linhas(j))
-            Next
-            pLeitor.mLinha = pLeitor.mRes.Linhas.Count
-            Return vTabela.CreateDataReader()
-        End Operator
     End Class
 
     Public Class OleDbDataAdapter

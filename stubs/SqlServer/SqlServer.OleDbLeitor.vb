@@ -12,10 +12,27 @@ Namespace Global.System.Data.OleDb
 
         Private ReadOnly Property L As IDataReader
             Get
-                If mLeitor Is Nothing Then mLeitor = Me
+                If mLeitor Is Nothing Then mLeitor = Restantes()
                 Return mLeitor
             End Get
         End Property
+
+        ' The rows still to read, in a table whose column types are those of their first values.
+        Private Function Restantes() As DataTableReader
+            Dim vTabela As New DataTable
+            For i = 0 To mRes.Nomes.Count - 1
+                Dim vTipo As Type = GetType(Object)
+                For Each vLinha In mRes.Linhas
+                    If vLinha(i) IsNot Nothing AndAlso Not IsDBNull(vLinha(i)) Then vTipo = vLinha(i).GetType() : Exit For
+                Next
+                vTabela.Columns.Add(mRes.Nomes(i), vTipo)
+            Next
+            For j = mLinha + 1 To mRes.Linhas.Count - 1
+                vTabela.Rows.Add(mRes.Linhas(j))
+            Next
+            mLinha = mRes.Linhas.Count
+            Return vTabela.CreateDataReader()
+        End Function
 
         Private Function LRead() As Boolean Implements IDataReader.Read
             Return L.Read()
