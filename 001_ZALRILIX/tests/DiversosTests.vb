@@ -183,6 +183,8 @@ Public Class DiversosTests
         Using vProcesso = Process.Start(New ProcessStartInfo("mono", vArgumentos) With {.UseShellExecute = False})
             Try
                 Janela("Submeter Certificado Covid")
+                ' The window shows before the form has finished loading: a click then is lost.
+                Thread.Sleep(1500)
                 vPassos()
                 Assert.True(vProcesso.WaitForExit(30000), "ZALRILIX não terminou")
             Finally
