@@ -7,7 +7,7 @@ ROOT=$PWD
 export HC_RUN=${HC_RUN:-/tmp/hc-run}
 mkdir -p "$HC_RUN"
 
-PKGS="mono-complete xvfb xauth mariadb-server mariadb-client python3-aiosmtpd python3-pyftpdlib cups printer-driver-cups-pdf xdotool"
+PKGS="mono-complete xvfb xauth mariadb-server mariadb-client python3-aiosmtpd python3-pyftpdlib cups printer-driver-cups-pdf xdotool faketime poppler-utils"
 MISSING=""
 for p in $PKGS; do dpkg -s "$p" >/dev/null 2>&1 || MISSING="$MISSING $p"; done
 command -v npm >/dev/null || MISSING="$MISSING npm"

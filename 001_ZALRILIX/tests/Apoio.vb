@@ -58,6 +58,14 @@ Public Module Apoio
         Return If(Directory.Exists(vPasta), Directory.GetFiles(vPasta, "*.pdf"), {})
     End Function
 
+    ' A printed PDF's text as pdftotext reads it, a form feed after each page.
+    Public Function TextoPdf(vFicheiro As String) As String
+        Dim vProcesso = Process.Start(New ProcessStartInfo("pdftotext", """" & vFicheiro & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True, .StandardOutputEncoding = Text.Encoding.UTF8})
+        Dim vTexto = vProcesso.StandardOutput.ReadToEnd
+        vProcesso.WaitForExit()
+        Return vTexto
+    End Function
+
     ' What a log that another process writes holds from byte vInicio on.
     Public Function LerDesde(vFicheiro As String, vInicio As Long) As String
         Using vLeitor As New FileStream(vFicheiro, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)

@@ -158,12 +158,15 @@ Public Class VendasTests
 
     ' ---- Z8 -----------------------------------------------------------------------------------
 
-    ' First run on terminal 93: the printer is chosen and saved for the terminal; documents 1 and 2
-    ' are printed on it, e-mailed to the client that has an address, and marked exported.
+    ' First run on terminal 93: the printer is chosen and saved for the terminal; documents 1 (over
+    ' more than one page) and 2 are printed on it, e-mailed to the client that has an address, and
+    ' marked exported.
     <Fact>
     Public Sub Z8_PrintVendaImprimeEnviaEMarcaOsDocumentos()
         TestDb.Exec("HC", "insert into EmailContas (NomeConta, Email, Porta, TipoConexao, Host, EmailUser, EmailPassword) values ('Conta T93', 'clube93@example.org', '2525', 1, '127.0.0.1', 'clube', @p0)", Geral.Encripta("segredo"))
         TestDb.Exec("HC", "insert into EmailLigaContas (IDEmailConta, Funcao, Display, PermitePersonalizar, Assunto, Texto) select ID, 'Vendas', 'Clube T93', 1, 'Documento', 'Segue o documento.' from EmailContas where NomeConta = 'Conta T93'")
+        TestDb.Exec("HC", "insert into pagamentos_totais (id_Recibo, LinhaDoc, Cliente, Modalidade, Servico, Descricao, Quantidade, ValorUnitario, TaxaIVA, TotalSemIVA, TotalIVA, Total) values " &
+                    "(9301, 3, 9301, 0, 9301, 'Produto Tres', 1, 1, 23, 0.81, 0.19, 1), (9301, 4, 9301, 0, 9301, 'Produto Quatro', 1, 1, 23, 0.81, 0.19, 1), (9301, 5, 9301, 0, 9301, 'Produto Cinco', 1, 1, 23, 0.81, 0.19, 1)")
         Dim vPdfs = Pdfs(), vSmtp = New FileInfo("/tmp/hc-run/smtp.log").Length
         PropriedadesImpressao.ImpressoraRolo = "" : PropriedadesImpressao.TipoImpressaoVenda = "" : PropriedadesImpressao.NumVias = ""
         mStart.LerArgumentos({"numdocumentos/:1;2", "serie/:93", "output/:3", "query/:" & mGenericBD.Encripta("Fatura Recibo")})
@@ -184,7 +187,17 @@ Public Class VendasTests
             End Function)
         Assert.Equal("PDF", TestDb.Scalar("HC", "select Valor from settings where NomeFuncao = 'ImpressoraRolo' and id_Terminal = 93"))
         Assert.Equal({"1|True", "2|True", "3|"}, TestDb.Tabela("HC", "select Numero, DocExportado from recibos where Serie = 93 order by Numero").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & r(1).ToString))
-        Assert.True(Esperar(Function() Pdfs.Except(vPdfs).Count >= 2))
+        ' Document 1's five lines fill more than one page: each is printed once, to its last field.
+        Dim vImpressos As String() = {}
+        Assert.True(Esperar(Function()
+                                vImpressos = Pdfs.Except(vPdfs).Select(AddressOf TextoPdf).Where(Function(t) t.StartsWith("Fatura Recibo 93-")).OrderBy(Function(t) t).ToArray
+                                Return vImpressos.Length = 2 AndAlso vImpressos.All(Function(t) t.Contains("ApresentaPeriodo"))
+                            End Function))
+        Assert.True(vImpressos(0).Split(ChrW(12)).Length > 2)
+        Assert.Equal({"Mensalidade dezembro", "Avaliação física", "Produto Tres", "Produto Quatro", "Produto Cinco"},
+                     Regex.Matches(vImpressos(0), "NomeProduto: (.*)").Cast(Of Match).Select(Function(m) m.Groups(1).Value).ToArray)
+        Assert.Equal(5, Regex.Matches(vImpressos(0), "ApresentaPeriodo: 0").Count)
+        Assert.StartsWith("Fatura Recibo 93-2", vImpressos(1))
         Dim vMail As String = ""
         Assert.True(Esperar(Function()
                                 vMail = LerDesde("/tmp/hc-run/smtp.log", vSmtp)

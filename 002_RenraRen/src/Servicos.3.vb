@@ -193,8 +193,8 @@ Partial Module Servicos
         Dim vAppPath = Application.StartupPath
 
         Try
-            If File.Exists(vAppPath & "\renrarennew.exe") Then
-                Kill(vAppPath & "\renrarennew.exe")
+            If File.Exists(vAppPath & "\RenraRenNew.exe") Then
+                Kill(vAppPath & "\RenraRenNew.exe")
             End If
 
             ' The update's address and login are service 10's settings (encrypted); without them,
@@ -209,8 +209,8 @@ Partial Module Servicos
 
             vOK = TransferirDeFTP("RenraRen.exe", "RenraRenNew.exe", vUserFTP, vPwdFTP, vEnderecoFTP, vAppPath)
             If vOK Then
-                If File.Exists(vAppPath & "\renrarenold.exe") Then
-                    Kill(vAppPath & "\renrarenold.exe")
+                If File.Exists(vAppPath & "\RenraRenOld.exe") Then
+                    Kill(vAppPath & "\RenraRenOld.exe")
                 End If
                 Rename(vAppPath & "\RenraRen.exe", vAppPath & "\RenraRenOld.exe")
                 Rename(vAppPath & "\RenraRenNew.exe", vAppPath & "\RenraRen.exe")

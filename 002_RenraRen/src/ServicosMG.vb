@@ -1541,7 +1541,7 @@ Module ServicosMG
                     vNomeCliente = vReader("nome")
                     vContribuinte = vReader("contribuinte")
                     vAssuntoEmail = "Documentos vencidos"
-                    vMensagem = "Estimado Cliente, encontram-se vencido o documento abaixo discriminado."
+                    vMensagem = "Estimado Cliente, encontram-se vencido o documento abaixo discriminado.<br>{DocumentosDivida}"
 
                     vArray.Clear()
                     vTotalPendente = 0
@@ -1571,7 +1571,7 @@ Module ServicosMG
             Loop
             vReader.Close()
 
-            If vArray.Count > 0 Then
+            If vArray.Count > 0 And vArrayEmailsCliente.Count > 0 Then
                 'existem dívidas e temos para notificar emails do cliente.
                 'quebrou o cliente
 

@@ -245,7 +245,7 @@ Public Class FicheirosTests
     ' Service 10, run by RenraRen started from a copy of its exe folder whose Config.xml names its own
     ' installation database (renraren_unit72, so no other RenraRen running here picks the row up): it
     ' fetches RenraRen.exe from the address in its settings, keeps the old exe as RenraRenOld.exe,
-    ' turns itself off and stamps its run.
+    ' turns itself off and stamps its run, also when an earlier update left its files behind.
     <Fact>
     Public Sub Servico10_RenraRenAtualizaOProprioExecutavel()
         Dim vPasta = Path.Combine(Path.GetTempPath(), "hc72_renraren")
@@ -259,6 +259,9 @@ Public Class FicheirosTests
         vConfig.SelectSingleNode("Settings/Global/NomeBDMySQLLocal").InnerText = Main.Encripta("renraren_unit72")
         vConfig.Save(Path.Combine(vPasta, "Config.xml"))
         Dim vAtual = File.ReadAllBytes(Path.Combine(vPasta, "RenraRen.exe"))
+        ' What an earlier update leaves: the exe it replaced, and a download that did not finish.
+        File.WriteAllText(Path.Combine(vPasta, "RenraRenOld.exe"), "anterior")
+        File.WriteAllText(Path.Combine(vPasta, "RenraRenNew.exe"), "incompleto")
         Dim vNova = vAtual.Concat(Text.Encoding.ASCII.GetBytes("versao72")).ToArray()
         Directory.CreateDirectory(Path.Combine(vFtp, "updates72"))
         File.WriteAllBytes(Path.Combine(vFtp, "updates72", "RenraRen.exe"), vNova)
@@ -290,6 +293,7 @@ Public Class FicheirosTests
             Assert.True(CDate(vLinha(1)) > Today.AddDays(-1))
             Assert.Equal(vNova, File.ReadAllBytes(Path.Combine(vPasta, "RenraRen.exe")))
             Assert.Equal(vAtual, File.ReadAllBytes(Path.Combine(vPasta, "RenraRenOld.exe")))
+            Assert.False(File.Exists(Path.Combine(vPasta, "RenraRenNew.exe")))
         Finally
             TestDb.Exec("renraren_unit", "drop database if exists renraren_unit72")
             Directory.Delete(vPasta, True)

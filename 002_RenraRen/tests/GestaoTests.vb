@@ -397,8 +397,8 @@ Public Class GestaoTests
     End Sub
 
     ' Service 28: each client gets one notice for its documents more than 30 days overdue (at its
-    ' document contacts when it has any); clients marked not to be warned or with a financial level
-    ' are left out.
+    ' document contacts when it has any), listing them; clients marked not to be warned, with a
+    ' financial level or without e-mail are left out.
     <Fact>
     Public Sub Servico28_AvisaDocumentosVencidos()
         Agendar(28, vUnidade, Now.AddHours(-1), Email(28))
@@ -408,6 +408,7 @@ Public Class GestaoTests
         Cliente(9683, "Carla Nivel", "501000083", "carla.atraso@cliente.example")
         Cliente(9684, "Dora Atraso", "501000084", "docs:dora.docs@cliente.example", "dora@cliente.example")
         Cliente(9685, "Eva Recente", "501000085", "eva@cliente.example")
+        Cliente(9686, "Filipa Sem Email", "501000086")
         TestDb.Exec("HC", "update Clientes set NaoEnvioAvisoVenc=1 where ID_Cliente=9682; update Clientes set NivelFinanceiro=1 where ID_Cliente=9683")
         Documento(968101, 9603, 9681, 81, vHoje.AddDays(-45), vHoje.AddDays(-45), 40)
         Documento(968102, 9603, 9681, 82, vHoje.AddDays(-35), vHoje.AddDays(-35), 25, 10)
@@ -417,16 +418,19 @@ Public Class GestaoTests
         Documento(968301, 9603, 9683, 86, vHoje.AddDays(-60), vHoje.AddDays(-60), 25)
         Documento(968401, 9603, 9684, 87, vHoje.AddDays(-60), vHoje.AddDays(-60), 25)
         Documento(968501, 9603, 9685, 88, vHoje.AddDays(-29), vHoje.AddDays(-29), 25)
+        Documento(968601, 9603, 9686, 89, vHoje.AddDays(-60), vHoje.AddDays(-60), 25)
 
         Assert.True(Executar(28, vUnidade, vInicio))
 
         Dim vMails = Mensagens()
         Assert.Equal(2, vMails.Count)
         Assert.Equal({"ana.atraso@cliente.example", "dora.docs@cliente.example"}, vMails.Select(Function(m) m.Para).ToArray())
-        For Each vMail In vMails
-            Assert.Equal("Documentos vencidos", vMail.Assunto)
-            Assert.Equal("Estimado Cliente, encontram-se vencido o documento abaixo discriminado.", vMail.Texto)
-        Next
+        Dim vTabela = "Estimado Cliente, encontram-se vencido o documento abaixo discriminado.<br>DOCUMENTO                 Nº     SÉRIE       DATA DOC.      VENCIMENTO       VALOR    DIAS ATRASO<br>"
+        Dim vLinha = Function(vNumDoc As Integer, vDias As Integer, vValor As String) "Fatura Loja".PadRight(20) & CStr(vNumDoc).PadLeft(8) & CStr(vHoje.AddDays(-vDias).Year * 100 + 1).PadLeft(10) &
+            CStr(vHoje.AddDays(-vDias)).PadLeft(16) & CStr(vHoje.AddDays(-vDias)).PadLeft(16) & vValor.PadLeft(12) & CStr(vDias).PadLeft(15) & "<br>"
+        Assert.Equal({"Documentos vencidos", "Documentos vencidos"}, vMails.Select(Function(m) m.Assunto).ToArray())
+        Assert.Equal(vTabela & vLinha(81, 45, "40,00") & vLinha(82, 35, "10,00"), vMails(0).Texto)
+        Assert.Equal(vTabela & vLinha(87, 60, "25,00"), vMails(1).Texto)
     End Sub
 
     ' Instalment dates and numbering: the new instalment follows the highest-numbered line (not

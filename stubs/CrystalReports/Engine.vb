@@ -92,6 +92,8 @@ Namespace Global.CrystalDecisions.CrystalReports.Engine
                 If PrintOptions.PrinterDuplex = [Shared].PrinterDuplex.Simplex Then vDocumento.PrinterSettings.Duplex = Duplex.Simplex
                 AddHandler vDocumento.PrintPage,
                     Sub(sender As Object, e As PrintPageEventArgs)
+                        ' The page's bounds are in hundredths of an inch; Mono's printing draws in points.
+                        e.Graphics.Transform = New Drawing2D.Matrix(0.72F, 0, 0, 0.72F, 0, 0)
                         If vLinhas Is Nothing Then vLinhas = GetLinhas(CInt(Math.Floor(e.MarginBounds.Width * 10 / e.Graphics.MeasureString("MMMMMMMMMM", vLetra).Width)))
                         Dim vY As Single = e.MarginBounds.Top
                         While vProxima < vLinhas.Count AndAlso vY + vLetra.GetHeight(e.Graphics) <= e.MarginBounds.Bottom

@@ -1,8 +1,8 @@
 ' Stand-in for the outside web services the programs call (the push-notification service, the
 ' FitnessKPI service and the tax authority's web services): one local HTTP receiver that records
 ' what it receives. Each request's method, path, headers of interest and body are appended to the
-' log (default /tmp/hc-run/http.log); POST is answered 200 "OK", any other method 200 with the
-' request's method and path.
+' log (created at the start; default /tmp/hc-run/http.log); POST is answered 200 "OK", any other
+' method 200 with the request's method and path.
 ' Use: mono HttpReceiver.exe [prefix] [log]   (default http://127.0.0.1:8089/ /tmp/hc-run/http.log)
 Imports System.IO
 Imports System.Net
@@ -18,6 +18,7 @@ Module HttpReceiver
         Dim vRecetor As New HttpListener
 
         Directory.CreateDirectory(Path.GetDirectoryName(vLog))
+        File.AppendAllText(vLog, "")
         vRecetor.Prefixes.Add(vPrefixo)
         vRecetor.Start()
         Console.WriteLine("A receber em " & vPrefixo & " (registo em " & vLog & ")")
