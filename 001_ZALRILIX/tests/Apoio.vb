@@ -60,7 +60,7 @@ Public Module Apoio
 
     ' A printed PDF's text as pdftotext reads it, a form feed after each page.
     Public Function TextoPdf(vFicheiro As String) As String
-        Dim vProcesso = Process.Start(New ProcessStartInfo("pdftotext", """" & vFicheiro & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True, .StandardOutputEncoding = Text.Encoding.UTF8})
+        Dim vProcesso = Process.Start(New ProcessStartInfo("pdftotext", """" & vFicheiro & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True, .StandardOutputEncoding = Text.Encoding.UTF8})
         Dim vTexto = vProcesso.StandardOutput.ReadToEnd
         vProcesso.WaitForExit()
         Return vTexto
