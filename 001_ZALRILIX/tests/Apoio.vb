@@ -60,10 +60,16 @@ Public Module Apoio
 
     ' A printed PDF's text as pdftotext reads it, a form feed after each page.
     Public Function TextoPdf(vFicheiro As String) As String
-        Dim vProcesso = Process.Start(New ProcessStartInfo("pdftotext", """" & vFicheiro & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True, .StandardOutputEncoding = Text.Encoding.UTF8})
-        Dim vTexto = vProcesso.StandardOutput.ReadToEnd
-        vProcesso.WaitForExit()
-        Return vTexto
+        Return Saida("pdftotext", """" & vFicheiro & """ -")
+    End Function
+
+    ' What a program run with these arguments writes to its standard output, once it has ended.
+    Public Function Saida(vPrograma As String, vArgumentos As String) As String
+        Using vProcesso = Process.Start(New ProcessStartInfo(vPrograma, vArgumentos) With {.UseShellExecute = False, .RedirectStandardOutput = True, .StandardOutputEncoding = Text.Encoding.UTF8})
+            Dim vSaida = vProcesso.StandardOutput.ReadToEnd
+            vProcesso.WaitForExit()
+            Return vSaida
+        End Using
     End Function
 
     ' What a log that another process writes holds from byte vInicio on.

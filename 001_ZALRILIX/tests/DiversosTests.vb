@@ -194,11 +194,7 @@ Public Class DiversosTests
     End Sub
 
     Private Shared Function Xdo(vArgumentos As String) As String
-        Using vProcesso = Process.Start(New ProcessStartInfo("xdotool", vArgumentos) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-            Dim vSaida = vProcesso.StandardOutput.ReadToEnd
-            vProcesso.WaitForExit()
-            Return vSaida.Trim
-        End Using
+        Return Saida("xdotool", vArgumentos).Trim
     End Function
 
     ' The window with this title (xdotool matches the title's ASCII letters).
