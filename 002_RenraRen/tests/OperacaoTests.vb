@@ -1,3 +1,4 @@
+Imports MySql.Data.MySqlClient
 Imports RenraRen
 
 ' RenraRen's club-operation services 15, 16, 18, 20, 24, 30, 33, 34 and 38, each run through the
@@ -70,8 +71,8 @@ Public Class OperacaoTests
 
     ' Service 15: a client inside longer than MinutosMaximo on a plan of GrupoBloquear is blocked at
     ' the turnstile (a TornBloqueios row and the client's BloqueioTorn); one inside for less time,
-    ' one on another group's plan and one already blocked are left alone. (The code compares times of
-    ' day, so run it at least two hours after midnight.)
+    ' one on another group's plan and one already blocked are left alone. The code compares times of
+    ' day on its connection's clock, which reads noon for the run, so that the test passes at any hour.
     <Fact>
     Public Sub Servico15_BloqueiaOTorniqueteDeQuemEstaDentroHaMaisTempo()
         Agendar(15, pCentroLocal, Now.AddMinutes(-10), "MinutosMaximo", "90", "GrupoBloquear", "97")
@@ -80,15 +81,22 @@ Public Class OperacaoTests
         Atleta(9702, "Bruno Recente")
         Atleta(9703, "Carla Natacao")
         Atleta(9704, "Duarte Bloqueado", "BloqueioTorn=1, BloqueioTornObs='antes'")
-        Dim vAgora = Agora()
-        Dim vHoraLonga = New Date(1900, 1, 1).Add(vAgora.AddMinutes(-120).TimeOfDay)
-        Dim vHoraCurta = New Date(1900, 1, 1).Add(vAgora.AddMinutes(-30).TimeOfDay)
-        TestDb.Exec("HC", "insert into Entradas_Temp (Atleta, Data, Hora_Entrada, Modalidade) values (9701, curdate(), @p0, 9701), (9702, curdate(), @p1, 9701), (9703, curdate(), @p0, 9702), (9704, curdate(), @p0, 9701)",
-                    vHoraLonga, vHoraCurta)
-        TestDb.Exec("HC", "insert into TornBloqueios (ID_TornBloqueios, id_Cliente, NomeOperador, DataRegisto, HoraSinc) values (@p0, 9704, 'Rita', now() - interval 1 day, now())",
-                    CInt(TestDb.Scalar("HC", "select coalesce(max(ID_TornBloqueios), 0) + 1 from TornBloqueios")))
+        Dim vLigacao = vConexao.GetType().GetField("Motor", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(vConexao).Ligacao
+        Dim vRelogio As New MySqlCommand("set @hcZona = @@time_zone; set time_zone = @p0; select now()", vLigacao)
+        vRelogio.Parameters.AddWithValue("@p0", (12 - CDate(TestDb.Scalar("HC", "select utc_timestamp()")).Hour).ToString("+00;-00") & ":00")
+        Try
+            Dim vAgora As Date = vRelogio.ExecuteScalar
+            Dim vHoraLonga = New Date(1900, 1, 1).Add(vAgora.AddMinutes(-120).TimeOfDay)
+            Dim vHoraCurta = New Date(1900, 1, 1).Add(vAgora.AddMinutes(-30).TimeOfDay)
+            TestDb.Exec("HC", "insert into Entradas_Temp (Atleta, Data, Hora_Entrada, Modalidade) values (9701, curdate(), @p0, 9701), (9702, curdate(), @p1, 9701), (9703, curdate(), @p0, 9702), (9704, curdate(), @p0, 9701)",
+                        vHoraLonga, vHoraCurta)
+            TestDb.Exec("HC", "insert into TornBloqueios (ID_TornBloqueios, id_Cliente, NomeOperador, DataRegisto, HoraSinc) values (@p0, 9704, 'Rita', now() - interval 1 day, now())",
+                        CInt(TestDb.Scalar("HC", "select coalesce(max(ID_TornBloqueios), 0) + 1 from TornBloqueios")))
 
-        Assert.True(Executar(15, pCentroLocal))
+            Assert.True(Executar(15, pCentroLocal))
+        Finally
+            Call New MySqlCommand("set time_zone = @hcZona", vLigacao).ExecuteNonQuery()
+        End Try
 
         Dim vHoraLida As Date = TestDb.Scalar("HC", "select Hora_Entrada from Entradas_Temp where Atleta=9701")
         Dim vMensagem = "Cliente com frequência superior a 90 minutos. Entrou às " & vHoraLida
