@@ -78,6 +78,7 @@ Public Class FrmAnaliseFaturacaoColab
         While rs.Read()
             tabela.Rows.Add(rs("id_user"), rs("Nome"))
         End While
+        rs.Close()
         Return tabela
     End Function
 

@@ -44,8 +44,8 @@ Public Class FrmAnaliseFaturacaoPerfil
             Dim node As TreeNode = TreePerfis.Nodes.Add(Registo("Cod_Perfil"), Registo("Nome"))
 
 
-            ' An empty saved list means no earlier selection, so every profile starts checked.
-            If PtyArrayPerfis.Count > 0 Then
+            ' A profile with no saved entry (no earlier selection, or added since) starts checked.
+            If PtyArrayPerfis.Count > vContaPerfil Then
                 ' Saved entries are matched to nodes by position, so they only line up while the
                 ' query returns the same profiles in the same NOME order.
                 If PtyArrayPerfis.Item(vContaPerfil) = "True" Then
@@ -59,6 +59,7 @@ Public Class FrmAnaliseFaturacaoPerfil
             End If
 
         End While
+        Registo.Close()
 
         Return True
     End Function

@@ -53,7 +53,7 @@ Public Class FrmAnaliseFaturacaoResumo
 
         vHTML = vHTML & "<body>"
 
-        For vNumGrafico = 0 To vNumGraficos - 1
+        For vNumGrafico = 0 To vNumGraficos
             vHTML = vHTML & GetTabela(vNumGrafico, vArrayDados)
             vHTML = vHTML & GetChart(vNumGrafico, vArrayDados)
         Next
@@ -123,7 +123,7 @@ Public Class FrmAnaliseFaturacaoResumo
 
         ' Every table shares this id, so the #tabprodutos rules in GetStyles style each of them.
         vHTML = vHTML & "<table id = 'tabprodutos' >"
-        vHTML = vHTML & "<caption>" & vArrayDados(vNumGrafico, 8) & "</caption>"
+        vHTML = vHTML & "<caption>" & Security.SecurityElement.Escape(vArrayDados(vNumGrafico, 8)) & "</caption>"
         vHTML = vHTML & "<tr>"
         vHTML = vHTML & "<th>Grupo</th>"
         vHTML = vHTML & "<th style='text-align:right'>Valor</th>"
@@ -131,7 +131,7 @@ Public Class FrmAnaliseFaturacaoResumo
         vHTML = vHTML & "</tr>"
         For vNDados = 0 To vArray.Count - 1
             vHTML = vHTML & "<tr>"
-            vHTML = vHTML & "<td>" & vArray(vNDados) & "</td>"
+            vHTML = vHTML & "<td>" & Security.SecurityElement.Escape(vArray(vNDados)) & "</td>"
             vHTML = vHTML & "<td style='text-align:right'>"
             vHTML = vHTML & GetStringFormatNum(vArrayValores(vNDados))
             vHTML = vHTML & "</td>"
@@ -148,6 +148,7 @@ Public Class FrmAnaliseFaturacaoResumo
         vHTML = vHTML & "<td style='text-align:right'>100,00%</td>"
         vHTML = vHTML & "</tr>"
         vHTML = vHTML + "</tfoot>"
+        vHTML = vHTML & "</table>"
         Return vHTML
     End Function
 
@@ -256,14 +257,14 @@ Public Class FrmAnaliseFaturacaoResumo
 
         vCodigo = ""
         vCodigo = vCodigo & "{"
-        ' The chart type and text columns go inside single-quoted JavaScript strings, so they are
-        ' inserted exactly as given.
+        ' The chart type and text columns go inside single-quoted JavaScript strings; the text
+        ' columns have their backslashes and single quotes escaped, the chart type goes as given.
         vCodigo = vCodigo & "type: '" & vArrayDados(vNumChart, 6) & "',"
         vCodigo = vCodigo & "data: {"
         vCodigo = vCodigo & "labels: [" & ColocarPelicas(vArrayDados(vNumChart, 0)) & "],"
         vCodigo = vCodigo & "datasets: [{ "
         vCodigo = vCodigo & "data: [" & ColocarPelicas(vArrayDados(vNumChart, 1)) & "],"
-        vCodigo = vCodigo & "label: '" & vArrayDados(vNumChart, 3) & "',"
+        vCodigo = vCodigo & "label: '" & vArrayDados(vNumChart, 3).Replace("\", "\\").Replace("'", "\'") & "',"
         ' Column 7 sets both border and fill colours, one colour per label.
         vCodigo = vCodigo & "borderColor: [" & ColocarPelicas(vArrayDados(vNumChart, 7)) & "],"
         vCodigo = vCodigo & "borderWidth: 1,"
@@ -290,8 +291,8 @@ Public Class FrmAnaliseFaturacaoResumo
     End Function
 
     ''' <summary>
-    ''' Wraps each tab field in single quotes and joins them with commas: "A&lt;tab&gt;B" becomes
-    ''' 'A','B'. An empty input gives '' as a single empty element.
+    ''' Wraps each tab field in single quotes, its backslashes and quotes escaped, and joins them
+    ''' with commas: "A&lt;tab&gt;B" becomes 'A','B'. An empty input gives '' as a single empty element.
     ''' </summary>
     Private Function ColocarPelicas(vString) As String
         Dim vArray As String() = vString.split(ControlChars.Tab)
@@ -302,7 +303,7 @@ Public Class FrmAnaliseFaturacaoResumo
             If vResult.Length > 0 Then
                 vResult = vResult & ","
             End If
-            vResult = vResult & "'" & vArray(vNDados) & "'"
+            vResult = vResult & "'" & vArray(vNDados).Replace("\", "\\").Replace("'", "\'") & "'"
         Next
         Return vResult
     End Function
@@ -337,7 +338,7 @@ Public Class FrmAnaliseFaturacaoResumo
         vCodigo = vCodigo & "subtitle: {"
         vCodigo = vCodigo & "display: true,"
         vCodigo = vCodigo & "align: 'start',"
-        vCodigo = vCodigo & "text: '" & vArrayDados(vNumChart, 4) & "',"
+        vCodigo = vCodigo & "text: '" & vArrayDados(vNumChart, 4).Replace("\", "\\").Replace("'", "\'") & "',"
         vCodigo = vCodigo & "padding: {top: 10, bottom: 30},"
         vCodigo = vCodigo & "},"
 
@@ -363,7 +364,7 @@ Public Class FrmAnaliseFaturacaoResumo
         vCodigo = ""
         vCodigo = vCodigo & "title: {"
         vCodigo = vCodigo & "display: true,"
-        vCodigo = vCodigo & "text: '" & vArrayDados(vNumChart, 2) & "',"
+        vCodigo = vCodigo & "text: '" & vArrayDados(vNumChart, 2).Replace("\", "\\").Replace("'", "\'") & "',"
         vCodigo = vCodigo & "padding: {top: 0,bottom: 0},"
         vCodigo = vCodigo & "position: 'top',"
         vCodigo = vCodigo & "align: 'start',"

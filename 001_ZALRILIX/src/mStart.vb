@@ -176,8 +176,8 @@ Public Module mStart
             If Not IsDBNull(vLinha("Valor")) Then vGrupos("" & vLinha("NomeGrupo")) += CDec(vLinha("Valor"))
         Next
 
-        ' One row per Tabela and the spare last row SetDados leaves out.
-        Dim vDados(vTotais.Count, 8) As String
+        ' One row per Tabela.
+        Dim vDados(vTotais.Count - 1, 8) As String
         Dim vNum As Integer = 0
         For Each vTotal In vTotais
             vDados(vNum, 0) = String.Join(vbTab, vTotal.Value.Keys)

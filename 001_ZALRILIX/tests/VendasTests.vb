@@ -45,7 +45,7 @@ Public Class VendasTests
     End Sub
 
     Private Sub Limpar()
-        TestDb.Exec("HC", "delete from users where id_user between 9301 and 9304; delete from Perfil where Cod_Perfil between 9301 and 9303; delete from Atletas where Codigo between 9301 and 9302;" &
+        TestDb.Exec("HC", "delete from users where id_user between 9301 and 9304; delete from Perfil where Cod_Perfil between 9301 and 9304; delete from Atletas where Codigo between 9301 and 9302;" &
                     "delete from FormasPagamento where Codigo between 9301 and 9302; delete from Modalidades where Codigo = 9301; delete from servicos where Codigo = 9301;" &
                     "delete from pagamentos_totais where id_Recibo between 9301 and 9303; delete from recibos where ID_Recibo between 9301 and 9303;" &
                     "delete from settings where id_Terminal between 93 and 94; delete from EmailLigaContas where Funcao = 'Vendas' and Display = 'Clube T93'; delete from EmailContas where NomeConta = 'Conta T93'")
@@ -100,7 +100,7 @@ Public Class VendasTests
 
     ' The fragments appended to the query: "Todos" adds nothing, "Nenhum associado" asks for id 0,
     ' one person for that id; profiles all ticked add nothing, none keeps only the -99 seed, and
-    ' otherwise the shorter list is named.
+    ' otherwise the shorter list is named; a profile added since the last choice starts ticked.
     <Fact>
     Public Sub Filtros_FragmentosSQLParaTodosNenhumEAlguns()
         Dim vColab As New FrmAnaliseFaturacaoColab
@@ -130,6 +130,12 @@ Public Class VendasTests
             vPerfis.Add(vPerfil.PtySQLPerfis)
         Next
         Assert.Equal({"", " And (Atl.CodPerfil = -99)", " And (Atl.CodPerfil = -99 Or Atl.CodPerfil=9301)", " And (Atl.CodPerfil <> -99 And Atl.CodPerfil <>9301)"}, vPerfis)
+
+        ' A profile added after the choices were saved starts ticked; the saved ones keep theirs.
+        TestDb.Exec("HC", "insert into Perfil (Cod_Perfil, Nome) values (9304, 'Perfil D T')")
+        Dim vSeguinte As New FrmAnaliseFaturacaoPerfil With {.PtyArrayPerfis = New ArrayList From {False, True, True}}
+        Mostrar(vSeguinte, Sub() vSeguinte.BtnAplicar.PerformClick())
+        Assert.Equal(" And (Atl.CodPerfil <> -99 And Atl.CodPerfil <>9301)", vSeguinte.PtySQLPerfis)
     End Sub
 
     ' Under pt-PT: thousands with a space, decimal comma, each row's share of the table total,
@@ -137,7 +143,7 @@ Public Class VendasTests
     <Fact>
     Public Sub SetDados_TotaisEPercentagensEmPtPT()
         Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-PT")
-        Dim vDados(2, 8) As String
+        Dim vDados(1, 8) As String
         vDados(0, 0) = "Planos" & vbTab & "Serviços" & vbTab & "Bar" : vDados(0, 1) = "1234.5" & vbTab & "765.5" & vbTab & "0" : vDados(0, 8) = "Grupos"
         vDados(1, 0) = "Nada" : vDados(1, 1) = "0" : vDados(1, 8) = "Vazio"
         For i = 0 To 1
