@@ -80,7 +80,7 @@ Public Class FrmCovidSubmeter
     End Function
 
     ''' <summary>
-    ''' Deletes only the first file found. It returns True when the folder is missing or empty too.
+    ''' Deletes every file found. It returns True when the folder is missing or empty too.
     ''' </summary>
     Private Function EliminarFicheiro() As Boolean
 
@@ -90,9 +90,9 @@ Public Class FrmCovidSubmeter
 
             If Directory.Exists(vPath) Then
                 Dim Ficheiros() As String = Directory.GetFiles(vPath, "*.*", SearchOption.AllDirectories)
-                If Val(Ficheiros.Length) > 0 Then
-                    My.Computer.FileSystem.DeleteFile(Ficheiros(0))
-                End If
+                For Each vFicheiro As String In Ficheiros
+                    My.Computer.FileSystem.DeleteFile(vFicheiro)
+                Next
             End If
             Return True
         Catch ex As Exception
@@ -112,6 +112,7 @@ Public Class FrmCovidSubmeter
             If CheckBoxConfirma.Checked = False And Val(Me.Tag) = 0 Then
                 MsgBox("Coloque um visto no campo de confirmação.", MsgBoxStyle.OkOnly, "Confirmação em falta")
                 DialogResult = DialogResult.Cancel
+                Exit Sub
             End If
 
             If CheckBoxConfirma.Checked = False And Val(Me.Tag) > 0 Then
@@ -147,7 +148,7 @@ Public Class FrmCovidSubmeter
                 vSql = "set dateformat dMy update atletas set StatusCovid=1, ValidadeCertificadoVac='" & vDataValidade.ToString("dd-MM-yyyy") & "', sinc=0, horasinc=getdate(), centro=? where codigo=" & vCodigo & " and eliminado=0"
             Else
 
-                If vDataValidadeLoad <> DataValidade.Value Then
+                If vDataValidadeLoad <> DataValidade.Value And CheckBoxConfirma.Checked = True Then
                     vMsg = "Data alterada"
                     vSql = "set dateformat dMy update atletas set ValidadeCertificadoVac='" & vDataValidade.ToString("dd-MM-yyyy") & "', sinc=0, horasinc=getdate(), centro=? where codigo=" & vCodigo & " and eliminado=0"
                 End If
@@ -200,6 +201,7 @@ Public Class FrmCovidSubmeter
             End If
 
         Catch ex As Exception
+            MsgBox("Não foi possível guardar o ficheiro.", MsgBoxStyle.OkOnly, "Health Center Software")
         End Try
 
     End Sub

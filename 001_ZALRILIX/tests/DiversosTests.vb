@@ -19,7 +19,8 @@ Public Class DiversosTests
         TestDb.Exec("HC", "insert into Atletas (Codigo, NumCliente, Nome, Nascimento, Telemovel, Telefone, StatusCovid, ValidadeCertificadoVac, Sinc, Centro) values " &
                     "(9201, 701, 'Covid Sem', @p0, '911000001', '211000001', 0, '2020-08-01', 1, 9)," &
                     "(9202, 702, 'Covid Com', @p1, '911000002', NULL, 1, '2022-03-15', 1, 9)," &
-                    "(9203, 703, 'Outro Mes', @p2, '911000003', NULL, 1, '2022-03-15', 1, 9)",
+                    "(9203, 703, 'Outro Mes', @p2, '911000003', NULL, 1, '2022-03-15', 1, 9)," &
+                    "(9204, 704, 'Covid Data', NULL, '911000004', NULL, 1, '2022-03-15', 1, 9)",
                     New Date(1980, Today.Month, 24), New Date(1995, Today.Month, 3), New Date(1990, Today.Month Mod 12 + 1, 10))
         mStart.LerArgumentos(Ligacao)
         BaseDados.AbrirBD()
@@ -28,7 +29,7 @@ Public Class DiversosTests
     End Sub
 
     Private Sub Limpar()
-        TestDb.Exec("HC", "delete from Atletas where Codigo between 9201 and 9203; delete from CRM where id_Cliente between 9201 and 9203;" &
+        TestDb.Exec("HC", "delete from Atletas where Codigo between 9201 and 9204; delete from CRM where id_Cliente between 9201 and 9204;" &
                     "delete from NotificacoesWeb where headernotif_ID between 9201 and 9202")
         If Directory.Exists(vServidor) Then Directory.Delete(vServidor, True)
     End Sub
@@ -67,8 +68,9 @@ Public Class DiversosTests
         Assert.Equal({7, 7, 1}, {"id_User", "id_userResp", "Centro"}.Select(Function(c) CInt(vCRM(c))))
     End Sub
 
-    ' Withdrawing (after Yes) clears the status and the date and deletes the archived file;
-    ' changing only the date keeps the status; unticked with no status only warns and writes nothing.
+    ' Withdrawing (after Yes) clears the status and the date and deletes the archived file, also
+    ' when the date was changed too; changing only the date keeps the status; unticked with no
+    ' status only warns and writes nothing, also when the date was changed.
     <Fact>
     Public Sub Z5_RetirarAlterarDataEAvisoSemVisto()
         Dim vPasta = Path.Combine(vServidor, "Arquivo", "9202", "CTFs")
@@ -88,17 +90,30 @@ Public Class DiversosTests
                 Clicar(520, 300)
                 Responder("Confirmação de operação")
             End Sub)
+        Covid(9204,
+            Sub()
+                Clicar(45, 105)
+                Clicar(347, 105)
+                Xdo("key Up")
+                Clicar(520, 300)
+                Responder("Confirmação de operação")        ' Yes: withdraw
+                Responder("Confirmação de operação")
+            End Sub)
         Covid(9201,
             Sub()
                 Clicar(520, 300)
                 Responder("Confirmação em falta")
+                Clicar(347, 105)
+                Xdo("key Up")
+                Clicar(520, 300)
+                Responder("Confirmação em falta")
                 Clicar(396, 300)                            ' Cancelar
             End Sub)
-        Dim vAtletas = TestDb.Tabela("HC", "select Codigo, StatusCovid, ValidadeCertificadoVac, Sinc from Atletas where Codigo between 9201 and 9203 order by Codigo").Rows
-        Assert.Equal({"0|01/08/2020|True", "0|01/08/2020|False", "1|16/03/2022|False"}, vAtletas.Cast(Of DataRow).Select(Function(r) r("StatusCovid") & "|" & CDate(r("ValidadeCertificadoVac")).ToString("dd/MM/yyyy") & "|" & r("Sinc")))
+        Dim vAtletas = TestDb.Tabela("HC", "select Codigo, StatusCovid, ValidadeCertificadoVac, Sinc from Atletas where Codigo between 9201 and 9204 order by Codigo").Rows
+        Assert.Equal({"0|01/08/2020|True", "0|01/08/2020|False", "1|16/03/2022|False", "0|01/08/2020|False"}, vAtletas.Cast(Of DataRow).Select(Function(r) r("StatusCovid") & "|" & CDate(r("ValidadeCertificadoVac")).ToString("dd/MM/yyyy") & "|" & r("Sinc")))
         Assert.False(File.Exists(Path.Combine(vPasta, "CTF9202.pdf")))
-        Assert.Equal({"9202|Certificado retirado pelo operador", "9203|Data alterada"},
-                     TestDb.Tabela("HC", "select id_Cliente, Observacao from CRM where id_Cliente between 9201 and 9203 order by id_Cliente").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & r(1)))
+        Assert.Equal({"9202|Certificado retirado pelo operador", "9203|Data alterada", "9204|Certificado retirado pelo operador"},
+                     TestDb.Tabela("HC", "select id_Cliente, Observacao from CRM where id_Cliente between 9201 and 9204 order by id_Cliente").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & r(1)))
     End Sub
 
     ' ---- Z6 -----------------------------------------------------------------------------------
