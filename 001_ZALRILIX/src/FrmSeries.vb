@@ -5,6 +5,7 @@ Public Class FrmSeries
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim TesteEncript As Boolean = True
         Dim XmltxtSend As String = ""
+        XmltxtSend += "<S:Envelope xmlns:S='http://schemas.xmlsoap.org/soap/envelope/'>"
         XmltxtSend += "<S:Header>"
         XmltxtSend += "<wss:Security xmlns:wss='http://schemas.xmlsoap.org/ws/2002/12/secext'>"
         XmltxtSend += "<wss:UsernameToken>"
@@ -21,6 +22,10 @@ Public Class FrmSeries
         XmltxtSend += "</wss:UsernameToken>"
         XmltxtSend += "</wss:Security>"
         XmltxtSend += "</S:Header>"
+        XmltxtSend += "<S:Body>"
+        XmltxtSend += "<ns2:consultarSeries xmlns:ns2='http://at.gov.pt/'/>"
+        XmltxtSend += "</S:Body>"
+        XmltxtSend += "</S:Envelope>"
 
         Try
             '' Convert to byte array for posting bytedata of the txt

@@ -176,6 +176,11 @@ Public Class DiversosTests
         Assert.Contains("Content-Type: text/xml; charset=utf-8", vPedido)
         Assert.Contains("SOAPAction: http://at.gov.pt/SeriesWS/consultarSeriesRequest", vPedido)
         Assert.Contains("<wss:UsernameToken><wss:Username>USERNAME_PLACEHOLDER</wss:Username>", vPedido)
+        ' The request is a SOAP envelope, its header and body in it.
+        Dim vXml As New Xml.XmlDocument
+        vXml.LoadXml(vPedido.Substring(vPedido.IndexOf("<")).Trim)
+        Assert.Equal("Envelope|http://schemas.xmlsoap.org/soap/envelope/", vXml.DocumentElement.LocalName & "|" & vXml.DocumentElement.NamespaceURI)
+        Assert.Equal({"Header", "Body"}, vXml.DocumentElement.ChildNodes.Cast(Of Xml.XmlNode).Select(Function(n) n.LocalName))
     End Sub
 
     ' ---- Driving the program ------------------------------------------------------------------
