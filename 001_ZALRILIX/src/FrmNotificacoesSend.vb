@@ -8,7 +8,7 @@ Public Class FrmNotificacoesSend
     End Sub
     ''' <summary>
     ''' The form exists only to run this on Load; every path through EnviaNotifica ends the process
-    ''' with End, so the window never stays open.
+    ''' (with End, or with exit code 1 on an error), so the window never stays open.
     ''' </summary>
     Private Async Sub FrmNotificacoesSend_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Await EnviaNotifica()
@@ -21,7 +21,7 @@ Public Class FrmNotificacoesSend
             Dim ConSQL As New SqlConnection
             ConSQL = AbreBDSQL(BaseDados.SQLinstancia, BaseDados.SQLuser, BaseDados.SQLpwd, BaseDados.NomeBD)
             If ConSQL Is Nothing Then
-                End
+                Environment.Exit(1)
             End If
             Dim DTdadosNotificacao As DataTable = GetDT(sqlQuery, ConSQL)
             ConSQL.Close()
@@ -63,7 +63,7 @@ Public Class FrmNotificacoesSend
             Dim response As HttpResponseMessage = Await Http.PostAsync(url2, httpContent)
             End
         Catch ex As Exception
-            End
+            Environment.Exit(1)
         End Try
 
     End Function
