@@ -352,8 +352,17 @@ Partial Module Servicos
                     vTipoRegistoAnterior = vReader("TipoRegisto")
                     perim = False
                 ' An exit row with no entry row before it in the same slot is written with 0
-                ' entries. The entry count was cleared after the last write.
+                ' entries. The entry count was cleared after the last write. A pending entry row of
+                ' another slot is written first, with 0 exits.
                 Case "Saida"
+                    If perim = False And (vActual <> vReader("a") & "-" & GetMesExtenso(vReader("m"), 1) Or vDiaSemana <> vReader("diasemana") Or vHora <> vReader("h") Or vMinuto <> vReader("quartohora")) Then
+                        vSQLInsert = vActual & "," & vDiaSemana & "," & vHora & "," & vMinuto & "," & Replace(vNumVisitasEntrada, ",", ".") & "," & Replace(vNumVisitasSaida, ",", ".") & "," & Replace(vNumVisitasOcupacao, ",", ".") & "," & vHoraComposta
+                        vIndice = vIndice + 1
+                        If InsertMYSQL(vSQLInsert, pCentroLocal, 8, vIndice) = False Then
+                            vOK = False
+                        End If
+                        vNumVisitasEntrada = 0
+                    End If
                     vActual = vReader("a") & "-" & GetMesExtenso(vReader("m"), 1)
                     vNumVisitasSaida = vReader("CountRegistos")
                     vDiaSemana = vReader("diasemana")
@@ -460,11 +469,11 @@ Partial Module Servicos
         vFTP_Pwd = DesEncripta(vFTP_Pwd)
         vFTP_Endereco = DesEncripta(vFTP_Endereco)
 
-        ' The function returns True whatever the upload gives.
+        ' The function returns the upload's result.
         vTransferido = TransferirParaFTP("CLIENTES.CSV", vFTP_User, vFTP_Pwd, vFTP_Endereco)
 
         My.Application.DoEvents()
-        Return True
+        Return vTransferido
     End Function
 #End Region
 

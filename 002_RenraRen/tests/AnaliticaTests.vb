@@ -250,7 +250,8 @@ Public Class AnaliticaTests
             Assert.True(Executar(8, C))
 
             Dim vMes = AnoMes(vDomingo) & ",1,"
-            Assert.Equal({vMes & "10,3,2,1,1,10:45", vMes & "11,1,1,2,0,11:15", vMes & "12,3,1,1,0,12:45", vMes & "23,3,1,1,0,23:45"}.ToList(), Publicado(8))
+            Assert.Equal({vMes & "10,0,2,0,2,10:00", vMes & "10,3,0,1,1,10:45", vMes & "11,1,1,2,0,11:15", vMes & "12,3,1,1,0,12:45", vMes & "13,0,1,0,1,13:00",
+                          vMes & "23,3,0,1,0,23:45"}.ToList(), Publicado(8))
         Finally
             Limpar()
         End Try
@@ -443,7 +444,8 @@ Public Class AnaliticaTests
 
             Assert.True(Servicos.ServiceHoras())
 
-            Assert.Equal({AnoMes(vInicio) & "," & (vInicio.DayOfWeek + 1) & ",9,1,1,1,0,9:15"}.ToList(), Publicado(8))
+            Dim vMes = AnoMes(vInicio) & "," & (vInicio.DayOfWeek + 1)
+            Assert.Equal({vMes & ",9,0,1,0,1,9:00", vMes & ",9,1,0,1,0,9:15"}.ToList(), Publicado(8))
         Finally
             Limpar()
         End Try
