@@ -232,16 +232,16 @@ Partial Module Servicos
         sql = sql & " CREATE VIEW [HCanalyticsFt] AS"
         ' The M and S prefixes keep modality and service codes apart when both tables use the same
         ' number.
-        sql = sql & " select 'M' + convert(varchar,codigo) as TituloCode, Descricao as Titulo, 'M' as TituloTipo from modalidades where grupo=0 and codigo>0"
-        sql = sql & " union()"
-        sql = sql & " select 'S' + ltrim(str(codigo)) as TituloCode, Servico as Titulo, 'S' as TituloTipo from servicos where grupo=0 and codigo>0;"
+        sql = sql & " select ''M'' + convert(varchar,codigo) as TituloCode, Descricao as Titulo, ''M'' as TituloTipo from modalidades where grupo=0 and codigo>0"
+        sql = sql & " union"
+        sql = sql & " select ''S'' + ltrim(str(codigo)) as TituloCode, Servico as Titulo, ''S'' as TituloTipo from servicos where grupo=0 and codigo>0')"
         sql = sql & " END;"
 
         'verifica se já exite a view, se não existir cria!
         Dim cmdInt As OleDb.OleDbCommand
         cmdInt = New OleDb.OleDbCommand(sql, vConexao)
 
-        rsInt = cmdInt.ExecuteScalar()
+        rsInt = cmdInt.ExecuteReader()
 
         rsInt.Close()
 
@@ -287,6 +287,8 @@ Partial Module Servicos
 
         Dim auxNomeFicheiroFTP As String
         Dim BeberIlimitado As String
+        Dim sw As StreamWriter = Nothing
+        Dim rsInt As OleDb.OleDbDataReader = Nothing
 
         Try
 
@@ -301,9 +303,7 @@ Partial Module Servicos
 
             ' The file is written next to the executable, and the same bare name is passed to the
             ' upload.
-            Dim sw As StreamWriter = New StreamWriter(My.Application.Info.DirectoryPath & "\" & auxNomeFicheiroFTP)
-
-            Dim rsInt As OleDb.OleDbDataReader
+            sw = New StreamWriter(My.Application.Info.DirectoryPath & "\" & auxNomeFicheiroFTP)
 
             Dim vStrAux As String
             Dim cmdInt As OleDb.OleDbCommand
@@ -312,7 +312,7 @@ Partial Module Servicos
 
 
             vStrAux = ""
-            vStrAux = vStrAux & " SELECT CASE xApelidoCli.CodPin WHEN NULL THEN Upper(xApelidoCli.CodBar) ELSE xApelidoCli.CodPin END AS codpin, "
+            vStrAux = vStrAux & " SELECT CASE WHEN xApelidoCli.CodPin IS NULL THEN Upper(xApelidoCli.CodBar) ELSE xApelidoCli.CodPin END AS codpin, "
             vStrAux = vStrAux & " UPPER(xApelidoCli.CodBar) AS CodBar, xApelidoCli.Apelido, xApelidoCli.PrimNome, "
             vStrAux = vStrAux & " Modalidades.BebMaximoDia, Modalidades.BebIntervalo, xApelidoCli.NumCliente, ModalidadesCliente.Cliente, "
             vStrAux = vStrAux & " ModalidadesCliente.Modalidade"
@@ -416,6 +416,8 @@ Partial Module Servicos
         Catch ex As Exception
             '-- ERRO TRANSFERENCIA
             BFTP = False
+            If rsInt IsNot Nothing Then rsInt.Close()
+            If sw IsNot Nothing Then sw.Dispose()
         End Try
 
         Return True
@@ -477,6 +479,7 @@ Partial Module Servicos
             Next i
             sw.WriteLine(Str)
         Loop
+        rsInt.Close()
         cmdInt = Nothing
         sw.Close()
         sw.Dispose()
@@ -560,23 +563,23 @@ Partial Module Servicos
 
             vetor(1) = vbTab & vbTab & "<IdCliente>" & rs("IdCliente") & "</IdCliente>"
             vetor(2) = vbTab & vbTab & "<NumCliente>" & rs("numcliente") & "</NumCliente>"
-            vetor(3) = vbTab & vbTab & "<Nome>" & rs("nome") & "</Nome>"
-            vetor(4) = vbTab & vbTab & "<NIF>" & rs("Contribuinte") & "</NIF>"
+            vetor(3) = vbTab & vbTab & "<Nome>" & System.Security.SecurityElement.Escape("" & rs("nome")) & "</Nome>"
+            vetor(4) = vbTab & vbTab & "<NIF>" & System.Security.SecurityElement.Escape("" & rs("Contribuinte")) & "</NIF>"
             ' Dates become text in the current culture's format.
             vetor(5) = vbTab & vbTab & "<Nascimento>" & rs("nascimento") & "</Nascimento>"
-            vetor(6) = vbTab & vbTab & "<Morada>" & rs("Morada") & "</Morada>"
-            vetor(7) = vbTab & vbTab & "<CodigoPostal>" & rs("Codigo_Postal") & "</CodigoPostal>"
-            vetor(8) = vbTab & vbTab & "<Localidade>" & rs("Localidade") & "</Localidade>"
+            vetor(6) = vbTab & vbTab & "<Morada>" & System.Security.SecurityElement.Escape("" & rs("Morada")) & "</Morada>"
+            vetor(7) = vbTab & vbTab & "<CodigoPostal>" & System.Security.SecurityElement.Escape("" & rs("Codigo_Postal")) & "</CodigoPostal>"
+            vetor(8) = vbTab & vbTab & "<Localidade>" & System.Security.SecurityElement.Escape("" & rs("Localidade")) & "</Localidade>"
             vetor(9) = vbTab & vbTab & "<Sexo>" & rs("sexo") & "</Sexo>"
-            vetor(10) = vbTab & vbTab & "<Telemovel>" & rs("telemovel") & "</Telemovel>"
-            vetor(11) = vbTab & vbTab & "<Email>" & rs("email") & "</Email>"
+            vetor(10) = vbTab & vbTab & "<Telemovel>" & System.Security.SecurityElement.Escape("" & rs("telemovel")) & "</Telemovel>"
+            vetor(11) = vbTab & vbTab & "<Email>" & System.Security.SecurityElement.Escape("" & rs("email")) & "</Email>"
             vetor(12) = vbTab & vbTab & "<Inativo>" & rs("Inactivo") & "</Inativo>"
             vetor(13) = vbTab & vbTab & "<IdProfessor>" & rs("IdProfessor") & "</IdProfessor>"
             vetor(14) = vbTab & vbTab & "<IdComercial>" & rs("IdComercial") & "</IdComercial>"
             vetor(15) = vbTab & vbTab & "<IdPerfil>" & rs("IdPerfil") & "</IdPerfil>"
-            vetor(16) = vbTab & vbTab & "<Perfil>" & rs("Perfil") & "</Perfil>"
+            vetor(16) = vbTab & vbTab & "<Perfil>" & System.Security.SecurityElement.Escape("" & rs("Perfil")) & "</Perfil>"
             vetor(17) = vbTab & vbTab & "<IdStatus>" & rs("IdStatus") & "</IdStatus>"
-            vetor(18) = vbTab & vbTab & "<Status>" & rs("Status") & "</Status>"
+            vetor(18) = vbTab & vbTab & "<Status>" & System.Security.SecurityElement.Escape("" & rs("Status")) & "</Status>"
             vetor(19) = vbTab & vbTab & "<DataInscricao>" & rs("Data_inscricao") & "</DataInscricao>"
             vetor(20) = vbTab & vbTab & "<DataUltimaVisita>" & rs("UltimaVisita") & "</DataUltimaVisita>"
 
@@ -587,7 +590,7 @@ Partial Module Servicos
 
             sw.WriteLine(vbTab & "</DadosCliente>")
         Loop
-
+        rs.Close()
 
         cmd = Nothing
 

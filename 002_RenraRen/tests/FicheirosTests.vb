@@ -89,6 +89,7 @@ Public Class FicheirosTests
                     " (972102, 97212, 'Bruno Reis', NULL, NULL, NULL, NULL, NULL, 'M', NULL, NULL, 1, 0, 0, 0, 0, NULL)")
         Atleta(972103, 97213, "Apagado", vEliminado:=1)
         Atleta(972104, 0, "Prospect")
+        Atleta(972105, 97215, "Costa & Filhos <Lda>")
         TestDb.Exec("HC", "insert into Entradas (Atleta, Data, CentroLocal) values (972101, '2026-10-01 09:00', 72), (972101, '2026-11-02 10:15', 72);" &
                     " insert into Entradas (Atleta, Data, CentroLocal, Eliminado) values (972101, '2026-12-01 08:00', 72, 1)")
         Agendar(5, C, #1/1/2000#, Ftp("EnderecoFTP", "UserFTP", "PwdFTP"))
@@ -108,6 +109,7 @@ Public Class FicheirosTests
         Assert.Equal("972102|97212|Bruno Reis||||||M|||True|0|0|0||0|||",
                      String.Join("|", vBruno.ChildNodes.Cast(Of XmlNode).Select(Function(n) n.InnerText)))
         Assert.Null(vXml.SelectSingleNode("/HC/DadosCliente[IdCliente='972103' or IdCliente='972104']"))
+        Assert.Equal("Costa & Filhos <Lda>", vXml.SelectSingleNode("/HC/DadosCliente[IdCliente='972105']/Nome").InnerText)
     End Sub
 
     ' Service 11: every client with numcliente > 0 (deleted ones too) to the folder and file of its settings.
@@ -154,7 +156,7 @@ Public Class FicheirosTests
         Assert.True(Executar(14, C))
 
         Dim vMeus = File.ReadAllLines(vEnviado).Where(Function(x) x.Split(";"c)(7).StartsWith("97230") OrElse x.Contains(";u72;")).OrderBy(Function(x) x, StringComparer.Ordinal).ToArray()
-        Assert.Equal({"1234;AB72X; Sousa;Ana ;2;30;111111111;972301", ";CD72Y;Rui;;998;0;111000000;972302", ";u72;Rui Prof;rprof;99;0;111111111;-1"}, vMeus)
+        Assert.Equal({"1234;AB72X; Sousa;Ana ;2;30;111111111;972301", ";u72;Rui Prof;rprof;99;0;111111111;-1", "CD72Y;CD72Y;Rui;;998;0;111000000;972302"}, vMeus)
     End Sub
 
     ' Service 32 (Output 1): the parking list (view xPark) to FTP under NomeFicheiro.
