@@ -178,15 +178,15 @@ Erro:
             For i = 1 To 3
                 If i = 1 And DiasAviso1.Length > 0 Then
                     vSQL = GetQuery(i, DiasAviso1)
-                    CorreLoop(vSQL, ListSettings)
+                    CorreLoop(vSQL, ListSettings, i)
                 End If
                 If i = 2 And DiasAviso2.Length > 0 Then
                     vSQL = GetQuery(i, DiasAviso2)
-                    CorreLoop(vSQL, ListSettings)
+                    CorreLoop(vSQL, ListSettings, i)
                 End If
                 If i = 3 And DiasAviso3.Length > 0 Then
                     vSQL = GetQuery(i, DiasAviso3)
-                    CorreLoop(vSQL, ListSettings)
+                    CorreLoop(vSQL, ListSettings, i)
                 End If
             Next
 
@@ -197,7 +197,7 @@ Erro:
             Dim vSQL As String
 
             vSQL = ""
-            vSQL = vSQL & " Select atletas.numcliente, atletas.nome, atletas.email, modalidadescliente.Validade"
+            vSQL = vSQL & " Select atletas.codigo, atletas.numcliente, atletas.nome, atletas.email, modalidadescliente.Validade"
             vSQL = vSQL & " From Atletas INNER Join"
             vSQL = vSQL & " ModalidadesCliente On Atletas.Codigo = ModalidadesCliente.Cliente INNER Join"
             vSQL = vSQL & " Modalidades On ModalidadesCliente.Modalidade = Modalidades.Codigo"
@@ -216,16 +216,16 @@ Erro:
             vSQL = vSQL & " DateAdd(Day, " & CLng(Fix(Val(vDiasAviso))) & ", ModalidadesCliente.Validade) < GETDATE()"
             vSQL = vSQL & " And"
             vSQL = vSQL & " ("
-            ' Only plans whose validity falls in the current calendar month are picked. With a
-            ' validity on the 28th and an offset of 5, the date passes only on the 2nd of the next
-            ' month, when the month no longer matches, so that notice is never selected.
-            vSQL = vSQL & " Month(VALIDADE) = Month(GETDATE()) And Year(VALIDADE) = Year(GETDATE())"
+            ' Only plans whose validity plus the offset falls in the current calendar month are
+            ' picked. With a validity on the 28th and an offset of 5, the notice is selected from
+            ' the 2nd of the next month.
+            vSQL = vSQL & " Month(DateAdd(Day, " & CLng(Fix(Val(vDiasAviso))) & ", VALIDADE)) = Month(GETDATE()) And Year(DateAdd(Day, " & CLng(Fix(Val(vDiasAviso))) & ", VALIDADE)) = Year(GETDATE())"
             vSQL = vSQL & " )"
 
             vSQL = vSQL & " And Not EXISTS "
-            ' Members that already have an AvisosVencimento row with this notice's A1, A2 or A3
-            ' flag set to 1 are left out.
-            vSQL = vSQL & " (SELECT * FROM AvisosVencimento WHERE AvisosVencimento.Codigo=Atletas.Codigo And MesAno='FORMGETDATE()' and A" & NumAviso & "=1)"
+            ' Members that already have an AvisosVencimento row of the current month (MesAno as
+            ' MM-yyyy) with this notice's A1, A2 or A3 flag set to 1 are left out.
+            vSQL = vSQL & " (SELECT * FROM AvisosVencimento WHERE AvisosVencimento.Codigo=Atletas.Codigo And MesAno=FORMAT(GETDATE(), 'MM-yyyy') and A" & NumAviso & "=1)"
 
             ' Ordering by numcliente means the MaximoEmails cap keeps the lowest client numbers.
             vSQL = vSQL & " order by numcliente"
@@ -235,7 +235,7 @@ Erro:
 
         End Function
 
-        Private Shared Function CorreLoop(ByVal vSQL, ByVal vListSettings)
+        Private Shared Function CorreLoop(ByVal vSQL, ByVal vListSettings, ByVal NumAviso)
 
             Dim CmdCount As OleDb.OleDbCommand
             Dim CmdUpdate As OleDb.OleDbCommand
@@ -300,40 +300,47 @@ Erro:
             Dim MBox As Boolean = False
 
             DrCount = CmdCount.ExecuteReader()
-            While DrCount.Read
+            Using DrCount
+                While DrCount.Read
 
-                'Limpa arrayList
-                ArrA.Clear()
-
-                'destinatários
-                ArrA.Add(DrCount("email"))
-                ' A test address replaces the member's address, and the loop leaves after the
-                ' first row, so test mode handles at most one member per notice.
-                If EmailTeste.Length > 0 Then
+                    'Limpa arrayList
                     ArrA.Clear()
-                    ArrA.Add(EmailTeste)
-                End If
 
-                'TRACKING MYSQL ===============
-                CmdUpdate.CommandText = vSQL
-                CmdUpdate.ExecuteNonQuery()
-                ' Every row holds the thread for five seconds. DoEvents then processes the pending
-                ' window messages.
-                Threading.Thread.Sleep(5000)
-                Application.DoEvents()
-                '=============================
+                    'destinatários
+                    ArrA.Add(DrCount("email"))
+                    ' A test address replaces the member's address, and the loop leaves after the
+                    ' first row, so test mode handles at most one member per notice.
+                    If EmailTeste.Length > 0 Then
+                        ArrA.Clear()
+                        ArrA.Add(EmailTeste)
+                    End If
 
-                conta = conta + 1
-                If EmailTeste.Length > 0 Then Exit While
+                    'TRACKING MYSQL ===============
+                    ' The notice is recorded in the member's AvisosVencimento row of the current month.
+                    CmdUpdate.CommandText = "DECLARE @Codigo int = ?; DECLARE @MesAno varchar(7) = FORMAT(GETDATE(), 'MM-yyyy');" &
+                        " IF EXISTS (SELECT * FROM AvisosVencimento WHERE Codigo=@Codigo And MesAno=@MesAno) UPDATE AvisosVencimento SET A" & NumAviso & "=1 WHERE Codigo=@Codigo And MesAno=@MesAno" &
+                        " ELSE INSERT INTO AvisosVencimento (Codigo, MesAno, A" & NumAviso & ") VALUES (@Codigo, @MesAno, 1)"
+                    CmdUpdate.Parameters.Clear()
+                    CmdUpdate.Parameters.AddWithValue("?", DrCount("codigo"))
+                    CmdUpdate.ExecuteNonQuery()
+                    ' Every row holds the thread for five seconds. DoEvents then processes the pending
+                    ' window messages.
+                    Threading.Thread.Sleep(5000)
+                    Application.DoEvents()
+                    '=============================
 
-                ' conta starts again on every call, so one run can send up to three times
-                ' MaximoEmails, one batch per notice.
-                If conta = Val(MaximoEmails) Then
-                    Exit While
-                End If
+                    conta = conta + 1
+                    If EmailTeste.Length > 0 Then Exit While
 
-            End While
-            DrCount.Close()
+                    ' conta starts again on every call, so one run can send up to three times
+                    ' MaximoEmails, one batch per notice.
+                    If conta = Val(MaximoEmails) Then
+                        Exit While
+                    End If
+
+                End While
+                DrCount.Close()
+            End Using
 
             CmdCount = Nothing
             CmdUpdate = Nothing
