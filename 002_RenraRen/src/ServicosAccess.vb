@@ -118,45 +118,48 @@ Module ServicosAccess
 
         pData = ""
         pNomeFicheiro = "AGENDA.TXT"
-        Dim vStreamWriter As StreamWriter = New StreamWriter(pDirectorio & "\" & pNomeFicheiro)
-        pQuerySQL = ""
-        pQuerySQL = pQuerySQL & " SELECT        dbo.Agenda.ID_Agenda, dbo.Agenda.Data, dbo.Agenda.DataHora, dbo.Agenda.DataEfetuado, dbo.Agenda.Tarefa, dbo.Agenda.Entidade, dbo.Agenda.id_Entidade, dbo.Agenda.Nome_Entidade, dbo.Agenda.id_Alerta,"
-        pQuerySQL = pQuerySQL & " dbo.Agenda.id_User, dbo.Agenda.id_UserMarc, dbo.Agenda.id_UserAlt, dbo.Agenda.id_UserPrivada, dbo.Agenda.Privada, dbo.Agenda.Prioridade, dbo.Agenda.Efectuado, dbo.Agenda.Desmarcado,"
-        pQuerySQL = pQuerySQL & " dbo.Agenda.Eliminado, dbo.Agenda.Observacao, dbo.Agenda.DataHoraRegisto, dbo.Alertas.Descricao"
-        pQuerySQL = pQuerySQL & " FROM            dbo.Agenda INNER JOIN"
-        pQuerySQL = pQuerySQL & "          dbo.Alertas ON dbo.Agenda.id_Alerta = dbo.Alertas.ID_Alerta"
-        ' The window runs from yesterday through tomorrow inclusive, by date only, using the
-        ' database server's clock. Style 105 reads text as dd-mm-yyyy, so it matters only if Data
-        ' is stored as text.
-        pQuerySQL = pQuerySQL & " WHERE        (CONVERT(date, dbo.Agenda.Data, 105) >= CONVERT(date, DATEADD(DAY, - 1, GETDATE()), 105)) AND (CONVERT(date, dbo.Agenda.Data, 105) <= CONVERT(date, DATEADD(DAY, 1, GETDATE()), 105)) AND "
-        ' Only entries for user 1 that are not cancelled, deleted or done are exported.
-        pQuerySQL = pQuerySQL & " (dbo.Agenda.id_User = 1) AND (dbo.Agenda.Desmarcado = 0) AND (dbo.Agenda.Eliminado = 0) AND (dbo.Agenda.Efectuado = 0)"
-        pQuerySQL = pQuerySQL & " ORDER BY dbo.Alertas.Descricao"
-        cmdSQL = New OleDbCommand(pQuerySQL, vConexao)
-        vDataReader = cmdSQL.ExecuteReader()
+        Using vStreamWriter As StreamWriter = New StreamWriter(pDirectorio & "\" & pNomeFicheiro)
+            pQuerySQL = ""
+            pQuerySQL = pQuerySQL & " SELECT        dbo.Agenda.ID_Agenda, dbo.Agenda.Data, dbo.Agenda.DataHora, dbo.Agenda.DataEfetuado, dbo.Agenda.Tarefa, dbo.Agenda.Entidade, dbo.Agenda.id_Entidade, dbo.Agenda.Nome_Entidade, dbo.Agenda.id_Alerta,"
+            pQuerySQL = pQuerySQL & " dbo.Agenda.id_User, dbo.Agenda.id_UserMarc, dbo.Agenda.id_UserAlt, dbo.Agenda.id_UserPrivada, dbo.Agenda.Privada, dbo.Agenda.Prioridade, dbo.Agenda.Efectuado, dbo.Agenda.Desmarcado,"
+            pQuerySQL = pQuerySQL & " dbo.Agenda.Eliminado, dbo.Agenda.Observacao, dbo.Agenda.DataHoraRegisto, dbo.Alertas.Descricao"
+            pQuerySQL = pQuerySQL & " FROM            dbo.Agenda INNER JOIN"
+            pQuerySQL = pQuerySQL & "          dbo.Alertas ON dbo.Agenda.id_Alerta = dbo.Alertas.ID_Alerta"
+            ' The window runs from yesterday through tomorrow inclusive, by date only, using the
+            ' database server's clock. Style 105 reads text as dd-mm-yyyy, so it matters only if Data
+            ' is stored as text.
+            pQuerySQL = pQuerySQL & " WHERE        (CONVERT(date, dbo.Agenda.Data, 105) >= CONVERT(date, DATEADD(DAY, - 1, GETDATE()), 105)) AND (CONVERT(date, dbo.Agenda.Data, 105) <= CONVERT(date, DATEADD(DAY, 1, GETDATE()), 105)) AND "
+            ' Only entries for user 1 that are not cancelled, deleted or done are exported.
+            pQuerySQL = pQuerySQL & " (dbo.Agenda.id_User = 1) AND (dbo.Agenda.Desmarcado = 0) AND (dbo.Agenda.Eliminado = 0) AND (dbo.Agenda.Efectuado = 0)"
+            pQuerySQL = pQuerySQL & " ORDER BY dbo.Alertas.Descricao"
+            cmdSQL = New OleDbCommand(pQuerySQL, vConexao)
+            vDataReader = cmdSQL.ExecuteReader()
+            Using vDataReader
 
-        While vDataReader.Read()
-            ' Concatenating with String.Empty turns a DBNull column into an empty field instead of
-            ' raising an error.
-            vCampos(1) = String.Empty & vDataReader.Item("data")
-            vCampos(2) = String.Empty & vDataReader.Item("tarefa")
-            vCampos(3) = String.Empty & vDataReader.Item("nome_entidade")
-            vCampos(4) = String.Empty & vDataReader.Item("descricao")
-            ' The export time is formatted with the current culture when it is concatenated, so
-            ' its layout follows the machine's regional settings.
-            vCampos(5) = Now()
-            pData = ""
-            ' Index 0 of vCampos is never filled; the fields run from 1.
-            For i As Integer = 1 To 5
-                pData = pData & vCampos(i) & ";"
-            Next
-            vStreamWriter.WriteLine(pData)
-        End While
-        vDataReader.Close()
-        cmdSQL = Nothing
-        ' The file must be closed before the upload so that all lines are flushed to disk.
-        vStreamWriter.Close()
-        vStreamWriter.Dispose()
+                While vDataReader.Read()
+                    ' Concatenating with String.Empty turns a DBNull column into an empty field instead of
+                    ' raising an error.
+                    vCampos(1) = String.Empty & vDataReader.Item("data")
+                    vCampos(2) = String.Empty & vDataReader.Item("tarefa")
+                    vCampos(3) = String.Empty & vDataReader.Item("nome_entidade")
+                    vCampos(4) = String.Empty & vDataReader.Item("descricao")
+                    ' The export time is formatted with the current culture when it is concatenated, so
+                    ' its layout follows the machine's regional settings.
+                    vCampos(5) = Now()
+                    pData = ""
+                    ' Index 0 of vCampos is never filled; the fields run from 1.
+                    For i As Integer = 1 To 5
+                        pData = pData & vCampos(i) & ";"
+                    Next
+                    vStreamWriter.WriteLine(pData)
+                End While
+                vDataReader.Close()
+            End Using
+            cmdSQL = Nothing
+            ' The file must be closed before the upload so that all lines are flushed to disk.
+            vStreamWriter.Close()
+            vStreamWriter.Dispose()
+        End Using
 
         ' The same three encrypted settings feed both uploads; they are read and decrypted on
         ' every call.
@@ -169,10 +172,10 @@ Module ServicosAccess
         pEndereco = pEndereco
         Dim pResultadoTransf As Boolean
 
-        ' pResultadoTransf is not used in the return value.
+        ' pResultadoTransf is the return value.
         pResultadoTransf = Main.TransferirParaFTP(pNomeFicheiro, pUSerFTP, pPwd, pEndereco)
 
-        ServiceMGagenda = True
+        ServiceMGagenda = pResultadoTransf
     End Function
     ''' <summary>
     ''' Writes APP.txt with datavencimento;codcliente;nome;export time; for each unsettled xxapp
@@ -188,28 +191,29 @@ Module ServicosAccess
         Dim A As Boolean
         pData = ""
         pNomeFicheiro = "APP.txt"
-        Dim vStreamWriter As StreamWriter = New StreamWriter(pDirectorio & "\" & pNomeFicheiro)
-        ' liquidado=false is written as a boolean literal, so the provider must accept that
-        ' syntax.
-        pQuerySQL = "select * from xxapp where liquidado=false"
-        cmdSQL = New OleDbCommand(pQuerySQL, vConexao)
-        vDataReader = cmdSQL.ExecuteReader()
+        Using vStreamWriter As StreamWriter = New StreamWriter(pDirectorio & "\" & pNomeFicheiro)
+            ' liquidado=false is written as a boolean literal, so the provider must accept that
+            ' syntax.
+            pQuerySQL = "select * from xxapp where liquidado=false"
+            cmdSQL = New OleDbCommand(pQuerySQL, vConexao)
+            vDataReader = cmdSQL.ExecuteReader()
 
-        While vDataReader.Read()
-            vCampos(1) = String.Empty & vDataReader.Item("datavencimento")
-            vCampos(2) = String.Empty & vDataReader.Item("codcliente")
-            vCampos(3) = String.Empty & vDataReader.Item("nome")
-            vCampos(4) = Now()
-            pData = ""
-            For i As Integer = 1 To 4
-                pData = pData & vCampos(i) & ";"
-            Next
-            vStreamWriter.WriteLine(pData)
-        End While
-        vDataReader.Close()
-        cmdSQL = Nothing
-        vStreamWriter.Close()
-        vStreamWriter.Dispose()
+            While vDataReader.Read()
+                vCampos(1) = String.Empty & vDataReader.Item("datavencimento")
+                vCampos(2) = String.Empty & vDataReader.Item("codcliente")
+                vCampos(3) = String.Empty & vDataReader.Item("nome")
+                vCampos(4) = Now()
+                pData = ""
+                For i As Integer = 1 To 4
+                    pData = pData & vCampos(i) & ";"
+                Next
+                vStreamWriter.WriteLine(pData)
+            End While
+            vDataReader.Close()
+            cmdSQL = Nothing
+            vStreamWriter.Close()
+            vStreamWriter.Dispose()
+        End Using
 
         Dim pUSerFTP As String = XML.LerSettingsXML("Settings/MG/Global/UserFTP", Main.pDirectorio)
         Dim pPwd As String = XML.LerSettingsXML("Settings/MG/Global/Pwd", Main.pDirectorio)
@@ -222,7 +226,7 @@ Module ServicosAccess
 
         pResultadoTransf = Main.TransferirParaFTP(pNomeFicheiro, pUSerFTP, pPwd, pEndereco)
 
-        ServiceMGapp = True
+        ServiceMGapp = pResultadoTransf
     End Function
     ''' <summary>
     ''' Unlike the other two exports, the target folder and file name come from the service's own
@@ -242,32 +246,33 @@ Module ServicosAccess
         pPathFicheiro = Main.DesEncripta(pPathFicheiro)
         pNomeFicheiro = mySQLBD.LerListSettings(vParametros, "NomeFicheiro")
         pNomeFicheiro = Main.DesEncripta(pNomeFicheiro)
-        Dim vStreamWriter As StreamWriter = New StreamWriter(pPathFicheiro & "\" & pNomeFicheiro)
-        ' Rows with numcliente zero or below are left out.
-        pQuerySQL = "select numcliente, nome, email, sexo, inactivo from atletas where numcliente > 0"
-        cmdSQL = New OleDbCommand(pQuerySQL, vConexao)
-        vDataReader = cmdSQL.ExecuteReader()
+        Using vStreamWriter As StreamWriter = New StreamWriter(pPathFicheiro & "\" & pNomeFicheiro)
+            ' Rows with numcliente zero or below are left out.
+            pQuerySQL = "select numcliente, nome, email, sexo, inactivo from atletas where numcliente > 0"
+            cmdSQL = New OleDbCommand(pQuerySQL, vConexao)
+            vDataReader = cmdSQL.ExecuteReader()
 
-        While vDataReader.Read()
-            vCampos(1) = String.Empty & vDataReader.Item("numcliente")
-            vCampos(2) = String.Empty & vDataReader.Item("nome")
-            vCampos(3) = String.Empty & vDataReader.Item("email")
-            vCampos(4) = String.Empty & vDataReader.Item("sexo")
-            vCampos(5) = String.Empty & vDataReader.Item("inactivo")
-            pData = ""
-            For i As Integer = 1 To 5
-                pData = pData & vCampos(i) & ";"
-            Next
-            ' Drops the trailing semicolon, which the other exports keep. For example,
-            ' "7;Ana;a@x;F;False;" becomes "7;Ana;a@x;F;False". The line always holds at least
-            ' five semicolons, so the Substring length is never negative.
-            pData = pData.Substring(0, Len(pData) - 1)
-            vStreamWriter.WriteLine(pData)
-        End While
-        vDataReader.Close()
-        cmdSQL = Nothing
-        vStreamWriter.Close()
-        vStreamWriter.Dispose()
+            While vDataReader.Read()
+                vCampos(1) = String.Empty & vDataReader.Item("numcliente")
+                vCampos(2) = String.Empty & vDataReader.Item("nome")
+                vCampos(3) = String.Empty & vDataReader.Item("email")
+                vCampos(4) = String.Empty & vDataReader.Item("sexo")
+                vCampos(5) = String.Empty & vDataReader.Item("inactivo")
+                pData = ""
+                For i As Integer = 1 To 5
+                    pData = pData & vCampos(i) & ";"
+                Next
+                ' Drops the trailing semicolon, which the other exports keep. For example,
+                ' "7;Ana;a@x;F;False;" becomes "7;Ana;a@x;F;False". The line always holds at least
+                ' five semicolons, so the Substring length is never negative.
+                pData = pData.Substring(0, Len(pData) - 1)
+                vStreamWriter.WriteLine(pData)
+            End While
+            vDataReader.Close()
+            cmdSQL = Nothing
+            vStreamWriter.Close()
+            vStreamWriter.Dispose()
+        End Using
 
         Service000540_1 = True
     End Function
