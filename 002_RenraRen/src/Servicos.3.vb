@@ -12,7 +12,7 @@ Partial Module Servicos
 
         Dim vFicheiro As String = "Log.txt"
 
-        Dim oWrite As StreamWriter = New StreamWriter(My.Application.Info.DirectoryPath & "\" & vFicheiro)
+        Using oWrite As StreamWriter = New StreamWriter(My.Application.Info.DirectoryPath & "\" & vFicheiro)
 
         Dim vhist As String
         Dim vIDservice As Integer = 0
@@ -58,6 +58,7 @@ Partial Module Servicos
                 MsgBox("Não abriu BD mySQL", MsgBoxStyle.Information)
             End If
         End If
+        End Using
 
         Return True
 

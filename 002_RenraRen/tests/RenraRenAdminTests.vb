@@ -217,7 +217,8 @@ Public Class RenraRenAdminTests
 
     ' Of the active services of this unit, the one whose LastExecute + Periodo is past runs (33
     ' sends its KPIs to the receiver here) and is stamped; one not yet due, an inactive one and
-    ' another unit's are left as they were.
+    ' another unit's are left as they were. A tick before, while this installation's database could not
+    ' be opened, runs nothing and leaves the log file free for the next tick.
     <Fact>
     Public Sub RA6_ServiceManager_CorreEMarcaSoOsServicosDevidosDestaUnidade()
         Dim vCentroAntes = Main.pCentroLocal
@@ -233,6 +234,15 @@ Public Class RenraRenAdminTests
             Dim vOutraUnidade = InserirServico(97, 9002, 1, 60, vAntes)
             Main.pDirectorio = Global.RenraRen.My.MyProject.Application.Info.DirectoryPath
             Main.pCentroLocal = vUnidade
+            Dim vConfig As New System.Xml.XmlDocument
+            vConfig.Load(Main.pDirectorio & "/Config.xml")
+            vConfig.SelectSingleNode("Settings/Global/NomeBDMySQLLocal").InnerText = Main.Encripta("renraren_nao_existe")
+            Directory.CreateDirectory("/tmp/hc-ra6")
+            vConfig.Save("/tmp/hc-ra6/Config.xml")
+            Main.pDirectorio = "/tmp/hc-ra6"
+            Servicos.ServiceManager()
+            Main.pDirectorio = Global.RenraRen.My.MyProject.Application.Info.DirectoryPath
+            Directory.Delete("/tmp/hc-ra6", True)
 
             Servicos.ServiceManager()
 
