@@ -276,9 +276,9 @@ Partial Module Servicos
 
                 vSQL = "select max(ID_TornBloqueios) from TornBloqueios"
                 cmdUpdate.CommandText = vSQL
-                vtotal = cmdUpdate.ExecuteScalar + 1
+                vtotal = Val("" & cmdUpdate.ExecuteScalar) + 1
 
-                vSQL = "set dateformat dmy insert into TornBloqueios (ID_TornBloqueios, id_Cliente, id_userBloqueio, NomeOperador, BloqueioTornObs, TipoBloqueioTorn, DataRegisto, DataOrdem, id_PagTotais, Centro, Sinc, HoraSinc) values (" & vtotal & "," & vClienteID & ",99,'ADMIN','" & vMensagem & "',1,'" & String.Format(Now, "dd-MM-yyyy hh:mm:ss") & "','" & String.Format(Now, "dd-MM-yyyy hh:mm:ss") & "',88888,1,0,GetDate())"
+                vSQL = "set dateformat dmy insert into TornBloqueios (ID_TornBloqueios, id_Cliente, id_userBloqueio, NomeOperador, BloqueioTornObs, TipoBloqueioTorn, DataRegisto, DataOrdem, id_PagTotais, Centro, Sinc, HoraSinc) values (" & vtotal & "," & vClienteID & ",99,'ADMIN','" & vMensagem & "',1,'" & Format(Now, "dd-MM-yyyy HH:mm:ss") & "','" & Format(Now, "dd-MM-yyyy HH:mm:ss") & "',88888,1,0,GetDate())"
                 cmdUpdate.CommandText = vSQL
                 cmdUpdate.ExecuteNonQuery()
 

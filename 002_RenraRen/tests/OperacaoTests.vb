@@ -71,8 +71,9 @@ Public Class OperacaoTests
 
     ' Service 15: a client inside longer than MinutosMaximo on a plan of GrupoBloquear is blocked at
     ' the turnstile (a TornBloqueios row and the client's BloqueioTorn); one inside for less time,
-    ' one on another group's plan and one already blocked are left alone. The code compares times of
-    ' day on its connection's clock, which reads noon for the run, so that the test passes at any hour.
+    ' one on another group's plan and one already blocked are left alone. The first block into an empty
+    ' TornBloqueios (as on a new club) is number 1, a later one the highest plus one. The code compares
+    ' times of day on its connection's clock, which reads noon for the run, so that the test passes at any hour.
     <Fact>
     Public Sub Servico15_BloqueiaOTorniqueteDeQuemEstaDentroHaMaisTempo()
         Agendar(15, pCentroLocal, Now.AddMinutes(-10), "MinutosMaximo", "90", "GrupoBloquear", "97")
@@ -81,18 +82,21 @@ Public Class OperacaoTests
         Atleta(9702, "Bruno Recente")
         Atleta(9703, "Carla Natacao")
         Atleta(9704, "Duarte Bloqueado", "BloqueioTorn=1, BloqueioTornObs='antes'")
+        Atleta(9705, "Eva Seguinte")
         Dim vLigacao = vConexao.GetType().GetField("Motor", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(vConexao).Ligacao
         Dim vRelogio As New MySqlCommand("set @hcZona = @@time_zone; set time_zone = @p0; select now()", vLigacao)
         vRelogio.Parameters.AddWithValue("@p0", (12 - CDate(TestDb.Scalar("HC", "select utc_timestamp()")).Hour).ToString("+00;-00") & ":00")
+        Dim vUltimo As Integer
         Try
             Dim vAgora As Date = vRelogio.ExecuteScalar
             Dim vHoraLonga = New Date(1900, 1, 1).Add(vAgora.AddMinutes(-120).TimeOfDay)
             Dim vHoraCurta = New Date(1900, 1, 1).Add(vAgora.AddMinutes(-30).TimeOfDay)
             TestDb.Exec("HC", "insert into Entradas_Temp (Atleta, Data, Hora_Entrada, Modalidade) values (9701, curdate(), @p0, 9701), (9702, curdate(), @p1, 9701), (9703, curdate(), @p0, 9702), (9704, curdate(), @p0, 9701)",
                         vHoraLonga, vHoraCurta)
-            TestDb.Exec("HC", "insert into TornBloqueios (ID_TornBloqueios, id_Cliente, NomeOperador, DataRegisto, HoraSinc) values (@p0, 9704, 'Rita', now() - interval 1 day, now())",
-                        CInt(TestDb.Scalar("HC", "select coalesce(max(ID_TornBloqueios), 0) + 1 from TornBloqueios")))
+            vUltimo = TestDb.Scalar("HC", "select coalesce(max(ID_TornBloqueios), 0) from TornBloqueios")
 
+            Assert.True(Executar(15, pCentroLocal))
+            TestDb.Exec("HC", "insert into Entradas_Temp (Atleta, Data, Hora_Entrada, Modalidade) values (9705, curdate(), @p0, 9701)", vHoraLonga)
             Assert.True(Executar(15, pCentroLocal))
         Finally
             Call New MySqlCommand("set time_zone = @hcZona", vLigacao).ExecuteNonQuery()
@@ -100,16 +104,16 @@ Public Class OperacaoTests
 
         Dim vHoraLida As Date = TestDb.Scalar("HC", "select Hora_Entrada from Entradas_Temp where Atleta=9701")
         Dim vMensagem = "Cliente com frequência superior a 90 minutos. Entrou às " & vHoraLida
-        Dim vBloqueios = Linhas("select * from TornBloqueios where id_Cliente between 9701 and 9704 order by ID_TornBloqueios")
-        Assert.Equal({9704, 9701}, vBloqueios.Select(Function(r) CInt(r("id_Cliente"))).ToArray)
-        Dim vNovo = vBloqueios(1)
-        Assert.Equal(CInt(vBloqueios(0)("ID_TornBloqueios")) + 1, CInt(vNovo("ID_TornBloqueios")))
+        Dim vBloqueios = Linhas("select * from TornBloqueios where id_Cliente between 9701 and 9705 order by ID_TornBloqueios")
+        Assert.Equal({9701, 9705}, vBloqueios.Select(Function(r) CInt(r("id_Cliente"))).ToArray)
+        Dim vNovo = vBloqueios(0)
+        Assert.Equal({vUltimo + 1, vUltimo + 2}, vBloqueios.Select(Function(r) CInt(r("ID_TornBloqueios"))).ToArray)
         Assert.Equal({"99", "ADMIN", vMensagem, "1", "88888", "1", "False"},
                      {vNovo("id_userBloqueio").ToString, vNovo("NomeOperador"), vNovo("BloqueioTornObs"), vNovo("TipoBloqueioTorn").ToString, vNovo("id_PagTotais").ToString, vNovo("Centro").ToString, CBool(vNovo("Sinc")).ToString})
         Assert.InRange(CDate(vNovo("DataRegisto")), Now.AddMinutes(-1), Now)
         Assert.Equal(CDate(vNovo("DataRegisto")), CDate(vNovo("DataOrdem")))
-        Dim vAtletas = Linhas("select Codigo, BloqueioTorn, id_userBloqueio, BloqueioTornObs, Centro from Atletas where Codigo between 9701 and 9704 order by Codigo")
-        Assert.Equal({"True|1|" & vMensagem & "|1", "False|0||9700", "False|0||9700", "True|0|antes|9700"},
+        Dim vAtletas = Linhas("select Codigo, BloqueioTorn, id_userBloqueio, BloqueioTornObs, Centro from Atletas where Codigo between 9701 and 9705 order by Codigo")
+        Assert.Equal({"True|1|" & vMensagem & "|1", "False|0||9700", "False|0||9700", "True|0|antes|9700", "True|1|" & vMensagem & "|1"},
                      vAtletas.Select(Function(r) CBool(r(1)) & "|" & r(2) & "|" & r(3).ToString & "|" & r(4)).ToArray)
     End Sub
 
