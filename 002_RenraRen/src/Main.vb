@@ -621,7 +621,8 @@ Erro_Carregar:
         TratarCampo = ""
         Select Case vTipo
             Case "C"
-                TratarCampo = "'" & vData & "'"
+                ' O texto vai para a base MySQL (serviço 34): plicas e barras escapadas.
+                TratarCampo = "'" & MySql.Data.MySqlClient.MySqlHelper.EscapeString("" & vData) & "'"
             Case "D"
                 If "" & vData = "" Then
                     TratarCampo = "Null"

@@ -330,6 +330,7 @@ Public Class OperacaoTests
 
     ' Service 34 copies the unit's five longest-waiting changed clients (SincDB=0, oldest HoraSinc
     ' first) to MySQL clientes, inserting new ones and updating known ones, and marks them SincDB=1.
+    ' Texts with an apostrophe (a surname, an address) are copied as they are.
     <Fact>
     Public Sub Servico34_ReplicaCincoClientesAlteradosParaOMySQL()
         Agendar(34, pCentroLocal, Now.AddMinutes(-10))
@@ -340,6 +341,7 @@ Public Class OperacaoTests
                     " Codigo_Postal='1000-001', Localidade='Lisboa', CodBar='C9751', BloqueioTorn=1, BloqueioTornObs='Pagamento', ID_Status=3, CodPerfil=2, id_userProf=7, NumVisita=15 where Codigo=9751")
         Atleta(9757, "Ja Sincronizado", "SincDB=1, HoraSinc='2000-01-01'")
         Atleta(9758, "Outra Unidade", "Centro=1, CentroLocal=1, HoraSinc='2000-01-01'")
+        TestDb.Exec("HC", "update Atletas set Morada=@p0 where Codigo=9752; update Atletas set Nome=@p1 where Codigo=9753", "Rua d'Ouro", "Rui D'Almeida")
         TestDb.Exec("renraren_unit", "insert into clientes (IDcliente, Nome, Email) values (9752, 'Nome Antigo', 'antigo@x.pt')")
 
         Assert.True(Executar(34, pCentroLocal))
@@ -354,7 +356,8 @@ Public Class OperacaoTests
                       CDate(vAna("DataCliente")).ToString("yyyy-MM-dd"), vAna("Nome"), vAna("Sexo"), CDate(vAna("DataNascimento")).ToString("yyyy-MM-dd"), vAna("Email"), vAna("Telemovel"),
                       vAna("CodigoPostal"), vAna("Localidade"), vAna("Codbar"), vAna("NotaBloqueio"), vAna("Bloqueado").ToString, vAna("NaoEnviaSMS").ToString, vAna("Centro").ToString,
                       vAna("CentroLocal").ToString, vAna("Morada").ToString, vAna("DataProspect").ToString})
-        Assert.Equal({"Cliente 2", ""}, {vClientes(1)("Nome"), vClientes(1)("Email")})
+        Assert.Equal({"Cliente 2", "", "Rua d'Ouro"}, {vClientes(1)("Nome"), vClientes(1)("Email"), vClientes(1)("Morada")})
+        Assert.Equal("Rui D'Almeida", vClientes(2)("Nome"))
     End Sub
 
     ' Service 38 hands ZALRILIX.exe (in PathZALRILIX) the first series' unexported FR/FS/NC documents
