@@ -15,10 +15,10 @@ Module XML
         Dim strcolunas() As String
         Dim Valor As String
         Dim TipoColuna As String
+        Dim objExcel As DocumentFormat.OpenXml.Packaging.SpreadsheetDocument = Nothing
         Try
 
 
-            Dim objExcel As DocumentFormat.OpenXml.Packaging.SpreadsheetDocument
             objExcel = CreateWorkbook(Ficheiro)
             Dim vAddfolha As Boolean
             vAddfolha = AddWorksheet(objExcel, NomeFolha)
@@ -54,6 +54,8 @@ Module XML
             objExcel.Dispose()
             My.Application.DoEvents()
         Catch ex As Exception
+            ' Disposed here too, so the file is not left open and locked.
+            If objExcel IsNot Nothing Then objExcel.Dispose()
             Return False
         End Try
         Return True
@@ -108,6 +110,7 @@ Module XML
         novaSheet.Name = "Folha"
         colSheets.Append(novaSheet)
         wbPart.Workbook.Save()
+        documento.Dispose()
 
         Return True
     End Function
