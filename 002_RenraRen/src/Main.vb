@@ -429,7 +429,7 @@ Erro_Carregar:
         End If
 
         ' Verifica se o último caracter é .
-        If InStr(strEmail, ".") = Len(strEmail) Then
+        If Right(strEmail, 1) = "." Then
             ValidaEmail = False
             Exit Function
         End If
@@ -479,7 +479,7 @@ Erro_Carregar:
         Dim client As New SmtpClient
         Dim Mail As New MailMessage
 
-        pEmailTo = vUserNotificaEmail
+        Dim vEmailTo As String = vUserNotificaEmail
 
         client.Credentials = New System.Net.NetworkCredential(pEmailFrom, pEmailPwd)
         client.Host = pEmailHost
@@ -487,7 +487,7 @@ Erro_Carregar:
         client.EnableSsl = False
 
         Mail.From = New MailAddress(pEmailFrom)
-        Mail.To.Add(pEmailTo)
+        Mail.To.Add(vEmailTo)
 
         Mail.Subject = vSubject
         Mail.IsBodyHtml = vHTML
