@@ -13,6 +13,7 @@ Public Class frmAlterarSetting
         regEncriptado = Base.ListViewContas.Items(listaidx).SubItems(1).Text
 
         If AbrirMYSQL(3, regEncriptado) Then
+            Try
             Valor = txtValor.Text
             ' When ticked, the stored value is the Encripta output, not the typed text.
             If CheckBox1.Checked Then
@@ -27,7 +28,9 @@ Public Class frmAlterarSetting
             cr.Parameters.AddWithValue("@valor", Valor)
             cr.Parameters.AddWithValue("@id", txtID.Text)
             cr.ExecuteNonQuery()
+            Finally
             FecharMYSQL()
+            End Try
         End If
         ' The form closes whether or not AbrirMYSQL succeeded.
         Me.Close()

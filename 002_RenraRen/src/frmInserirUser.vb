@@ -19,6 +19,7 @@ Public Class frmInserirUser
         sBdName = Base.ListViewContas.Items(slinha).SubItems(1).Text
         sPwd = Main.Encripta(txtPassword.Text)
         If AbrirMYSQL(1, sBdName) Then
+            Try
 
 
             sSql = ""
@@ -65,7 +66,9 @@ Public Class frmInserirUser
             Next
 
 
+            Finally
             FecharMYSQL()
+            End Try
         End If
 
 
