@@ -38,7 +38,7 @@ Module mBD
                 Dim vCommand As New SqlCommand(vSQL, vCnn)
                 GetScalar = vCommand.ExecuteScalar()
             Catch ex As Exception
-                GetScalar = Nothing
+                Throw
             End Try
         End Function
 
@@ -47,7 +47,7 @@ Module mBD
                 Dim vCommand As New SqlCommand(vSQL, vCnn)
                 SetCommand = vCommand.ExecuteNonQuery()
             Catch ex As Exception
-                SetCommand = Nothing
+                Throw
             End Try
         End Function
 

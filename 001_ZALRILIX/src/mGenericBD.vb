@@ -60,7 +60,7 @@ Module mGenericBD
             vCommand.CommandTimeout = 60
             GetScalar = vCommand.ExecuteScalar
         Catch ex As Exception
-            GetScalar = Nothing
+            Throw
         End Try
     End Function
 
@@ -69,7 +69,7 @@ Module mGenericBD
             Dim vCommand As New MySqlCommand(vSQL, vCnn)
             GetScalarMySQL = vCommand.ExecuteScalar
         Catch ex As Exception
-            GetScalarMySQL = Nothing
+            Throw
         End Try
     End Function
 
@@ -265,12 +265,13 @@ Module mGenericBD
                 vDA.Fill(dtSettings)
             End Using
             For Each dr In dtSettings.Rows
-                vValor = dr("valor")
+                vValor = "" & dr("valor")
             Next
             If vDesincripta = 1 Then
                 vValor = DesEncripta(vValor)
             End If
         Catch ex As Exception
+            Throw
         End Try
         Return vValor
     End Function

@@ -29,7 +29,8 @@ Public Class SqlServerTests
     ' The last two digits are the centre: the first id of centre 88 is 188, the next one the
     ' highest id of the centre without its suffix plus 1 (ids of other centres don't count).
     ' Cancelling the centre starts from the highest id of all centres; Multicentro 1 gives the
-    ' highest id plus 1, with no suffix.
+    ' highest id plus 1, with no suffix. A max query that fails (on a closed connection) is an
+    ' error in mGenericBD's SQL Server and MySQL forms, not the first number handed out again.
     <Fact>
     Public Sub GetNewRegisto_SufixoDoCentro()
         Assert.Equal(188, CInt(BaseDados.GetNewRegisto("CRM", "ID_CRM", False)))
@@ -41,6 +42,11 @@ Public Class SqlServerTests
         Assert.Equal((vMaximo \ 100 + 1) * 100 + 88, CInt(BaseDados.GetNewRegisto("CRM", "ID_CRM", True)))
         mStart.ZALRILIX.Multicentro = 1
         Assert.Equal(vMaximo + 1, CInt(BaseDados.GetNewRegisto("CRM", "ID_CRM", False)))
+
+        Dim vFechada = mGenericBD.AbreBD() : vFechada.Close()
+        Assert.ThrowsAny(Of Exception)(Function() mGenericBD.GetNewRegisto("CRM", "ID_CRM", vFechada, 88, 0))
+        Dim vFechadaMySQL = mGenericBD.AbreBDmySQL("127.0.0.1", 3306, "hc", "hc", "HC") : vFechadaMySQL.Close()
+        Assert.ThrowsAny(Of Exception)(Function() mGenericBD.GetNewRegistoMySQL("CRM", "ID_CRM", vFechadaMySQL, 88, 0))
     End Sub
 
     ' An insert gets the centre and the sync columns (Sinc 0, SincWeb 0, HoraSinc the server's
@@ -62,7 +68,8 @@ Public Class SqlServerTests
         Assert.InRange(CDate(vLinha("HoraSinc")), vAntes, Now.AddSeconds(2))
     End Sub
 
-    ' A delete marks the row Eliminado and to be synchronised again; the other rows stay.
+    ' A delete marks the row Eliminado and to be synchronised again; the other rows stay. An update
+    ' through ExecutaUpdate says whether it was saved: one that takes an id in use is not.
     <Fact>
     Public Sub DeleteRegisto_MarcaEliminado()
         TestDb.Exec("HC", "insert into ListaEsperaActividades (ID_ListaEspera, IDG, Nome, Centro, Sinc, SincWeb) values (918802, 9188, 'Um', 1, 1, 1), (918803, 9188, 'Dois', 1, 1, 1)")
@@ -75,6 +82,12 @@ Public Class SqlServerTests
         Assert.False(CBool(vApagada("SincWeb")))
         Assert.Equal(88, CInt(vApagada("Centro")))
         Assert.False(CBool(TestDb.Scalar("HC", "select Eliminado from ListaEsperaActividades where ID_ListaEspera = 918803")))
+
+        Dim vCnn = BaseDados.AbreBD()
+        Assert.Equal("True", BaseDados.ExecutaUpdate(New ArrayList From {"Nome" & vbTab & "'Dois T'"}, "ListaEsperaActividades", "ID_ListaEspera = 918803", vCnn))
+        Assert.Equal("False", BaseDados.ExecutaUpdate(New ArrayList From {"ID_ListaEspera" & vbTab & "918803"}, "ListaEsperaActividades", "ID_ListaEspera = 918802", vCnn))
+        vCnn.Close()
+        Assert.Equal("Dois T", TestDb.Scalar("HC", "select Nome from ListaEsperaActividades where ID_ListaEspera = 918803"))
     End Sub
 
     ' The list for a combo: the query's id and name, led by (99999, "Todos") when asked for.
