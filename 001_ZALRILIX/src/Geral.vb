@@ -243,7 +243,7 @@ Module mGeral
             If varTerminal.Length > 0 Then
                 varCmd.Parameters.AddWithValue("@terminal", varTerminal)
             End If
-            varRetorno = varCmd.ExecuteScalar()
+            varRetorno = "" & varCmd.ExecuteScalar()
 
             Return varRetorno
 
@@ -405,7 +405,7 @@ Module mGeral
                         If Not varTerminal.Length = 0 Then
                             varSQL += "," & varTerminal & ")"
                         Else
-                            varSQL += ")"
+                            varSQL += ", NULL)"
                         End If
                     Else
                         varSQL = "update settings set valor='" & varValorSQL & "' where lower(NOMEFUNCAO)=lower('" & varFuncaoSQL & "')"

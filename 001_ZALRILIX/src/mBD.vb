@@ -260,7 +260,7 @@ Module mBD
 
             Dim vRetorno As String = ""
             Dim vComando As New OleDb.OleDbCommand(CStr(vQuery), SQLconexao)
-            vRetorno = CStr(vComando.ExecuteScalar())
+            vRetorno = "" & vComando.ExecuteScalar()
 
             vComando = Nothing
             GetDadoBD = vRetorno

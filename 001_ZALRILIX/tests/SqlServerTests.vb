@@ -105,7 +105,8 @@ Public Class SqlServerTests
     End Sub
 
     ' A setting is found by its name in any case, for the given terminal when one is given;
-    ' a missing one gives nothing.
+    ' a missing one gives nothing, one without a value (NULL) an empty text. A new setting saved
+    ' without a terminal is stored for all terminals (id_Terminal NULL).
     <Fact>
     Public Sub GetSettings_PorNomeETerminal()
         TestDb.Exec("HC", "insert into settings (NomeFuncao, Valor, id_Terminal) values ('TesteSqlSrvImpressora', 'PDF 88', 88), ('TesteSqlSrvImpressora', 'PDF 89', 89), ('TesteSqlSrvMoeda', 'EUR', NULL)")
@@ -114,6 +115,13 @@ Public Class SqlServerTests
         Assert.Equal("PDF 88", Geral.GetSettings("testesqlsrvimpressora", "88"))
         Assert.Equal("EUR", Geral.GetSettings("TESTESQLSRVMOEDA", ""))
         Assert.Equal("", "" & Geral.GetSettings("TesteSqlSrvImpressora", "90"))
+
+        TestDb.Exec("HC", "insert into settings (NomeFuncao, Valor, id_Terminal) values ('TesteSqlSrvVazia', NULL, NULL)")
+        Assert.Equal("", Geral.GetSettings("TesteSqlSrvVazia", ""))
+        Assert.Equal("", BaseDados.GetDadoBD("select Valor from settings where NomeFuncao = 'TesteSqlSrvVazia'"))
+
+        Assert.True(Geral.InserirAtualizarSetting("TesteSqlSrvGlobal", "Sim", ""))
+        Assert.Equal("Sim", TestDb.Scalar("HC", "select Valor from settings where NomeFuncao = 'TesteSqlSrvGlobal' and id_Terminal is null"))
     End Sub
 
 End Class
