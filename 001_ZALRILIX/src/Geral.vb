@@ -148,8 +148,8 @@ Module mGeral
                 End While
                 dataBaseEmail.Close()
 
-                If VemDados = False And AviseCasoFalse = True Then
-                    MsgBox("Falta configuração da conta para envio de emails.")
+                If VemDados = False Then
+                    If AviseCasoFalse = True Then MsgBox("Falta configuração da conta para envio de emails.")
                     Return False
                 End If
 
