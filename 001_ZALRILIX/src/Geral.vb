@@ -148,8 +148,8 @@ Module mGeral
                 End While
                 dataBaseEmail.Close()
 
-                If VemDados = False And AviseCasoFalse = True Then
-                    MsgBox("Falta configuração da conta para envio de emails.")
+                If VemDados = False Then
+                    If AviseCasoFalse = True Then MsgBox("Falta configuração da conta para envio de emails.")
                     Return False
                 End If
 
@@ -243,7 +243,7 @@ Module mGeral
             If varTerminal.Length > 0 Then
                 varCmd.Parameters.AddWithValue("@terminal", varTerminal)
             End If
-            varRetorno = varCmd.ExecuteScalar()
+            varRetorno = "" & varCmd.ExecuteScalar()
 
             Return varRetorno
 
@@ -405,7 +405,7 @@ Module mGeral
                         If Not varTerminal.Length = 0 Then
                             varSQL += "," & varTerminal & ")"
                         Else
-                            varSQL += ")"
+                            varSQL += ", NULL)"
                         End If
                     Else
                         varSQL = "update settings set valor='" & varValorSQL & "' where lower(NOMEFUNCAO)=lower('" & varFuncaoSQL & "')"
