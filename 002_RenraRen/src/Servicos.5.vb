@@ -48,7 +48,7 @@ Partial Module Servicos
             strSql = " DECLARE @MyData Date;"
             strSql += " SET @MyData = DATEADD(d, -1, getdate());"
             strSql += " select Atletas.NumCliente, Atletas.Nome, Atletas.Telefone, Atletas.Telemovel, Atletas.Email, CCAulas.Nome As NomeAula, "
-            strSql += " format(CCMarcacoesWeb.Data, 'dd-MM-yyyy') AS DiaAula, FORMAT(CCMarcacoesWeb.Hora, 'hh:mm') AS HoraAula"
+            strSql += " format(CCMarcacoesWeb.Data, 'dd-MM-yyyy') AS DiaAula, FORMAT(CCMarcacoesWeb.Hora, 'HH:mm') AS HoraAula"
             strSql += " From dbo.CCMarcacoesWeb "
             strSql += " INNER Join CCAulas ON CCMarcacoesWeb.CodigoAula = CCAulas.IDA "
             strSql += " INNER Join Atletas ON CCMarcacoesWeb.CodigoCliente = Atletas.Codigo"
@@ -321,8 +321,8 @@ Partial Module Servicos
             Dim vListTo As New ArrayList : vListTo.Add(eTo)
             Dim vListAnexos As New ArrayList : vListAnexos.Add(pDirectorio & "\" & vFileName)
             erro = SendEmail(Mensagem, Assunto, vNomeDestin, vListTo, eFrom, eUser, ePwd, ePort, eHost, "", vListAnexos, True, eBcc)
-            ' The email path returns True whatever SendEmail reports in erro.
-            vTransfZeus = True
+            ' The email path returns True only when SendEmail reports no error in erro.
+            vTransfZeus = (erro = "")
         End If
         Return vTransfZeus
     End Function
@@ -388,8 +388,8 @@ Partial Module Servicos
                 vListSQL.Add("id_Cliente" & vbTab & vIDcliente)
                 vListSQL.Add("NumFicha" & vbTab & vNumFicha)
                 vListSQL.Add("PermiteEditarPT" & vbTab & "0")
-                vListSQL.Add("DataFicha" & vbTab & "'" & String.Format(Now, "dd-MM-yyyy hh:mm:ss") & "'")
-                vListSQL.Add("DataFim" & vbTab & "'" & String.Format(vDataFica, "dd-MM-yyyy hh:mm:ss") & "'")
+                vListSQL.Add("DataFicha" & vbTab & "'" & Now.ToString("dd-MM-yyyy HH:mm:ss") & "'")
+                vListSQL.Add("DataFim" & vbTab & "'" & vDataFica.ToString("dd-MM-yyyy HH:mm:ss") & "'")
                 vListSQL.Add("id_User" & vbTab & vIDuser)
                 vListSQL.Add("id_userProf" & vbTab & vIDuser)
                 vListSQL.Add("NumSessoes" & vbTab & vnumSessoes)

@@ -151,7 +151,7 @@ Public Class EmailTests
     End Sub
 
     ' Service 27: an XLSX (sheet Folha1) of this centre's bookings from yesterday on that the booking
-    ' service cancelled itself, ordered by day and hour (date cells, 12-hour 'hh:mm'), mailed to EmailDestino.
+    ' service cancelled itself, ordered by day and hour (date cells, 24-hour 'HH:mm'), mailed to EmailDestino.
     <Fact>
     Public Sub Servico27_EnviaExcelDasMarcacoesDesmarcadasAutomaticamente()
         TestDb.Exec("HC", "insert into CCAulas (IDA, Nome) values (9831, 'Zumba'), (9832, 'Body Pump');" &
@@ -174,8 +174,8 @@ Public Class EmailTests
         Assert.Contains("Segue anexo Excel com clientes que não compareceram à aula que marcaram", vMensagem.Texto)
         Dim vLinhas = Folha(vMensagem.Anexos("ClientesComFaltaAula.xlsx"), "Folha1")
         Assert.Equal({New String() {"numcliente", "nome", "telemovel", "email", "Aula", "Dia", "Hora"},
-                      New String() {"97321", "Duarte Sá", "913000001", "duarte73@example.test", "Body Pump", Today.AddDays(-1).ToOADate().ToString(), "07:05"},
-                      New String() {"97321", "Duarte Sá", "913000001", "duarte73@example.test", "Zumba", Today.ToOADate().ToString(), "02:30"}}, vLinhas)
+                      New String() {"97321", "Duarte Sá", "913000001", "duarte73@example.test", "Body Pump", Today.AddDays(-1).ToOADate().ToString(), "19:05"},
+                      New String() {"97321", "Duarte Sá", "913000001", "duarte73@example.test", "Zumba", Today.ToOADate().ToString(), "14:30"}}, vLinhas)
     End Sub
 
 #Region "Service 31"

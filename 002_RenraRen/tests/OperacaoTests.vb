@@ -305,6 +305,20 @@ Public Class OperacaoTests
         Dim vCRM = Linhas("select id_Cliente, Entidade, id_userResp, id_User, Observacao, Imprimir, Origem, Auto, Centro from CRM where id_Cliente between 9741 and 9745 order by id_Cliente")
         Assert.Equal({"9741 C 7 7 Programa de Treino nº 1 atribuído automaticamente. True 1 True 1", "9742 C 7 7 Programa de Treino nº 1 atribuído automaticamente. True 1 True 1"},
                      vCRM.Select(Function(r) String.Join(" ", r(0), r(1), r(2), r(3), r(4), CBool(r(5)), r(6), CBool(r(7)), r(8))).ToArray)
+
+        ' A run under a culture that writes dates month first, on a 12-hour clock, stores the same dates.
+        Atleta(9746, "Filipa Cultura", "Sexo='F'")
+        Dim vCultura = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            Assert.True(Executar(30, pCentroLocal))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = vCultura
+        End Try
+        Dim vFilipa = Linhas("select * from FichaTreino where id_Cliente=9746")
+        Assert.Single(vFilipa)
+        Assert.InRange(CDate(vFilipa(0)("DataFicha")), Now.AddMinutes(-1), Now)
+        Assert.Equal(CDate(vFilipa(0)("DataFicha")).AddDays(30), CDate(vFilipa(0)("DataFim")))
     End Sub
 
     ' Service 33 pushes the unit's KPIs to the FitnessKPI service at the Servidor setting, with the
