@@ -141,10 +141,10 @@ Partial Module Servicos
                             Dim vAno_Mes As String = Left(vArrayLinha, 7)
                             If vAno_Mes = vAnoMesPos Then
                                 Dim vArrayLinhaDividida As String() = vArrayLinha.Split(";")
-                                ' Amounts were stored with dots. The dots go back to commas before
-                                ' CDbl, which parses with the current culture's decimal separator.
-                                rowArray1 = CDbl(Replace(vArrayLinhaDividida(1), ".", ","))
-                                rowArray1SemIVA = CDbl(Replace(vArrayLinhaDividida(2), ".", ","))
+                                ' Amounts were stored with dots. Val reads the dot as the decimal
+                                ' separator whatever the current culture.
+                                rowArray1 = Val(vArrayLinhaDividida(1))
+                                rowArray1SemIVA = Val(vArrayLinhaDividida(2))
                                 Exit For
                             End If
                         Next
@@ -161,8 +161,8 @@ Partial Module Servicos
                             Dim vAno_Mes As String = Left(vArrayLinha, 7)
                             If vAno_Mes = vAnoMesPos Then
                                 Dim vArrayLinhaDividida As String() = vArrayLinha.Split(";")
-                                rowArray2 = CDbl(Replace(vArrayLinhaDividida(1), ".", ","))
-                                rowArray2SemIVA = CDbl(Replace(vArrayLinhaDividida(2), ".", ","))
+                                rowArray2 = Val(vArrayLinhaDividida(1))
+                                rowArray2SemIVA = Val(vArrayLinhaDividida(2))
                                 Exit For
                             End If
                         Next
@@ -378,6 +378,8 @@ Partial Module Servicos
                 cmdInscritos.CommandText = sqlQueryDelete
                 readerInscritos = cmdInscritos.ExecuteReader()
 
+                ' The detail rows go under id 41, apart from the summary row of id 4.
+                queryId = 41
                 Dim vTexto As String
                 While readerInscritos.Read()
                     ' Each row expands into nine label/value rows with fixed ordem 1 to 9: eight
@@ -426,10 +428,6 @@ Partial Module Servicos
                     vTexto = "Total," & readerInscritos("Total")
                     sqlQueryDelete = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vTexto & "', " & vOrdem & ")"
                     vListSQL.Add(sqlQueryDelete)
-
-                    ' The first row of GetQuery(5) is written under id 4, beside the summary row;
-                    ' only later rows go under id 41.
-                    queryId = 41
                 End While
                 readerInscritos.Close()
                 'FIM - Idades

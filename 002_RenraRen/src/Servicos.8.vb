@@ -219,8 +219,10 @@ Partial Module Servicos
 
             strSQL = strSQL & "select top 1 data from recibos where CentroLocal=" & pCentroLocal & " and numero>0 order by data"
             mycmd.CommandText = strSQL
-            ' The start year is taken from the oldest receipt of this centre with numero>0.
-            Dim primeiraDATA As Date = mycmd.ExecuteScalar
+            ' The start year is taken from the oldest receipt of this centre with numero>0, or is
+            ' the current year while the centre has none.
+            Dim vPrimeira As Object = mycmd.ExecuteScalar
+            Dim primeiraDATA As Date = If(IsDate(vPrimeira), vPrimeira, Now)
             Dim ano As Integer = Year(primeiraDATA)
             Dim strsqlMySql As String
             Dim lista As String

@@ -80,7 +80,8 @@ Public Class AnaliticaTests
 #End Region
 
     ' Service 1: gains and losses per month with the revenue per active member (1), age bands per
-    ' month (2), members by sex (3) and today's age bands (4); duplicate opening rows cleaned first.
+    ' month (2), members by sex (3) and today's age bands (4, each band under 41); duplicate opening
+    ' rows cleaned first.
     <Fact>
     Public Sub Servico1_PublicaInscritosPorMesSexoEIdade()
         Limpar()
@@ -133,8 +134,22 @@ Public Class AnaliticaTests
                           vMes1 & "Idade 41-50,0,0", vMes1 & "Idade 51-60,0,0", vMes1 & "Idade 61-70,0,0", vMes1 & "Idade > 70,1,0"}.ToList(), vIdades.GetRange(8, 8))
             Assert.Equal(vM2.Year & "," & vM2.Month & "," & AnoMes(vM2) & ",Idade 31-40,0,1", vIdades(19))
             Assert.Equal({"Feminino, 2", "Masculino, 1"}.ToList(), Publicado(3).OrderBy(Function(x) x).ToList())
-            Assert.Equal({"0, 1, 0, 1, 0, 0, 0, 1, 3", "Idade < 16,0", "Idade 16-20,1", "Idade 21-30,0", "Idade 31-40,1", "Idade 41-50,0",
-                          "Idade 51-60,0", "Idade 61-70,0", "Idade > 70,1", "Total,3"}.ToList(), Publicado(4))
+            Assert.Equal({"0, 1, 0, 1, 0, 0, 0, 1, 3"}.ToList(), Publicado(4))
+            Assert.Equal({"Idade < 16,0", "Idade 16-20,1", "Idade 21-30,0", "Idade 31-40,1", "Idade 41-50,0",
+                          "Idade 51-60,0", "Idade 61-70,0", "Idade > 70,1", "Total,3"}.ToList(), Publicado(41))
+
+            ' Run again, on the same data, under a culture whose decimal separator is a dot: the
+            ' same rows.
+            Dim vInscritos = SemPrimeiro(Publicado(1))
+            TestDb.Exec("HC", "update Atletas set Sexo=NULL where Codigo=961003")
+            Dim vCultura = Threading.Thread.CurrentThread.CurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+            Try
+                Assert.True(Executar(1, C))
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = vCultura
+            End Try
+            Assert.Equal(vInscritos, SemPrimeiro(Publicado(1)))
         Finally
             Limpar()
         End Try
@@ -373,6 +388,11 @@ Public Class AnaliticaTests
             Assert.Contains("Perfil NE Teste61,1", Publicado(11))
             Dim vJustificacoes = Publicado(12)
             Assert.True(vJustificacoes.IndexOf("Mes gratis Teste61,1") >= 0 AndAlso vJustificacoes.IndexOf("Mes gratis Teste61,1") < vJustificacoes.IndexOf("Oferta Teste61,0"))
+
+            ' With no receipt yet, the centre's months start in the current year (none before it).
+            TestDb.Exec("HC", "delete from recibos where CentroLocal=61")
+            Assert.True(Executar(36, C))
+            Assert.Equal(SemUltimo(vEsperado.Skip(12).ToList()).Select(Function(x) x & ",0").ToList(), SemPrimeiro(Publicado(10)))
         Finally
             Limpar()
         End Try
