@@ -69,13 +69,12 @@ Module ServicosMG
             ' Rows are ordered by date, so the year only changes forward. The series number is
             ' year & "01", for example 2024 gives 202401.
             If Year(vReader("Data")) <> vYearSerie Then
-                vYearSerie = Year(vReader("Data"))
-
-                vSQL = "SELECT count(*) FROM series Where id_TipoDoc=1 and Serie=" & vYearSerie & "01"
+                vSQL = "SELECT count(*) FROM series Where id_TipoDoc=1 and Serie=" & Year(vReader("Data")) & "01"
                 vCmd.CommandText = vSQL
                 ' A missing series for the row's year stops the run with False before the pending
                 ' group is flushed. Invoices already created in this run stay created.
                 If vCmd.ExecuteScalar = 0 Then
+                    vReader.Close()
                     Return False
                 End If
             End If
@@ -88,9 +87,8 @@ Module ServicosMG
                     'isto serve para as amortizações
                     ReplicarFaturaJuros(vArrayLinhas, vcabDoc, vYearSerie, vValorTotalSemIVA, vValorTotalIVA, vValorTotalComIVA)
                 Else
-                    ' vYearSerie already holds the year of the row that triggers the flush, so the
-                    ' flushed group is numbered in that year's series.
-                    vYearSerie = Year(vReader("Data"))
+                    ' vYearSerie still holds the year of the group's last row (it moves to this
+                    ' row's year after the flush), so the group is numbered in its own year's series.
                     ReplicarFatura(vArrayLinhas, vcabDoc, vYearSerie, vValorTotalSemIVA, vValorTotalIVA, vValorTotalComIVA)
                 End If
                 vArrayLinhas.Clear()
@@ -98,6 +96,7 @@ Module ServicosMG
                 vValorTotalIVA = 0
                 vValorTotalComIVA = 0
             End If
+            vYearSerie = Year(vReader("Data"))
 
             ' Read after the flush test, so vAmortiza always describes the row just added to the
             ' group.

@@ -460,8 +460,9 @@ Public Class GestaoTests
     End Sub
 
     ' The hash chain: the first document of an empty series is number 1 and signs an empty previous
-    ' hash; a document is never dated before the series' last one and signs its hash; a line whose
-    ' year has no series stops the run with nothing invoiced and the service not stamped.
+    ' hash; a document is never dated before the series' last one and signs its hash; a December
+    ' line stays in its year's series when a next year's line follows; a line whose year has no
+    ' series stops the run with nothing invoiced and the service not stamped.
     <Fact>
     Public Sub Fatura_CadeiaDeHashESerie()
         Agendar(13, vUnidade, Now.AddHours(-1))
@@ -486,11 +487,21 @@ Public Class GestaoTests
         Assert.Equal(PortugalTax2.Pt_CreateSignatureWithKeyAsString(TextoHash(vDocs(1), "")), vDocs(1)("Hash"))
         Assert.Equal(Mid(vDocs(1)("Hash"), 1, 1) & Mid(vDocs(1)("Hash"), 11, 1) & Mid(vDocs(1)("Hash"), 21, 1) & Mid(vDocs(1)("Hash"), 31, 1), vDocs(1)("HashControl"))
 
+        ' A December line followed by another process's line of the next year: each is invoiced in
+        ' its own year's series.
+        TestDb.Exec("HC", "insert into Parcelares (ID_Parcelares, id_Cliente, Tipo, NumPrestacoes, UltimaPrestacaoLancada, UltimaDataLancada) values (9652, 9651, 'Mensalidade', 1, 1, '2018-12-20'), (9653, 9651, 'Mensalidade', 1, 1, '2019-04-10');" &
+            " insert into ParcelaresLinhas (id_Parcelares, NumPrestacao, Data, DataPeriodo, id_Artigo, Quantidade, Valor, TaxaIva, ValorIVA, Total) values" &
+            " (9652, 1, '2018-12-20', '2018-12-01', 9651, 1, 30, 0, 0, 30), (9653, 1, '2019-04-10', '2019-04-01', 9651, 1, 25, 0, 0, 25)")
+        Assert.True(CriarFaturaRecorrente(13))
+        vDocs = Linhas("select * from CabDoc where ID_Entidade=9651 and id_Parcelares in (9652, 9653) order by id_Parcelares")
+        Assert.Equal({"201801/43", "201901/2"}, vDocs.Select(Function(r) r("Serie") & "/" & r("NumDoc")).ToArray())
+        Assert.Equal({#12/20/2018#, #4/10/2019#}, vDocs.Select(Function(r) CDate(r("Data"))).ToArray())
+
         TestDb.Exec("HC", "insert into ParcelaresLinhas (id_Parcelares, NumPrestacao, Data, DataPeriodo, id_Artigo, Quantidade, Valor, TaxaIva, ValorIVA, Total) values (9651, 3, '2017-05-15', '2017-05-01', 9651, 1, 20, 0, 0, 20)")
         Dim vAntes As Date = TestDb.Scalar("renraren_unit", "select LastExecute from servicerun where Id_service=13 and NumUnidade=@p0", vUnidade)
         ExecutaServico(New ArrayList From {13})
         Assert.Equal(vAntes, TestDb.Scalar("renraren_unit", "select LastExecute from servicerun where Id_service=13 and NumUnidade=@p0", vUnidade))
-        Assert.Equal(3, CInt(TestDb.Scalar("HC", "select count(*) from CabDoc where ID_Entidade=9651")))
+        Assert.Equal(5, CInt(TestDb.Scalar("HC", "select count(*) from CabDoc where ID_Entidade=9651")))
         Assert.False(Linhas("select ValorFaturado from ParcelaresLinhas where id_Parcelares=9651 and NumPrestacao=3")(0)(0))
     End Sub
 
