@@ -122,94 +122,96 @@ Partial Module Servicos
 
         Reader = CmdSelClientes.ExecuteReader()
 
-        ' There is no Try in this function, so a null email, nome, codigo or webcodigo throws on
-        ' conversion and stops the run.
-        While Reader.Read()
-            vListaEnvioEmails.Clear()
-            vListaEnvioEmails.Add(Reader("email"))
-            vEmail = Reader("email")
-            '
-            vCodigo = Reader("codigo")
-            '
-            vNome = Reader("nome")
-            vCodigo = Reader("codigo")
-            vWebCodigo = Reader("webcodigo")
-            ' Splits webcodigo into four groups of five characters. "12345678901234567890" becomes
-            ' "12345-67890-12345-67890". Mid returns empty past the end, so a shorter code leaves
-            ' empty groups between the hyphens.
-            vWebCodigo = Mid(vWebCodigo, 1, 5) & "-" & Mid(vWebCodigo, 6, 5) & "-" & Mid(vWebCodigo, 11, 5) & "-" & Mid(vWebCodigo, 16, 5)
-            vCodigoApp = vCodigo
-
-            ' Pads the account code to six digits: 42 becomes "000042". Longer codes are kept as
-            ' they are.
-            If Len(vCodigo & "") < 6 Then
-                vCodigoApp = Right("000000" & vCodigo, 6)
-            End If
-
-            vTexto = vMensagemEmail
-
-            vTexto = Replace(vTexto, "{NomeCliente}", vNome)
-            vTexto = Replace(vTexto, "{Email}", vEmail)
-            vTexto = Replace(vTexto, "{LinkApple}", vLink_Apple)
-            vTexto = Replace(vTexto, "{LinkGoogle}", vLink_Google)
-            vTexto = Replace(vTexto, "{CodigoConta}", vCodigoApp)
-            vTexto = Replace(vTexto, "{SenhaAtivacao}", vWebCodigo)
-
-            ' With EmailTeste set, only that address receives the message and the loop stops after
-            ' the first row.
-            If vEmailTeste.Length > 0 Then
+        Try
+            ' A null email, nome, codigo or webcodigo throws on conversion and stops the run; the
+            ' reader is closed on the way out, so the shared connection stays usable.
+            While Reader.Read()
                 vListaEnvioEmails.Clear()
-                vListaEnvioEmails.Add(vEmailTeste)
-            End If
+                vListaEnvioEmails.Add(Reader("email"))
+                vEmail = Reader("email")
+                '
+                vCodigo = Reader("codigo")
+                '
+                vNome = Reader("nome")
+                vCodigo = Reader("codigo")
+                vWebCodigo = Reader("webcodigo")
+                ' Splits webcodigo into four groups of five characters. "12345678901234567890" becomes
+                ' "12345-67890-12345-67890". Mid returns empty past the end, so a shorter code leaves
+                ' empty groups between the hyphens.
+                vWebCodigo = Mid(vWebCodigo, 1, 5) & "-" & Mid(vWebCodigo, 6, 5) & "-" & Mid(vWebCodigo, 11, 5) & "-" & Mid(vWebCodigo, 16, 5)
+                vCodigoApp = vCodigo
 
-            vMensagemserver = SendEmail(vTexto, vEmailSubject, vEmailDisplay, vListaEnvioEmails,
-                                        vEmailFrom, vEmailUser, vEmailPass, vEmailPorta,
-                                        vEmailHost, "", vListaAnexos, True, vEmailBCC)
-
-            ' The update command is reused for every row, so the emailErro parameter from a failed
-            ' row must be cleared before the next one.
-            CmdUpdClientes.Parameters.Clear()
-
-            ' An empty SendEmail result counts as success. While EmailTeste is set, the row is
-            ' never written as emailapp=1.
-            If vMensagemserver = "" And vEmailTeste.Length = 0 Then
-                StrSqlDoar = "Update atletas set emailapp=1 where codigo=" & vCodigo
-            Else
-                If vMsgErro = "1" Then
-                    ' OleDb binds the ? placeholder by position, so the parameter name is not
-                    ' used.
-                    StrSqlDoar = "Update atletas set emailapp=56, emailErro=? where codigo=" & vCodigo
-                    CmdUpdClientes.Parameters.AddWithValue("@emailErro", vMensagemserver)
-                Else
-                    StrSqlDoar = "Update atletas set emailapp=56 where codigo=" & vCodigo
+                ' Pads the account code to six digits: 42 becomes "000042". Longer codes are kept as
+                ' they are.
+                If Len(vCodigo & "") < 6 Then
+                    vCodigoApp = Right("000000" & vCodigo, 6)
                 End If
 
-            End If
+                vTexto = vMensagemEmail
 
-            CmdUpdClientes.CommandText = StrSqlDoar
-            CmdUpdClientes.ExecuteNonQuery()
+                vTexto = Replace(vTexto, "{NomeCliente}", vNome)
+                vTexto = Replace(vTexto, "{Email}", vEmail)
+                vTexto = Replace(vTexto, "{LinkApple}", vLink_Apple)
+                vTexto = Replace(vTexto, "{LinkGoogle}", vLink_Google)
+                vTexto = Replace(vTexto, "{CodigoConta}", vCodigoApp)
+                vTexto = Replace(vTexto, "{SenhaAtivacao}", vWebCodigo)
 
-            ' The 5-second pause paces the sends. With MaximoEmails at 100, a run lasts at least
-            ' about 500 seconds, and DoEvents keeps the form responsive meanwhile.
-            Threading.Thread.Sleep(5000)
+                ' With EmailTeste set, only that address receives the message and the loop stops after
+                ' the first row.
+                If vEmailTeste.Length > 0 Then
+                    vListaEnvioEmails.Clear()
+                    vListaEnvioEmails.Add(vEmailTeste)
+                End If
 
-            Application.DoEvents()
+                vMensagemserver = SendEmail(vTexto, vEmailSubject, vEmailDisplay, vListaEnvioEmails,
+                                            vEmailFrom, vEmailUser, vEmailPass, vEmailPorta,
+                                            vEmailHost, "", vListaAnexos, True, vEmailBCC)
 
-            RowId = RowId + 1
+                ' The update command is reused for every row, so the emailErro parameter from a failed
+                ' row must be cleared before the next one.
+                CmdUpdClientes.Parameters.Clear()
 
-            If vEmailTeste.Length > 0 Then
-                Exit While
-            End If
+                ' An empty SendEmail result counts as success. While EmailTeste is set, the row is
+                ' never written as emailapp=1.
+                If vMensagemserver = "" And vEmailTeste.Length = 0 Then
+                    StrSqlDoar = "Update atletas set emailapp=1 where codigo=" & vCodigo
+                Else
+                    If vMsgErro = "1" Then
+                        ' OleDb binds the ? placeholder by position, so the parameter name is not
+                        ' used.
+                        StrSqlDoar = "Update atletas set emailapp=56, emailErro=? where codigo=" & vCodigo
+                        CmdUpdClientes.Parameters.AddWithValue("@emailErro", vMensagemserver)
+                    Else
+                        StrSqlDoar = "Update atletas set emailapp=56 where codigo=" & vCodigo
+                    End If
 
-            ' RowId counts every processed row, failed sends included, so at most MaximoEmails
-            ' rows are handled per run.
-            If RowId = Val(vNumMaxEmails) Then
-                Exit While
-            End If
+                End If
 
-        End While
+                CmdUpdClientes.CommandText = StrSqlDoar
+                CmdUpdClientes.ExecuteNonQuery()
 
-        Reader.Close()
+                ' The 5-second pause paces the sends. With MaximoEmails at 100, a run lasts at least
+                ' about 500 seconds, and DoEvents keeps the form responsive meanwhile.
+                Threading.Thread.Sleep(5000)
+
+                Application.DoEvents()
+
+                RowId = RowId + 1
+
+                If vEmailTeste.Length > 0 Then
+                    Exit While
+                End If
+
+                ' RowId counts every processed row, failed sends included, so at most MaximoEmails
+                ' rows are handled per run.
+                If RowId = Val(vNumMaxEmails) Then
+                    Exit While
+                End If
+
+            End While
+        Finally
+            Reader.Close()
+        End Try
 
         CmdSelClientes = Nothing
         CmdUpdClientes = Nothing
@@ -462,23 +464,25 @@ Partial Module Servicos
         '
         Dim ReaderUPD As OleDbDataReader = vCmdSql.ExecuteReader()
         '
-        While ReaderUPD.Read()
-            '
-            vHoraMarc = ReaderUPD("horaMarcacao")
-            '
-            vCodigo = ReaderUPD("codigo")
+        Try
+            While ReaderUPD.Read()
+                '
+                vHoraMarc = ReaderUPD("horaMarcacao")
+                '
+                vCodigo = ReaderUPD("codigo")
 
-            ' The "<hh:mm>" placeholder in the text becomes the booking time, e.g. "18:30".
-            vTextoAux = Replace(vTextoMarcacao, "<hh:mm>", vHoraMarc)
-            '
-            vHoraEnvioRec = Convert.ToDateTime(Format(ReaderUPD("horaservidor"), "dd-MM-yyyy") + " " + vHoraEnvio)
-            vHoraEnvioNot = Convert.ToDateTime(Format(ReaderUPD("horaservidor"), "dd-MM-yyyy") & " " & "23:00")
-            '
-            SendNotificaAPP(vCodigo, vTextoAux, pCentroLocal, vHoraEnvioRec, vHoraEnvioNot, vCodMsgApp)
-            '
-        End While
-        '
-        ReaderUPD.Close()
+                ' The "<hh:mm>" placeholder in the text becomes the booking time, e.g. "18:30".
+                vTextoAux = Replace(vTextoMarcacao, "<hh:mm>", vHoraMarc)
+                '
+                vHoraEnvioRec = Convert.ToDateTime(Format(ReaderUPD("horaservidor"), "dd-MM-yyyy") + " " + vHoraEnvio)
+                vHoraEnvioNot = Convert.ToDateTime(Format(ReaderUPD("horaservidor"), "dd-MM-yyyy") & " " & "23:00")
+                '
+                SendNotificaAPP(vCodigo, vTextoAux, pCentroLocal, vHoraEnvioRec, vHoraEnvioNot, vCodMsgApp)
+                '
+            End While
+        Finally
+            ReaderUPD.Close()
+        End Try
         '
         vCmdSql = Nothing
         '

@@ -320,7 +320,8 @@ Partial Module Servicos
             Dim vFileAttachments As New ArrayList
             vFileAttachments.Add(pDirectorio & "\" & vNameFileEnd)
             resEmail = SendEmail(xMessage, xSubject, xNome, xDestino, vEmailFrom, vEmailUser, vPwd, vEmailPort, vEmailHost, "", vFileAttachments, True, vCCEmail)
-            resM = True
+            ' SendEmail returns the error text, so an empty result means sent.
+            resM = (resEmail = "")
 
         End If
 

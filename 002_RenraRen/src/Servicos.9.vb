@@ -108,9 +108,10 @@ Partial Module Servicos
                 If mySQLBD.AbrirMYSQL(2, "") = False Then Return False
                 vTabelaSQL = "atletas"
                 vTabelaMysql = "clientes"
-                IntegrarTabela(vTabelaSQL, vTabelaMysql)
+                Dim vIntegrou As Boolean = IntegrarTabela(vTabelaSQL, vTabelaMysql)
 
                 mySQLBD.FecharMYSQL()
+                If vIntegrou = False Then Return False
             Catch ex As Exception
                 Return False
             End Try
@@ -183,6 +184,8 @@ Partial Module Servicos
                 vMyConnection.Close()
             Catch ex As Exception
                 Console.WriteLine("Não abriu a conexão")
+                vMyConnection.Close()
+                Return False
             End Try
 
             Return True
