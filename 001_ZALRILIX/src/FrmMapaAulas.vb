@@ -189,9 +189,9 @@ Public Class FrmMapaAulas
             Case "Todos"
                 'Nada a fazer
             Case "Disponível"
-                vSelect &= " and CCGrelha.Lotacao > C_Inscritos.ContarDeCliente and C_ListaEspera.ClientesEmEspera Is Null"
+                vSelect &= " and CCGrelha.Lotacao > IsNull(C_Inscritos.ContarDeCliente, 0) and C_ListaEspera.ClientesEmEspera Is Null"
             Case "Disponível com Lista de Espera"
-                vSelect &= " and CCGrelha.Lotacao > C_Inscritos.ContarDeCliente and C_ListaEspera.ClientesEmEspera Is Not Null"
+                vSelect &= " and CCGrelha.Lotacao > IsNull(C_Inscritos.ContarDeCliente, 0) and C_ListaEspera.ClientesEmEspera Is Not Null"
             Case "Lotada"
                 vSelect &= " and C_Inscritos.ContarDeCliente Is Not Null and CCGrelha.Lotacao <= C_Inscritos.ContarDeCliente and C_ListaEspera.ClientesEmEspera Is Null"
             Case "Lotada com Lista de Espera"

@@ -235,8 +235,8 @@ Public Class AulasTests
                 vForm.Close()
                 Return True
             End Function)
-        ' 9105 has places and nobody enrolled: Lotacao > Null is unknown, so "Disponível" leaves it out.
-        Assert.Equal("9101", vResultado("Disponível"))
+        ' 9105 has places and nobody enrolled, so it is available too.
+        Assert.Equal("9101,9105", vResultado("Disponível"))
         Assert.Equal("9104", vResultado("Disponível com Lista de Espera"))
         Assert.Equal("9102", vResultado("Lotada"))
         Assert.Equal("9103", vResultado("Lotada com Lista de Espera"))
