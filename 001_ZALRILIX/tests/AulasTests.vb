@@ -189,21 +189,26 @@ Public Class AulasTests
     <Fact>
     Public Sub Z4_MarcarAulaNaRececcaoGravaAMarcacaoEImprimeASenha()
         Dim vAntes = Pdfs()
+        ' "Confirm attendance now?" - Yes.
+        Dim vSim = Function()
+                       Dim vPergunta = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = "Registar comparência do aluno na aula")
+                       If vPergunta Is Nothing Then Return False
+                       vPergunta.DialogResult = DialogResult.Yes
+                       Return True
+                   End Function
         mStart.LerArgumentos({"query/:" & mGenericBD.Encripta("9101"), "idg/:9104", "data/:" & vHoje, "estado/:0"})
-        Conduzir("marcaraula",
-            Function()
-                ' "Confirm attendance now?" - Yes.
-                Dim vPergunta = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = "Registar comparência do aluno na aula")
-                If vPergunta Is Nothing Then Return False
-                vPergunta.DialogResult = DialogResult.Yes
-                Return True
-            End Function)
+        Conduzir("marcaraula", vSim)
         Dim vLinha = TestDb.Tabela("HC", "select * from CCMarcacoes_Temp where CodigoGrelha = 9104 and CodigoCliente = 9101").Rows.Cast(Of DataRow).Single
         Assert.Equal(New Date(2026, 12, 14), CDate(vLinha("Data")))
         Assert.Equal("18:00:00", vLinha("Hora").ToString)
         Assert.Equal("18:00:00", vLinha("HoraSaiu").ToString)
         Assert.Equal({1, 1, 1, 1, 1, 9102, 9102, 9101, 3, 3, 3}, {"Entrou", "Saiu", "Terminado", "Reserva", "ReservaConfirmada", "NumSala", "Professor", "CodigoAula", "DiaSemana", "CentroLocal", "Centro"}.Select(Function(c) Convert.ToInt32(vLinha(c))))
         Assert.True(Esperar(Function() Pdfs.Except(vAntes).Any))
+        ' A class with no teacher and no room yet (both 0) is booked all the same.
+        TestDb.Exec("HC", "update CCGrelha set Professor = 0, Numsala = 0 where IDG = 9105")
+        mStart.LerArgumentos({"query/:" & mGenericBD.Encripta("9102"), "idg/:9105", "data/:" & vHoje, "estado/:0"})
+        Conduzir("marcaraula", vSim)
+        Assert.Equal({0, 0, 9102, 6}, {"NumSala", "Professor", "CodigoAula", "DiaSemana"}.Select(Function(c) Convert.ToInt32(TestDb.Tabela("HC", "select * from CCMarcacoes_Temp where CodigoGrelha = 9105 and CodigoCliente = 9102").Rows(0)(c))))
     End Sub
 
     ' ---- Rules --------------------------------------------------------------------------------
