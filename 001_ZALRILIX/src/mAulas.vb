@@ -43,21 +43,24 @@ Module mAulas
             cmd.Parameters.AddWithValue("@IDG", vIDG)
             Dim DbReader As OleDbDataReader = cmd.ExecuteReader()
 
-            While DbReader.Read
-                Hora = DbReader.Item("hora")
-                IdLocal = DbReader.Item("NumSala")
-                Local = "" & DbReader.Item("Salas_Nome")
-                IdAula = DbReader.Item("aula")
-                NomeAula = "" & DbReader.Item("CCAulas_Nome")
-                DiaSemana = DbReader.Item("DiaSemana")
-                IdProfessor = DbReader.Item("Professor")
-                NomeProfessor = "" & DbReader.Item("prof_nome")
-                Lotacao = DbReader.Item("Lotacao")
-                LotacaoReservaWeb = DbReader.Item("LotacaoReservaWeb")
-                TempoReservaInicioWeb = DbReader.Item("TempoReservaInicioWeb")
-                TempoReservaFimWeb = DbReader.Item("TempoReservaFimWeb")
-            End While
-            DbReader.Close()
+            Try
+                While DbReader.Read
+                    Hora = DbReader.Item("hora")
+                    IdLocal = DbReader.Item("NumSala")
+                    Local = "" & DbReader.Item("Salas_Nome")
+                    IdAula = DbReader.Item("aula")
+                    NomeAula = "" & DbReader.Item("CCAulas_Nome")
+                    DiaSemana = DbReader.Item("DiaSemana")
+                    IdProfessor = DbReader.Item("Professor")
+                    NomeProfessor = "" & DbReader.Item("prof_nome")
+                    Lotacao = DbReader.Item("Lotacao")
+                    LotacaoReservaWeb = DbReader.Item("LotacaoReservaWeb")
+                    TempoReservaInicioWeb = DbReader.Item("TempoReservaInicioWeb")
+                    TempoReservaFimWeb = DbReader.Item("TempoReservaFimWeb")
+                End While
+            Finally
+                DbReader.Close()
+            End Try
             Return True
         End Function
 
@@ -337,7 +340,7 @@ Module mAulas
                 cmd.Parameters.AddWithValue("@CodigoGrelha", vIDG)
                 cmd.Parameters.AddWithValue("@CodigoCliente", vIdcliente)
                 Dim da As New OleDbDataAdapter()
-                Dim rpt As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                Dim rpt As CrystalDecisions.CrystalReports.Engine.ReportDocument
                 Dim frm As New FrmPrint
 
                 da.SelectCommand = cmd
@@ -354,10 +357,12 @@ Module mAulas
                 rpt.PrintOptions.PrinterName = nomeImpressora
                 rpt.PrintOptions.PrinterDuplex = CrystalDecisions.Shared.PrinterDuplex.Simplex
                 ' Prints one copy, uncollated. Start and end page 0 mean all pages.
-                rpt.PrintToPrinter(1, False, 0, 0)
-
-                rpt.Close()
-                rpt.Dispose()
+                Try
+                    rpt.PrintToPrinter(1, False, 0, 0)
+                Finally
+                    rpt.Close()
+                    rpt.Dispose()
+                End Try
 
 
                 Return True
