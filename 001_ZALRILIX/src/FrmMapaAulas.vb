@@ -71,11 +71,11 @@ Public Class FrmMapaAulas
             ' A new grid row starts whenever the hour or the room changes. This groups correctly
             ' only because the query orders by Hora, room name, then DiaSemana. Records sharing
             ' hour, room and day write to the same cell, and the last one read is kept.
-            If vDr("hora") <> vHora Or vDr("nomesala") <> vSala Then
+            If vDr("hora") <> vHora Or "" & vDr("nomesala") <> vSala Then
 
                 vHora = vDr("hora")
                 vHoraFormatada = vHora.ToString("HH:mm")
-                vSala = vDr("NomeSala")
+                vSala = "" & vDr("NomeSala")
 
                 ' Entries 1 to 7 hold Monday to Sunday, and each new row starts with all of them
                 ' empty.
@@ -85,7 +85,7 @@ Public Class FrmMapaAulas
 
                 vArrayTemporario(vIndice) = vDr("nomeaula") & " | " & vDr("NomeUser")
 
-                Dim vLinha() As String = {vHoraFormatada, vDr("NomeSala"), vArrayTemporario(1), vArrayTemporario(2), vArrayTemporario(3), vArrayTemporario(4), vArrayTemporario(5), vArrayTemporario(6), vArrayTemporario(7)}
+                Dim vLinha() As String = {vHoraFormatada, "" & vDr("NomeSala"), vArrayTemporario(1), vArrayTemporario(2), vArrayTemporario(3), vArrayTemporario(4), vArrayTemporario(5), vArrayTemporario(6), vArrayTemporario(7)}
                 ' i always points at the last row added, which later records of the same hour and
                 ' room write into.
                 i += 1
@@ -204,7 +204,7 @@ Public Class FrmMapaAulas
             vSelect &= " and (CCAulas.Nome='-1'"
             For Each vLinha In vDataSetFiltros.Tables("Aulas").Select()
                 If vLinha("CheckBox") = "1" Then
-                    vSelect &= " or CCAulas.IDA =" & vLinha("Aula")
+                    vSelect &= " or CCGrelha.Aula =" & vLinha("Aula")
                 End If
             Next
             vSelect &= ")"
@@ -214,7 +214,7 @@ Public Class FrmMapaAulas
             vSelect &= " and (Users.id_user='-1'"
             For Each vLinha In vDataSetFiltros.Tables("Professores").Select()
                 If vLinha("CheckBox") = "1" Then
-                    vSelect &= " or Users.id_user =" & vLinha("Professor")
+                    vSelect &= " or CCGrelha.Professor =" & vLinha("Professor")
                 End If
             Next
             vSelect &= ")"
@@ -224,7 +224,7 @@ Public Class FrmMapaAulas
             vSelect &= " and (Salas.Numsala='-1'"
             For Each vLinha In vDataSetFiltros.Tables("Locais").Select()
                 If vLinha("CheckBox") = "1" Then
-                    vSelect &= " or Salas.Numsala =" & vLinha("Numsala")
+                    vSelect &= " or CCGrelha.Numsala =" & vLinha("Numsala")
                 End If
             Next
             vSelect &= ")"

@@ -7,7 +7,7 @@ Public Class FrmMapaAulasFiltros
         For Each LinhaDs As DataRow In FrmMapaAulas.vDataSetFiltros.Tables("Aulas").Select()
             ' The row id becomes the node's Name, and Button1_Click uses that Name to find the row
             ' again, so the key and the id column must stay the same.
-            mNo = Me.TreeAulas.Nodes.Add(LinhaDs.Item("Aula"), LinhaDs.Item("Nome"))
+            mNo = Me.TreeAulas.Nodes.Add(LinhaDs.Item("Aula"), "" & LinhaDs.Item("Nome"))
             ' The CheckBox column is converted to Boolean here, so every row needs a value in it
             ' that converts to Boolean.
             mNo.Checked = LinhaDs.Item("CheckBox")
@@ -16,14 +16,14 @@ Public Class FrmMapaAulasFiltros
         ' Carrega Professores
         TreeProfessores.Nodes.Clear()
         For Each LinhaDs As DataRow In FrmMapaAulas.vDataSetFiltros.Tables("Professores").Select()
-            mNo = TreeProfessores.Nodes.Add(LinhaDs.Item("Professor"), LinhaDs.Item("Nome"))
+            mNo = TreeProfessores.Nodes.Add(LinhaDs.Item("Professor"), "" & LinhaDs.Item("Nome"))
             mNo.Checked = LinhaDs.Item("CheckBox")
         Next
 
         ' Carrega Locais
         TreeLocais.Nodes.Clear()
         For Each LinhaDs As DataRow In FrmMapaAulas.vDataSetFiltros.Tables("Locais").Select()
-            mNo = TreeLocais.Nodes.Add(LinhaDs.Item("NumSala"), LinhaDs.Item("Nome"))
+            mNo = TreeLocais.Nodes.Add(LinhaDs.Item("NumSala"), "" & LinhaDs.Item("Nome"))
             mNo.Checked = LinhaDs.Item("CheckBox")
         Next
     End Sub

@@ -72,6 +72,8 @@ Public Class AulasTests
     <Fact>
     Public Sub Z1_MapaMostraCadaAulaNaSuaCelulaComACorDaLotacaoEOsFiltrosEstreitam()
         Dim vGrelha As DataGridView = Nothing
+        ' 9105 has no teacher and no room yet (both 0).
+        TestDb.Exec("HC", "update CCGrelha set Professor = 0, Numsala = 0 where IDG = 9105")
         Conduzir("mapaaulas",
             Function()
                 Dim vForm = Aberto("FrmMapaAulas")
@@ -80,7 +82,7 @@ Public Class AulasTests
                 vGrelha = Controlo(vForm, "DGV1")
                 Assert.Equal({"09:00|Estúdio A|Pilates T | Ana Prof||Yoga T | Rui Prof||||",
                               "18:00|Sala B||Pilates T | Rui Prof|||||Spinning T | Ana Prof",
-                              "20:00|Sala B|||||Yoga T | Ana Prof||"}, Linhas(vGrelha))
+                              "20:00||||||Yoga T | ||"}, Linhas(vGrelha))
                 Assert.Equal("9101;2;1;1;0;Pilates T;Ana Prof", vGrelha.Rows(0).Cells(2).Tag)
                 Assert.Equal("9104;5;2;3;1;Pilates T;Rui Prof", vGrelha.Rows(1).Cells(3).Tag)
                 Assert.Equal(Color.FromArgb(0, 192, 0).ToArgb, vGrelha.Rows(0).Cells(2).Style.BackColor.ToArgb)
@@ -105,7 +107,7 @@ Public Class AulasTests
                 If Aberto("FrmMapaAulasFiltros") IsNot Nothing Then Return False
                 Assert.Equal({"09:00|Estúdio A|Pilates T | Ana Prof||||||",
                               "18:00|Sala B|||||||Spinning T | Ana Prof",
-                              "20:00|Sala B|||||Yoga T | Ana Prof||"}, Linhas(vGrelha))
+                              "20:00||||||Yoga T | ||"}, Linhas(vGrelha))
                 Aberto("FrmMapaAulas").Close()
                 Return True
             End Function)
