@@ -304,7 +304,8 @@ Public Class FrmMapaAulas
         vString &= "GROUP BY CCGrelha.Aula, CCAulas.Nome ORDER BY CCAulas.Nome"
         vComando.CommandText = vString
         Dim vAdaptador1 = New OleDbDataAdapter(vComando)
-        vAdaptador1.Fill(vDataSetFiltros, "Aulas")
+        ' The shared lists are filled once, so opening the form again keeps the choices made.
+        If Not vDataSetFiltros.Tables.Contains("Aulas") Then vAdaptador1.Fill(vDataSetFiltros, "Aulas")
 
         'Professores
         vString = ""
@@ -314,7 +315,7 @@ Public Class FrmMapaAulas
         vString &= "GROUP BY CCGrelha.Professor, Users.Nome order by Users.Nome"
         vComando.CommandText = vString
         Dim vAdaptador2 = New OleDbDataAdapter(vComando)
-        vAdaptador2.Fill(vDataSetFiltros, "Professores")
+        If Not vDataSetFiltros.Tables.Contains("Professores") Then vAdaptador2.Fill(vDataSetFiltros, "Professores")
 
         'Locais
         vString = ""
@@ -324,7 +325,7 @@ Public Class FrmMapaAulas
         vString &= "GROUP BY CCGrelha.Numsala, Salas.Nome order by Salas.Nome"
         vComando.CommandText = vString
         Dim vAdaptador3 = New OleDbDataAdapter(vComando)
-        vAdaptador3.Fill(vDataSetFiltros, "Locais")
+        If Not vDataSetFiltros.Tables.Contains("Locais") Then vAdaptador3.Fill(vDataSetFiltros, "Locais")
 
     End Sub
 

@@ -74,24 +74,13 @@ Public Class AulasTests
         Dim vGrelha As DataGridView = Nothing
         ' 9105 has no teacher and no room yet (both 0).
         TestDb.Exec("HC", "update CCGrelha set Professor = 0, Numsala = 0 where IDG = 9105")
-        Conduzir("mapaaulas",
-            Function()
-                Dim vForm = Aberto("FrmMapaAulas")
-                If vForm Is Nothing Then Return False
-                CType(Controlo(vForm, "ComboModelos"), ComboBox).SelectedValue = 91
-                vGrelha = Controlo(vForm, "DGV1")
-                Assert.Equal({"09:00|Estúdio A|Pilates T | Ana Prof||Yoga T | Rui Prof||||",
-                              "18:00|Sala B||Pilates T | Rui Prof|||||Spinning T | Ana Prof",
-                              "20:00||||||Yoga T | ||"}, Linhas(vGrelha))
-                Assert.Equal("9101;2;1;1;0;Pilates T;Ana Prof", vGrelha.Rows(0).Cells(2).Tag)
-                Assert.Equal("9104;5;2;3;1;Pilates T;Rui Prof", vGrelha.Rows(1).Cells(3).Tag)
-                Assert.Equal(Color.FromArgb(0, 192, 0).ToArgb, vGrelha.Rows(0).Cells(2).Style.BackColor.ToArgb)
-                Assert.Equal(Color.FromArgb(252, 93, 68).ToArgb, vGrelha.Rows(0).Cells(4).Style.BackColor.ToArgb)
-                Assert.Equal(Color.FromArgb(235, 255, 191).ToArgb, vGrelha.Rows(1).Cells(3).Style.BackColor.ToArgb)
-                Assert.Equal(Color.FromArgb(255, 0, 0).ToArgb, vGrelha.Rows(1).Cells(8).Style.BackColor.ToArgb)
-                Clicar(Controlo(vForm, "Filtrar"))
-                Return True
-            End Function,
+        Dim vTodas = {"09:00|Estúdio A|Pilates T | Ana Prof||Yoga T | Rui Prof||||",
+                      "18:00|Sala B||Pilates T | Rui Prof|||||Spinning T | Ana Prof",
+                      "20:00||||||Yoga T | ||"}
+        Dim vSoAna = {"09:00|Estúdio A|Pilates T | Ana Prof||||||",
+                      "18:00|Sala B|||||||Spinning T | Ana Prof",
+                      "20:00||||||Yoga T | ||"}
+        Dim vSemRui As Func(Of Boolean) =
             Function()
                 ' The filter dialog: untick teacher Rui and apply.
                 Dim vFiltros = Aberto("FrmMapaAulasFiltros")
@@ -102,15 +91,42 @@ Public Class AulasTests
                 Controlo(vFiltros, "Button1").Focus()
                 CType(Controlo(vFiltros, "Button1"), Button).PerformClick()
                 Return True
-            End Function,
+            End Function
+        Dim vFiltrou As Func(Of Boolean) =
             Function()
                 If Aberto("FrmMapaAulasFiltros") IsNot Nothing Then Return False
-                Assert.Equal({"09:00|Estúdio A|Pilates T | Ana Prof||||||",
-                              "18:00|Sala B|||||||Spinning T | Ana Prof",
-                              "20:00||||||Yoga T | ||"}, Linhas(vGrelha))
+                Assert.Equal(vSoAna, Linhas(vGrelha))
                 Aberto("FrmMapaAulas").Close()
                 Return True
-            End Function)
+            End Function
+        Conduzir("mapaaulas",
+            Function()
+                Dim vForm = Aberto("FrmMapaAulas")
+                If vForm Is Nothing Then Return False
+                CType(Controlo(vForm, "ComboModelos"), ComboBox).SelectedValue = 91
+                vGrelha = Controlo(vForm, "DGV1")
+                Assert.Equal(vTodas, Linhas(vGrelha))
+                Assert.Equal("9101;2;1;1;0;Pilates T;Ana Prof", vGrelha.Rows(0).Cells(2).Tag)
+                Assert.Equal("9104;5;2;3;1;Pilates T;Rui Prof", vGrelha.Rows(1).Cells(3).Tag)
+                Assert.Equal(Color.FromArgb(0, 192, 0).ToArgb, vGrelha.Rows(0).Cells(2).Style.BackColor.ToArgb)
+                Assert.Equal(Color.FromArgb(252, 93, 68).ToArgb, vGrelha.Rows(0).Cells(4).Style.BackColor.ToArgb)
+                Assert.Equal(Color.FromArgb(235, 255, 191).ToArgb, vGrelha.Rows(1).Cells(3).Style.BackColor.ToArgb)
+                Assert.Equal(Color.FromArgb(255, 0, 0).ToArgb, vGrelha.Rows(1).Cells(8).Style.BackColor.ToArgb)
+                Clicar(Controlo(vForm, "Filtrar"))
+                Return True
+            End Function, vSemRui, vFiltrou)
+        ' Opened again in the same session, the map keeps the filter chosen before, and the
+        ' filter applied again still leaves Rui out.
+        Conduzir("mapaaulas",
+            Function()
+                Dim vForm = Aberto("FrmMapaAulas")
+                If vForm Is Nothing Then Return False
+                CType(Controlo(vForm, "ComboModelos"), ComboBox).SelectedValue = 91
+                vGrelha = Controlo(vForm, "DGV1")
+                Assert.Equal(vSoAna, Linhas(vGrelha))
+                Clicar(Controlo(vForm, "Filtrar"))
+                Return True
+            End Function, vSemRui, vFiltrou)
     End Sub
 
     ' ---- Z2 -----------------------------------------------------------------------------------
