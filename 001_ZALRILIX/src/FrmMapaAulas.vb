@@ -152,6 +152,7 @@ Public Class FrmMapaAulas
 
             DGV1.Rows(i).Cells(vColuna).Style.BackColor = vColor
         End While
+        vDr.Close()
 
         Return True
 
@@ -251,7 +252,7 @@ Public Class FrmMapaAulas
             LimparCaracteristicasAula()
 
         Catch ex As Exception
-
+            MsgBox("Não foi possível carregar o mapa de aulas.", MsgBoxStyle.OkOnly, "Health Center Software")
         End Try
 
         Dim CollectionTores As New ArrayList
@@ -377,7 +378,7 @@ Public Class FrmMapaAulas
         ' is printed when no selected cell has a Tag.
         For Each vCelula As DataGridViewCell In DGV1.SelectedCells
 
-            If vVazio = False Then
+            If vVazio = False And vCelula.Tag <> Nothing Then
                 vIDGrupoAulas &= ";"
             End If
 

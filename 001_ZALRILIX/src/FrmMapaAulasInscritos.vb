@@ -14,8 +14,8 @@ Public Class FrmMapaAulasInscritos
 
             ' The Tag must hold at least seven ';'-separated fields: 0 is the class id, 1 to 3 are
             ' the counts, 5 the class name and 6 the instructor, while field 4 is not read here.
-            ' With fewer fields, or with no Tag, the exception is caught and the grids stay
-            ' unloaded.
+            ' With fewer fields, or with no Tag, the exception is caught, a message says so and
+            ' the grids stay unloaded.
             vInfo = vIDG.Split(";"c)
 
             ' From here on vIDG holds only the class id, which both queries use and which vInfo(0)
@@ -38,7 +38,7 @@ Public Class FrmMapaAulasInscritos
             FormatarGridEspera()
             CarregarDataSetEspera(vIDG)
         Catch ex As Exception
-
+            MsgBox("Não foi possível carregar os inscritos da aula.", MsgBoxStyle.OkOnly, "Health Center Software")
         End Try
 
     End Sub
