@@ -71,11 +71,11 @@ Public Class FrmMapaAulas
             ' A new grid row starts whenever the hour or the room changes. This groups correctly
             ' only because the query orders by Hora, room name, then DiaSemana. Records sharing
             ' hour, room and day write to the same cell, and the last one read is kept.
-            If vDr("hora") <> vHora Or vDr("nomesala") <> vSala Then
+            If vDr("hora") <> vHora Or "" & vDr("nomesala") <> vSala Then
 
                 vHora = vDr("hora")
                 vHoraFormatada = vHora.ToString("HH:mm")
-                vSala = vDr("NomeSala")
+                vSala = "" & vDr("NomeSala")
 
                 ' Entries 1 to 7 hold Monday to Sunday, and each new row starts with all of them
                 ' empty.
@@ -85,7 +85,7 @@ Public Class FrmMapaAulas
 
                 vArrayTemporario(vIndice) = vDr("nomeaula") & " | " & vDr("NomeUser")
 
-                Dim vLinha() As String = {vHoraFormatada, vDr("NomeSala"), vArrayTemporario(1), vArrayTemporario(2), vArrayTemporario(3), vArrayTemporario(4), vArrayTemporario(5), vArrayTemporario(6), vArrayTemporario(7)}
+                Dim vLinha() As String = {vHoraFormatada, "" & vDr("NomeSala"), vArrayTemporario(1), vArrayTemporario(2), vArrayTemporario(3), vArrayTemporario(4), vArrayTemporario(5), vArrayTemporario(6), vArrayTemporario(7)}
                 ' i always points at the last row added, which later records of the same hour and
                 ' room write into.
                 i += 1
@@ -152,6 +152,7 @@ Public Class FrmMapaAulas
 
             DGV1.Rows(i).Cells(vColuna).Style.BackColor = vColor
         End While
+        vDr.Close()
 
         Return True
 
@@ -189,9 +190,9 @@ Public Class FrmMapaAulas
             Case "Todos"
                 'Nada a fazer
             Case "Disponível"
-                vSelect &= " and CCGrelha.Lotacao > C_Inscritos.ContarDeCliente and C_ListaEspera.ClientesEmEspera Is Null"
+                vSelect &= " and CCGrelha.Lotacao > IsNull(C_Inscritos.ContarDeCliente, 0) and C_ListaEspera.ClientesEmEspera Is Null"
             Case "Disponível com Lista de Espera"
-                vSelect &= " and CCGrelha.Lotacao > C_Inscritos.ContarDeCliente and C_ListaEspera.ClientesEmEspera Is Not Null"
+                vSelect &= " and CCGrelha.Lotacao > IsNull(C_Inscritos.ContarDeCliente, 0) and C_ListaEspera.ClientesEmEspera Is Not Null"
             Case "Lotada"
                 vSelect &= " and C_Inscritos.ContarDeCliente Is Not Null and CCGrelha.Lotacao <= C_Inscritos.ContarDeCliente and C_ListaEspera.ClientesEmEspera Is Null"
             Case "Lotada com Lista de Espera"
@@ -204,7 +205,7 @@ Public Class FrmMapaAulas
             vSelect &= " and (CCAulas.Nome='-1'"
             For Each vLinha In vDataSetFiltros.Tables("Aulas").Select()
                 If vLinha("CheckBox") = "1" Then
-                    vSelect &= " or CCAulas.IDA =" & vLinha("Aula")
+                    vSelect &= " or CCGrelha.Aula =" & vLinha("Aula")
                 End If
             Next
             vSelect &= ")"
@@ -214,7 +215,7 @@ Public Class FrmMapaAulas
             vSelect &= " and (Users.id_user='-1'"
             For Each vLinha In vDataSetFiltros.Tables("Professores").Select()
                 If vLinha("CheckBox") = "1" Then
-                    vSelect &= " or Users.id_user =" & vLinha("Professor")
+                    vSelect &= " or CCGrelha.Professor =" & vLinha("Professor")
                 End If
             Next
             vSelect &= ")"
@@ -224,7 +225,7 @@ Public Class FrmMapaAulas
             vSelect &= " and (Salas.Numsala='-1'"
             For Each vLinha In vDataSetFiltros.Tables("Locais").Select()
                 If vLinha("CheckBox") = "1" Then
-                    vSelect &= " or Salas.Numsala =" & vLinha("Numsala")
+                    vSelect &= " or CCGrelha.Numsala =" & vLinha("Numsala")
                 End If
             Next
             vSelect &= ")"
@@ -251,7 +252,7 @@ Public Class FrmMapaAulas
             LimparCaracteristicasAula()
 
         Catch ex As Exception
-
+            MsgBox("Não foi possível carregar o mapa de aulas.", MsgBoxStyle.OkOnly, "Health Center Software")
         End Try
 
         Dim CollectionTores As New ArrayList
@@ -304,7 +305,8 @@ Public Class FrmMapaAulas
         vString &= "GROUP BY CCGrelha.Aula, CCAulas.Nome ORDER BY CCAulas.Nome"
         vComando.CommandText = vString
         Dim vAdaptador1 = New OleDbDataAdapter(vComando)
-        vAdaptador1.Fill(vDataSetFiltros, "Aulas")
+        ' The shared lists are filled once, so opening the form again keeps the choices made.
+        If Not vDataSetFiltros.Tables.Contains("Aulas") Then vAdaptador1.Fill(vDataSetFiltros, "Aulas")
 
         'Professores
         vString = ""
@@ -314,7 +316,7 @@ Public Class FrmMapaAulas
         vString &= "GROUP BY CCGrelha.Professor, Users.Nome order by Users.Nome"
         vComando.CommandText = vString
         Dim vAdaptador2 = New OleDbDataAdapter(vComando)
-        vAdaptador2.Fill(vDataSetFiltros, "Professores")
+        If Not vDataSetFiltros.Tables.Contains("Professores") Then vAdaptador2.Fill(vDataSetFiltros, "Professores")
 
         'Locais
         vString = ""
@@ -324,7 +326,7 @@ Public Class FrmMapaAulas
         vString &= "GROUP BY CCGrelha.Numsala, Salas.Nome order by Salas.Nome"
         vComando.CommandText = vString
         Dim vAdaptador3 = New OleDbDataAdapter(vComando)
-        vAdaptador3.Fill(vDataSetFiltros, "Locais")
+        If Not vDataSetFiltros.Tables.Contains("Locais") Then vAdaptador3.Fill(vDataSetFiltros, "Locais")
 
     End Sub
 
@@ -376,7 +378,7 @@ Public Class FrmMapaAulas
         ' is printed when no selected cell has a Tag.
         For Each vCelula As DataGridViewCell In DGV1.SelectedCells
 
-            If vVazio = False Then
+            If vVazio = False And vCelula.Tag <> Nothing Then
                 vIDGrupoAulas &= ";"
             End If
 

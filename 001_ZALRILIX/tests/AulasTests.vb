@@ -72,24 +72,15 @@ Public Class AulasTests
     <Fact>
     Public Sub Z1_MapaMostraCadaAulaNaSuaCelulaComACorDaLotacaoEOsFiltrosEstreitam()
         Dim vGrelha As DataGridView = Nothing
-        Conduzir("mapaaulas",
-            Function()
-                Dim vForm = Aberto("FrmMapaAulas")
-                If vForm Is Nothing Then Return False
-                CType(Controlo(vForm, "ComboModelos"), ComboBox).SelectedValue = 91
-                vGrelha = Controlo(vForm, "DGV1")
-                Assert.Equal({"09:00|Estúdio A|Pilates T | Ana Prof||Yoga T | Rui Prof||||",
-                              "18:00|Sala B||Pilates T | Rui Prof|||||Spinning T | Ana Prof",
-                              "20:00|Sala B|||||Yoga T | Ana Prof||"}, Linhas(vGrelha))
-                Assert.Equal("9101;2;1;1;0;Pilates T;Ana Prof", vGrelha.Rows(0).Cells(2).Tag)
-                Assert.Equal("9104;5;2;3;1;Pilates T;Rui Prof", vGrelha.Rows(1).Cells(3).Tag)
-                Assert.Equal(Color.FromArgb(0, 192, 0).ToArgb, vGrelha.Rows(0).Cells(2).Style.BackColor.ToArgb)
-                Assert.Equal(Color.FromArgb(252, 93, 68).ToArgb, vGrelha.Rows(0).Cells(4).Style.BackColor.ToArgb)
-                Assert.Equal(Color.FromArgb(235, 255, 191).ToArgb, vGrelha.Rows(1).Cells(3).Style.BackColor.ToArgb)
-                Assert.Equal(Color.FromArgb(255, 0, 0).ToArgb, vGrelha.Rows(1).Cells(8).Style.BackColor.ToArgb)
-                Clicar(Controlo(vForm, "Filtrar"))
-                Return True
-            End Function,
+        ' 9105 has no teacher and no room yet (both 0).
+        TestDb.Exec("HC", "update CCGrelha set Professor = 0, Numsala = 0 where IDG = 9105")
+        Dim vTodas = {"09:00|Estúdio A|Pilates T | Ana Prof||Yoga T | Rui Prof||||",
+                      "18:00|Sala B||Pilates T | Rui Prof|||||Spinning T | Ana Prof",
+                      "20:00||||||Yoga T | ||"}
+        Dim vSoAna = {"09:00|Estúdio A|Pilates T | Ana Prof||||||",
+                      "18:00|Sala B|||||||Spinning T | Ana Prof",
+                      "20:00||||||Yoga T | ||"}
+        Dim vSemRui As Func(Of Boolean) =
             Function()
                 ' The filter dialog: untick teacher Rui and apply.
                 Dim vFiltros = Aberto("FrmMapaAulasFiltros")
@@ -100,15 +91,42 @@ Public Class AulasTests
                 Controlo(vFiltros, "Button1").Focus()
                 CType(Controlo(vFiltros, "Button1"), Button).PerformClick()
                 Return True
-            End Function,
+            End Function
+        Dim vFiltrou As Func(Of Boolean) =
             Function()
                 If Aberto("FrmMapaAulasFiltros") IsNot Nothing Then Return False
-                Assert.Equal({"09:00|Estúdio A|Pilates T | Ana Prof||||||",
-                              "18:00|Sala B|||||||Spinning T | Ana Prof",
-                              "20:00|Sala B|||||Yoga T | Ana Prof||"}, Linhas(vGrelha))
+                Assert.Equal(vSoAna, Linhas(vGrelha))
                 Aberto("FrmMapaAulas").Close()
                 Return True
-            End Function)
+            End Function
+        Conduzir("mapaaulas",
+            Function()
+                Dim vForm = Aberto("FrmMapaAulas")
+                If vForm Is Nothing Then Return False
+                CType(Controlo(vForm, "ComboModelos"), ComboBox).SelectedValue = 91
+                vGrelha = Controlo(vForm, "DGV1")
+                Assert.Equal(vTodas, Linhas(vGrelha))
+                Assert.Equal("9101;2;1;1;0;Pilates T;Ana Prof", vGrelha.Rows(0).Cells(2).Tag)
+                Assert.Equal("9104;5;2;3;1;Pilates T;Rui Prof", vGrelha.Rows(1).Cells(3).Tag)
+                Assert.Equal(Color.FromArgb(0, 192, 0).ToArgb, vGrelha.Rows(0).Cells(2).Style.BackColor.ToArgb)
+                Assert.Equal(Color.FromArgb(252, 93, 68).ToArgb, vGrelha.Rows(0).Cells(4).Style.BackColor.ToArgb)
+                Assert.Equal(Color.FromArgb(235, 255, 191).ToArgb, vGrelha.Rows(1).Cells(3).Style.BackColor.ToArgb)
+                Assert.Equal(Color.FromArgb(255, 0, 0).ToArgb, vGrelha.Rows(1).Cells(8).Style.BackColor.ToArgb)
+                Clicar(Controlo(vForm, "Filtrar"))
+                Return True
+            End Function, vSemRui, vFiltrou)
+        ' Opened again in the same session, the map keeps the filter chosen before, and the
+        ' filter applied again still leaves Rui out.
+        Conduzir("mapaaulas",
+            Function()
+                Dim vForm = Aberto("FrmMapaAulas")
+                If vForm Is Nothing Then Return False
+                CType(Controlo(vForm, "ComboModelos"), ComboBox).SelectedValue = 91
+                vGrelha = Controlo(vForm, "DGV1")
+                Assert.Equal(vSoAna, Linhas(vGrelha))
+                Clicar(Controlo(vForm, "Filtrar"))
+                Return True
+            End Function, vSemRui, vFiltrou)
     End Sub
 
     ' ---- Z2 -----------------------------------------------------------------------------------
@@ -189,21 +207,26 @@ Public Class AulasTests
     <Fact>
     Public Sub Z4_MarcarAulaNaRececcaoGravaAMarcacaoEImprimeASenha()
         Dim vAntes = Pdfs()
+        ' "Confirm attendance now?" - Yes.
+        Dim vSim = Function()
+                       Dim vPergunta = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = "Registar comparência do aluno na aula")
+                       If vPergunta Is Nothing Then Return False
+                       vPergunta.DialogResult = DialogResult.Yes
+                       Return True
+                   End Function
         mStart.LerArgumentos({"query/:" & mGenericBD.Encripta("9101"), "idg/:9104", "data/:" & vHoje, "estado/:0"})
-        Conduzir("marcaraula",
-            Function()
-                ' "Confirm attendance now?" - Yes.
-                Dim vPergunta = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = "Registar comparência do aluno na aula")
-                If vPergunta Is Nothing Then Return False
-                vPergunta.DialogResult = DialogResult.Yes
-                Return True
-            End Function)
+        Conduzir("marcaraula", vSim)
         Dim vLinha = TestDb.Tabela("HC", "select * from CCMarcacoes_Temp where CodigoGrelha = 9104 and CodigoCliente = 9101").Rows.Cast(Of DataRow).Single
         Assert.Equal(New Date(2026, 12, 14), CDate(vLinha("Data")))
         Assert.Equal("18:00:00", vLinha("Hora").ToString)
         Assert.Equal("18:00:00", vLinha("HoraSaiu").ToString)
         Assert.Equal({1, 1, 1, 1, 1, 9102, 9102, 9101, 3, 3, 3}, {"Entrou", "Saiu", "Terminado", "Reserva", "ReservaConfirmada", "NumSala", "Professor", "CodigoAula", "DiaSemana", "CentroLocal", "Centro"}.Select(Function(c) Convert.ToInt32(vLinha(c))))
         Assert.True(Esperar(Function() Pdfs.Except(vAntes).Any))
+        ' A class with no teacher and no room yet (both 0) is booked all the same.
+        TestDb.Exec("HC", "update CCGrelha set Professor = 0, Numsala = 0 where IDG = 9105")
+        mStart.LerArgumentos({"query/:" & mGenericBD.Encripta("9102"), "idg/:9105", "data/:" & vHoje, "estado/:0"})
+        Conduzir("marcaraula", vSim)
+        Assert.Equal({0, 0, 9102, 6}, {"NumSala", "Professor", "CodigoAula", "DiaSemana"}.Select(Function(c) Convert.ToInt32(TestDb.Tabela("HC", "select * from CCMarcacoes_Temp where CodigoGrelha = 9105 and CodigoCliente = 9102").Rows(0)(c))))
     End Sub
 
     ' ---- Rules --------------------------------------------------------------------------------
@@ -235,8 +258,8 @@ Public Class AulasTests
                 vForm.Close()
                 Return True
             End Function)
-        ' 9105 has places and nobody enrolled: Lotacao > Null is unknown, so "Disponível" leaves it out.
-        Assert.Equal("9101", vResultado("Disponível"))
+        ' 9105 has places and nobody enrolled, so it is available too.
+        Assert.Equal("9101,9105", vResultado("Disponível"))
         Assert.Equal("9104", vResultado("Disponível com Lista de Espera"))
         Assert.Equal("9102", vResultado("Lotada"))
         Assert.Equal("9103", vResultado("Lotada com Lista de Espera"))
