@@ -142,13 +142,7 @@ Public Class AnaliticaTests
             ' same rows.
             Dim vInscritos = SemPrimeiro(Publicado(1))
             TestDb.Exec("HC", "update Atletas set Sexo=NULL where Codigo=961003")
-            Dim vCultura = Threading.Thread.CurrentThread.CurrentCulture
-            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
-            Try
-                Assert.True(Executar(1, C))
-            Finally
-                Threading.Thread.CurrentThread.CurrentCulture = vCultura
-            End Try
+            NaCultura("en-US", Sub() Assert.True(Executar(1, C)))
             Assert.Equal(vInscritos, SemPrimeiro(Publicado(1)))
         Finally
             Limpar()

@@ -30,6 +30,17 @@ Public Module Apoio
         Return vLinha(0) >= vAntes AndAlso "" & vLinha(1) = Global.RenraRen.My.MyProject.Application.Info.Version.ToString
     End Function
 
+    ' Runs vAccao with the thread's culture set to vNome, then puts the culture back.
+    Public Sub NaCultura(vNome As String, vAccao As Action)
+        Dim vCultura = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(vNome)
+        Try
+            vAccao()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = vCultura
+        End Try
+    End Sub
+
     ' The rows of a sheet of an XLSX (vNomeFolha, or the first when Nothing), each cell as its
     ' stored text; vNome gets the sheet's name.
     Public Function Folha(vDados As Byte(), vNomeFolha As String, Optional ByRef vNome As String = Nothing) As List(Of String())

@@ -312,13 +312,7 @@ Public Class OperacaoTests
 
         ' A run under a culture that writes dates month first, on a 12-hour clock, stores the same dates.
         Atleta(9746, "Filipa Cultura", "Sexo='F'")
-        Dim vCultura = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
-        Try
-            Assert.True(Executar(30, pCentroLocal))
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = vCultura
-        End Try
+        NaCultura("en-US", Sub() Assert.True(Executar(30, pCentroLocal)))
         Dim vFilipa = Linhas("select * from FichaTreino where id_Cliente=9746")
         Assert.Single(vFilipa)
         Assert.InRange(CDate(vFilipa(0)("DataFicha")), Now.AddMinutes(-1), Now)
