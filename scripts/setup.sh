@@ -52,7 +52,7 @@ if ! lpstat -r >/dev/null 2>&1 || lpstat -r 2>&1 | grep -q "not running"; then
   for i in $(seq 1 20); do lpstat -r 2>/dev/null | grep -q "is running" && break; sleep 1; done
 fi
 lpstat -p PDF >/dev/null 2>&1 || lpadmin -p PDF -v cups-pdf:/ -E -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd
-# Mono's file dialog (Z5's Procurar...) opens in the desktop folder and stops with a warning where it is missing
+# Mono's file dialog (the COVID job's Procurar...) opens in the desktop folder and stops with a warning where it is missing
 mkdir -p "$HOME/Desktop"
 
 # Databases: the club's SQL Server database HC (loaded through the SQL Server stand-in, as sqlcmd would)

@@ -2,7 +2,7 @@ Imports System.Drawing
 Imports System.Windows.Forms
 Imports ZALRILIX
 
-' The class jobs Z1-Z4 (class map, enrolled and waiting lists, printed lists, booking with
+' The class jobs (class map, enrolled and waiting lists, printed lists, booking with
 ' ticket), run as mStart runs them, on club data with several classes, rooms, teachers, members
 ' and waiting-list entries (ids 91xx; removed again after each test).
 Public Class AulasTests
@@ -67,10 +67,10 @@ Public Class AulasTests
         Limpar()
     End Sub
 
-    ' ---- Z1 -----------------------------------------------------------------------------------
+    ' ---- class map ----------------------------------------------------------------------------
 
     <Fact>
-    Public Sub Z1_MapaMostraCadaAulaNaSuaCelulaComACorDaLotacaoEOsFiltrosEstreitam()
+    Public Sub MapaMostraCadaAulaNaSuaCelulaComACorDaLotacaoEOsFiltrosEstreitam()
         Dim vGrelha As DataGridView = Nothing
         ' 9105 has no teacher and no room yet (both 0).
         TestDb.Exec("HC", "update CCGrelha set Professor = 0, Numsala = 0 where IDG = 9105")
@@ -129,10 +129,10 @@ Public Class AulasTests
             End Function, vSemRui, vFiltrou)
     End Sub
 
-    ' ---- Z2 -----------------------------------------------------------------------------------
+    ' ---- enrolled and waiting lists -----------------------------------------------------------
 
     <Fact>
-    Public Sub Z2_InscritosComIdadesEListaDeEsperaQueSeAcrescenta()
+    Public Sub InscritosComIdadesEListaDeEsperaQueSeAcrescenta()
         mStart.HC6.Query = "9104;5;2;3;1;Pilates T;Rui Prof"
         Dim vForm As Form = Nothing
         Conduzir("inscritosaula",
@@ -168,10 +168,10 @@ Public Class AulasTests
         Assert.Equal(3, CInt(vLinha("Centro")))
     End Sub
 
-    ' ---- Z3 -----------------------------------------------------------------------------------
+    ' ---- printed lists ------------------------------------------------------------------------
 
     <Fact>
-    Public Sub Z3_ImprimirMostraOsInscritosDasAulasEscolhidas()
+    Public Sub ImprimirMostraOsInscritosDasAulasEscolhidas()
         mStart.HC6.Query = "9103;9104"
         Dim vDados As DataTable = Nothing
         Conduzir("imprimiraulas",
@@ -202,10 +202,10 @@ Public Class AulasTests
                      vDados.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Nome") & "|" & r("IDG") & "|" & r("NomeAula") & "|" & r("LocalAula") & "|" & r("NomeProfessor"))).OrderBy(Function(l) l).ToArray)
     End Sub
 
-    ' ---- Z4 -----------------------------------------------------------------------------------
+    ' ---- booking with ticket ------------------------------------------------------------------
 
     <Fact>
-    Public Sub Z4_MarcarAulaNaRececcaoGravaAMarcacaoEImprimeASenha()
+    Public Sub MarcarAulaNaRececcaoGravaAMarcacaoEImprimeASenha()
         Dim vAntes = Pdfs()
         ' "Confirm attendance now?" - Yes.
         Dim vSim = Function()

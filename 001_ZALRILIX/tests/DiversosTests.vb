@@ -3,11 +3,11 @@ Imports System.Windows.Forms
 Imports Newtonsoft.Json.Linq
 Imports ZALRILIX
 
-' ZALRILIX jobs Z5 (COVID certificate), Z6 (app notifications), Z9 (birthday report) and Z10
-' (the tax authority's series service), started as mStart starts them, on clients 92xx (removed
-' again after each test). Z5 and Z6 end the process (End), so they run as ZALRILIX.exe of their
-' own; Z5 is driven with the mouse and keyboard (xdotool) as the receptionist drives it. The web
-' services are the local HTTP receiver (settings UrlNotificacoes/UrlSeriesAT, its log http.log).
+' ZALRILIX jobs COVID certificate, app notifications, birthday report and the tax authority's
+' series service, started as mStart starts them, on clients 92xx (removed again after each test).
+' The COVID and notification jobs end the process (End), so they run as ZALRILIX.exe of their
+' own; the COVID job is driven with the mouse and keyboard (xdotool) as the receptionist drives
+' it. The web services are the local HTTP receiver (settings UrlNotificacoes/UrlSeriesAT, its log http.log).
 Public Class DiversosTests
     Implements IDisposable
 
@@ -38,10 +38,10 @@ Public Class DiversosTests
         Limpar()
     End Sub
 
-    ' ---- Z5 -----------------------------------------------------------------------------------
+    ' ---- COVID certificate --------------------------------------------------------------------
 
     <Fact>
-    Public Sub Z5_ConfirmarCertificadoArquivaOFicheiroEGravaAtletaECRM()
+    Public Sub ConfirmarCertificadoArquivaOFicheiroEGravaAtletaECRM()
         Dim vCertificado = Path.Combine(vServidor, "certificado.png")
         File.WriteAllBytes(vCertificado, {137, 80, 78, 71})
         Covid(9201,
@@ -72,7 +72,7 @@ Public Class DiversosTests
     ' when the date was changed too; changing only the date keeps the status; unticked with no
     ' status only warns and writes nothing, also when the date was changed.
     <Fact>
-    Public Sub Z5_RetirarAlterarDataEAvisoSemVisto()
+    Public Sub RetirarCertificadoAlterarDataEAvisoSemVisto()
         Dim vPasta = Path.Combine(vServidor, "Arquivo", "9202", "CTFs")
         Directory.CreateDirectory(vPasta)
         File.WriteAllText(Path.Combine(vPasta, "CTF9202.pdf"), "%PDF")
@@ -116,11 +116,11 @@ Public Class DiversosTests
                      TestDb.Tabela("HC", "select id_Cliente, Observacao from CRM where id_Cliente between 9201 and 9204 order by id_Cliente").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & r(1)))
     End Sub
 
-    ' ---- Z6 -----------------------------------------------------------------------------------
+    ' ---- app notifications --------------------------------------------------------------------
 
     ' The batch's rows go to the notification service as one JSON post; an empty batch posts nothing.
     <Fact>
-    Public Sub Z6_EnviaOLoteDeNotificacoesEmJSON()
+    Public Sub EnviaOLoteDeNotificacoesEmJSON()
         TestDb.Exec("HC", "insert into NotificacoesWeb (notif_ID, headernotif_ID, cliente_id, message, msgSendDate) values " &
                     "(920101, 9201, 9201, 'Aula de hoje cancelada', '2026-12-14 10:30:00'), (920102, 9201, 9202, 'Olá, até amanhã', '2026-12-15 08:00:00')")
         Dim vInicio = TamanhoLog()
@@ -137,10 +137,10 @@ Public Class DiversosTests
                      vJson("notificacoes").Select(Function(n) n("idcliente").ToString & "|" & n("titulo").ToString & "|" & n("mensagem").ToString & "|" & n("dataEnvio").ToString).OrderBy(Function(l) l))
     End Sub
 
-    ' ---- Z9 -----------------------------------------------------------------------------------
+    ' ---- birthday report ----------------------------------------------------------------------
 
     <Fact>
-    Public Sub Z9_RelatorioDeAniversariosMostraOsClientesDaConsulta()
+    Public Sub RelatorioDeAniversariosMostraOsClientesDaConsulta()
         mStart.HC6.Query = "select Nome, NumCliente, Telemovel, Telefone, FLOOR(DATEDIFF(DAY, Nascimento, GETDATE()) / 365.25) as Idade, Nascimento as DataNascimento " &
                            "from Atletas where Eliminado = 0 and DATEPART(MONTH, Nascimento) = DATEPART(MONTH, GETDATE()) and Codigo between 9201 and 9203 order by DATEPART(DAY, Nascimento)"
         Dim vRelatorio As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
@@ -159,10 +159,10 @@ Public Class DiversosTests
                      vRelatorio.Dados.Rows.Cast(Of DataRow).Select(Function(r) r("Nome") & "|" & r("NumCliente") & "|" & r("Telemovel") & "|" & r("Telefone") & "|" & r("Idade") & "|" & CDate(r("DataNascimento")).ToString("dd/MM/yyyy")))
     End Sub
 
-    ' ---- Z10 ----------------------------------------------------------------------------------
+    ' ---- the tax authority's series service ---------------------------------------------------
 
     <Fact>
-    Public Sub Z10_ConsultaDeSeriesChegaAoServicoDaAT()
+    Public Sub ConsultaDeSeriesChegaAoServicoDaAT()
         Dim vInicio = TamanhoLog()
         Conduzir("series",
             Function()

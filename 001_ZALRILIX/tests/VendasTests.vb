@@ -4,8 +4,8 @@ Imports System.Threading
 Imports System.Windows.Forms
 Imports ZALRILIX
 
-' ZALRILIX jobs Z7 (billing analysis) and Z8 (printing and e-mailing the sales documents RenraRen
-' hands over), started as mStart starts them, on sales of series 93: documents with plans and
+' ZALRILIX jobs billing analysis and printing and e-mailing the sales documents RenraRen hands
+' over, started as mStart starts them, on sales of series 93: documents with plans and
 ' services, two payment methods, collaborators and client profiles (ids 93xx, terminal 93;
 ' removed again after each test).
 Public Class VendasTests
@@ -55,12 +55,12 @@ Public Class VendasTests
         Limpar()
     End Sub
 
-    ' ---- Z7 -----------------------------------------------------------------------------------
+    ' ---- billing analysis ---------------------------------------------------------------------
 
     ' Client manager Gestora T and profile A only: the report shows those lines once per
     ' breakdown, and HC.html has a table and a chart of their totals per breakdown.
     <Fact>
-    Public Sub Z7_AnaliseFiltradaMostraRelatorioEResumoComOsTotais()
+    Public Sub AnaliseFiltradaMostraRelatorioEResumoComOsTotais()
         mStart.HC6.Query = vConsulta
         Dim vDados As DataTable = Nothing
         Conduzir("analisefaturacao",
@@ -162,13 +162,13 @@ Public Class VendasTests
         Assert.Equal(2, Regex.Matches(vHtml, "<canvas id='mychart\d'>").Count)
     End Sub
 
-    ' ---- Z8 -----------------------------------------------------------------------------------
+    ' ---- printing and e-mailing the sales documents -------------------------------------------
 
     ' First run on terminal 93: the printer is chosen and saved for the terminal; documents 1 (over
     ' more than one page) and 2 are printed on it, e-mailed to the client that has an address, and
     ' marked exported.
     <Fact>
-    Public Sub Z8_PrintVendaImprimeEnviaEMarcaOsDocumentos()
+    Public Sub PrintVendaImprimeEnviaEMarcaOsDocumentos()
         TestDb.Exec("HC", "insert into EmailContas (NomeConta, Email, Porta, TipoConexao, Host, EmailUser, EmailPassword) values ('Conta T93', 'clube93@example.org', '2525', 1, '127.0.0.1', 'clube', @p0)", Geral.Encripta("segredo"))
         TestDb.Exec("HC", "insert into EmailLigaContas (IDEmailConta, Funcao, Display, PermitePersonalizar, Assunto, Texto) select ID, 'Vendas', 'Clube T93', 1, 'Documento', 'Segue o documento.' from EmailContas where NomeConta = 'Conta T93'")
         TestDb.Exec("HC", "insert into pagamentos_totais (id_Recibo, LinhaDoc, Cliente, Modalidade, Servico, Descricao, Quantidade, ValorUnitario, TaxaIVA, TotalSemIVA, TotalIVA, Total) values " &
