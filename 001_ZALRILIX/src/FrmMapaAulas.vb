@@ -102,19 +102,18 @@ Public Class FrmMapaAulas
                 DGV1.Rows(i).Cells(vColuna).Value = vDr("nomeaula") & " | " & vDr("NomeUser")
             End If
 
+            Dim vVagas As Integer
             Dim vClientesInscritos As Integer
-            Dim vClientesACargoProfessor As Integer
 
-            ' Despite the names, vClientesInscritos holds the free places and
-            ' vClientesACargoProfessor the enrolled count. For example, Lotacao 20 with 15
-            ' enrolled gives 5 and 15. A Null count means nobody is enrolled, so all 20 places are
-            ' free.
+            ' vVagas holds the free places and vClientesInscritos the enrolled count. For example,
+            ' Lotacao 20 with 15 enrolled gives 5 and 15. A Null count means nobody is enrolled, so
+            ' all 20 places are free.
             If "" & vDr("ContarDeCliente") = "" Then
-                vClientesInscritos = vDr("Lotacao") - 0
-                vClientesACargoProfessor = 0
+                vVagas = vDr("Lotacao") - 0
+                vClientesInscritos = 0
             Else
-                vClientesInscritos = vDr("Lotacao") - vDr("ContarDeCliente")
-                vClientesACargoProfessor = vDr("ContarDeCliente")
+                vVagas = vDr("Lotacao") - vDr("ContarDeCliente")
+                vClientesInscritos = vDr("ContarDeCliente")
             End If
 
             Dim vClientesEmEspera As Integer
@@ -127,25 +126,25 @@ Public Class FrmMapaAulas
             ' The Tag layout is IDG;Lotacao;enrolled;free;waiting;class;teacher. CellClick reads
             ' fields 1, 2, 3, 5 and 6, printing reads field 0, and the whole string goes to the
             ' enrolment list form, so the field order must not change.
-            DGV1.Rows(i).Cells(vColuna).Tag = vDr("IDG") & ";" & vDr("Lotacao") & ";" & vClientesACargoProfessor & ";" & vClientesInscritos & ";" & vClientesEmEspera & ";" & vDr("nomeaula") & ";" & vDr("nomeuser")
+            DGV1.Rows(i).Cells(vColuna).Tag = vDr("IDG") & ";" & vDr("Lotacao") & ";" & vClientesInscritos & ";" & vVagas & ";" & vClientesEmEspera & ";" & vDr("nomeaula") & ";" & vDr("nomeuser")
 
             ' These four colours must stay equal to the legend panels: Panel3 is free, Panel2 is
             ' free with a waiting list, Panel4 is full, and Panel5 is full with a waiting list.
             ' The four conditions exclude each other, so exactly one applies.
             Dim vColor As Color
-            If (vClientesACargoProfessor < vDr("Lotacao") And vClientesEmEspera = 0) Then
+            If (vClientesInscritos < vDr("Lotacao") And vClientesEmEspera = 0) Then
                 vColor = Color.FromArgb(0, 192, 0)
             End If
 
-            If (vClientesACargoProfessor < vDr("Lotacao") And vClientesEmEspera > 0) Then
+            If (vClientesInscritos < vDr("Lotacao") And vClientesEmEspera > 0) Then
                 vColor = Color.FromArgb(235, 255, 191)
             End If
 
-            If (vClientesACargoProfessor >= vDr("Lotacao") And vClientesEmEspera = 0) Then
+            If (vClientesInscritos >= vDr("Lotacao") And vClientesEmEspera = 0) Then
                 vColor = Color.FromArgb(252, 93, 68)
             End If
 
-            If (vClientesACargoProfessor >= vDr("Lotacao") And vClientesEmEspera > 0) Then
+            If (vClientesInscritos >= vDr("Lotacao") And vClientesEmEspera > 0) Then
                 vColor = Color.FromArgb(255, 0, 0)
             End If
 
@@ -255,8 +254,6 @@ Public Class FrmMapaAulas
             MsgBox("Não foi possível carregar o mapa de aulas.", MsgBoxStyle.OkOnly, "Health Center Software")
         End Try
 
-        Dim CollectionTores As New ArrayList
-
     End Sub
 
     Private Sub CarregarComboModelos()
@@ -272,8 +269,7 @@ Public Class FrmMapaAulas
         ' the grid. The Do loop runs once, and with several defaults the last one wins.
         For Each vLinha In vDataSet.Tables("Modelos").Select("Predefinida = True")
             Do While vLinha("Predefinida") = True
-                Dim vCentro As String = vLinha("Nome")
-                ComboModelos.Text = vCentro
+                ComboModelos.Text = vLinha("Nome")
                 Exit Do
             Loop
 
@@ -410,9 +406,9 @@ Public Class FrmMapaAulas
 
     Private Sub DGV1_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGV1.CellClick
         If e.RowIndex < 0 Or e.ColumnIndex < 0 Then Exit Sub
-        Dim vLocal As String = DGV1.Rows(e.RowIndex).Cells(e.ColumnIndex).Tag
-        If Not vLocal = Nothing Then
-            Dim vArray() As String = vLocal.Split(";"c)
+        Dim vDadosCelula As String = DGV1.Rows(e.RowIndex).Cells(e.ColumnIndex).Tag
+        If Not vDadosCelula = Nothing Then
+            Dim vArray() As String = vDadosCelula.Split(";"c)
             ' Fields 1, 2 and 3 are capacity, enrolled count and free places. Field 4, the waiting
             ' count, is not shown.
             LbLimite.Text = vArray(1)
