@@ -219,10 +219,10 @@ Public Class FrmCovidSubmeter
         ' when it is clicked.
         Dim Ficheiros() As String = Directory.GetFiles(vPath, "*.*", SearchOption.AllDirectories)
         Dim vDocumento As String = Ficheiros(0).ToString
-        Dim cc As New Process()
+        Dim vProcesso As New Process()
 
-        cc.StartInfo.WorkingDirectory = vPath
-        cc.StartInfo.FileName = vDocumento
-        cc.Start()
+        vProcesso.StartInfo.WorkingDirectory = vPath
+        vProcesso.StartInfo.FileName = vDocumento
+        vProcesso.Start()
     End Sub
 End Class

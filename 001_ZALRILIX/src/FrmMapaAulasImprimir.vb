@@ -28,11 +28,11 @@ Public Class FrmMapaAulasImprimir
         Dim DtsAulas As New DataSet("DataSetAulas")
         Dim ComSQL As New OleDbCommand(strsql, mBD.BaseDados.SQLconexao)
 
-        Dim DtaReader As New OleDbDataAdapter
+        Dim DtaAdapter As New OleDbDataAdapter
 
-        DtaReader.SelectCommand = ComSQL
+        DtaAdapter.SelectCommand = ComSQL
 
-        DtaReader.Fill(DtsAulas, "ListaInscritos")
+        DtaAdapter.Fill(DtsAulas, "ListaInscritos")
 
         ' Matches the item text added on load; any other text, including a renamed item, prints
         ' the attendance sheet.

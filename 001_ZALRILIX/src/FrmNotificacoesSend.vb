@@ -57,10 +57,10 @@ Public Class FrmNotificacoesSend
             Dim notificacao As String = NotificationObject.ToString
             Dim httpContent = New StringContent(notificacao, System.Text.Encoding.UTF8, "application/json")
 
-            Dim url2 = Geral.GetEndereco("UrlNotificacoes", $"https://{ZALRILIX.SubDominio}.notificacoes.example/hc/php/registar_notificacoes.php")
+            Dim url = Geral.GetEndereco("UrlNotificacoes", $"https://{ZALRILIX.SubDominio}.notificacoes.example/hc/php/registar_notificacoes.php")
             ' The program exits as soon as the post completes, whatever status the service
             ' returns.
-            Dim response As HttpResponseMessage = Await Http.PostAsync(url2, httpContent)
+            Dim response As HttpResponseMessage = Await Http.PostAsync(url, httpContent)
             End
         Catch ex As Exception
             Environment.Exit(1)

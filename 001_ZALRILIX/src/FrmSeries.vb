@@ -54,8 +54,8 @@ Public Class FrmSeries
 
             ' GetResponse throws WebException on HTTP error statuses, which the Catch shows in a
             ' message box; other exception types are not caught here.
-            Dim response1 As WebResponse = request.GetResponse
-            dataStream = response1.GetResponseStream
+            Dim response As WebResponse = request.GetResponse
+            dataStream = response.GetResponseStream
 
             Dim reader As New System.IO.StreamReader(dataStream)
 
@@ -63,7 +63,7 @@ Public Class FrmSeries
             Dim responseFromServer As String = reader.ReadToEnd
             dataStream.Close()
             reader.Close()
-            response1.Close()
+            response.Close()
 
         Catch ex As WebException
             MsgBox(ex.ToString)

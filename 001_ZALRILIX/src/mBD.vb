@@ -102,7 +102,7 @@ Module mBD
             Dim vComando As New OleDb.OleDbCommand(vSQL, SQLconexao)
             Dim vRegisto As Integer
             Dim vNumRegisto As String
-            Dim vNumRegistoInt As Integer
+            Dim vNumDigitos As Integer
             Dim vNumLeft As Integer
 
 
@@ -118,9 +118,9 @@ Module mBD
                 If IsDBNull(vComando.ExecuteScalar) = False Then
                     vRegisto = vComando.ExecuteScalar
                     vNumRegisto = CStr(vRegisto)
-                    vNumRegistoInt = vNumRegisto.Length()
-                    If vNumRegistoInt >= 3 Then
-                        vNumLeft = CDbl(Left(vRegisto, vNumRegistoInt - 2)) + 1
+                    vNumDigitos = vNumRegisto.Length()
+                    If vNumDigitos >= 3 Then
+                        vNumLeft = CDbl(Left(vRegisto, vNumDigitos - 2)) + 1
                     Else
                         vNumLeft = vRegisto
                     End If

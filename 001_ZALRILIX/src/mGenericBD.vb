@@ -74,16 +74,16 @@ Module mGenericBD
     End Function
 
     Public Function GetNewRegisto(ByVal vTabela, ByVal vNomeCampo, ByVal vCnn, ByVal vCentroLocal, ByVal vMulticentro)
-        Dim vValorNewRegisto As String
-        Dim vCentroLocalNum As Integer
-        Dim vValorUltimoCentro As Integer
+        Dim vSQL As String
+        Dim vNovoRegisto As Integer
+        Dim vNumeroSemCentro As Integer
         If vMulticentro = 1 Then
-            vValorNewRegisto = "Select max(" & vNomeCampo & ") As Ultimo FROM " & vTabela
+            vSQL = "Select max(" & vNomeCampo & ") As Ultimo FROM " & vTabela
         Else
-            vValorNewRegisto = "Select max(" & vNomeCampo & ") As Ultimo FROM " & vTabela & " WHERE RIGHT(" & vNomeCampo & ", 2) = '" & Right(("00" & vCentroLocal), 2) & "'"
+            vSQL = "Select max(" & vNomeCampo & ") As Ultimo FROM " & vTabela & " WHERE RIGHT(" & vNomeCampo & ", 2) = '" & Right(("00" & vCentroLocal), 2) & "'"
         End If
         Dim vValorRegisto As Object
-        vValorRegisto = GetScalar(vValorNewRegisto, vCnn)
+        vValorRegisto = GetScalar(vSQL, vCnn)
         Dim vValorUltimoRegisto As Integer
         If IsDBNull(vValorRegisto) = True Then
             vValorUltimoRegisto = 0
@@ -92,36 +92,36 @@ Module mGenericBD
         End If
         If vMulticentro = 1 Then
             If vValorUltimoRegisto = 0 Then
-                vCentroLocalNum = 1
+                vNovoRegisto = 1
             Else
-                vCentroLocalNum = vValorUltimoRegisto + 1
+                vNovoRegisto = vValorUltimoRegisto + 1
             End If
         Else
             If vValorUltimoRegisto = 0 Then
-                vCentroLocalNum = 1 & Right("00" & vCentroLocal, 2)
+                vNovoRegisto = 1 & Right("00" & vCentroLocal, 2)
             Else
-                Dim AA As String = vValorUltimoRegisto
-                Select Case AA.Length
+                Dim vTextoUltimoRegisto As String = vValorUltimoRegisto
+                Select Case vTextoUltimoRegisto.Length
                     Case Is > 2
-                        vValorUltimoCentro = Left(vValorUltimoRegisto, AA.Length - 2) + 1
+                        vNumeroSemCentro = Left(vValorUltimoRegisto, vTextoUltimoRegisto.Length - 2) + 1
                 End Select
-                vCentroLocalNum = vValorUltimoCentro & Right("00" & vCentroLocal, 2)
+                vNovoRegisto = vNumeroSemCentro & Right("00" & vCentroLocal, 2)
             End If
         End If
-        Return vCentroLocalNum
+        Return vNovoRegisto
     End Function
 
     Public Function GetNewRegistoMySQL(ByVal vTabela, ByVal vNomeCampo, ByVal vCnn, ByVal vCentroLocal, ByVal vMulticentro)
-        Dim vValorNewRegisto As String
-        Dim vCentroLocalNum As Integer
-        Dim vValorUltimoCentro As Integer
+        Dim vSQL As String
+        Dim vNovoRegisto As Integer
+        Dim vNumeroSemCentro As Integer
         If vMulticentro = 1 Then
-            vValorNewRegisto = "Select max(" & vNomeCampo & ") As Ultimo FROM " & vTabela
+            vSQL = "Select max(" & vNomeCampo & ") As Ultimo FROM " & vTabela
         Else
-            vValorNewRegisto = "Select max(" & vNomeCampo & ") As Ultimo FROM " & vTabela & " WHERE RIGHT(" & vNomeCampo & ", 2) = '" & Right(("00" & vCentroLocal), 2) & "'"
+            vSQL = "Select max(" & vNomeCampo & ") As Ultimo FROM " & vTabela & " WHERE RIGHT(" & vNomeCampo & ", 2) = '" & Right(("00" & vCentroLocal), 2) & "'"
         End If
         Dim vValorRegisto As Object
-        vValorRegisto = GetScalarMySQL(vValorNewRegisto, vCnn)
+        vValorRegisto = GetScalarMySQL(vSQL, vCnn)
         Dim vValorUltimoRegisto As Integer
         If IsDBNull(vValorRegisto) = True Then
             vValorUltimoRegisto = 0
@@ -130,35 +130,35 @@ Module mGenericBD
         End If
         If vMulticentro = 1 Then
             If vValorUltimoRegisto = 0 Then
-                vCentroLocalNum = 1
+                vNovoRegisto = 1
             Else
-                vCentroLocalNum = vValorUltimoRegisto + 1
+                vNovoRegisto = vValorUltimoRegisto + 1
             End If
         Else
             If vValorUltimoRegisto = 0 Then
-                vCentroLocalNum = 1 & Right("00" & vCentroLocal, 2)
+                vNovoRegisto = 1 & Right("00" & vCentroLocal, 2)
             Else
-                Dim AA As String = vValorUltimoRegisto
-                Select Case AA.Length
+                Dim vTextoUltimoRegisto As String = vValorUltimoRegisto
+                Select Case vTextoUltimoRegisto.Length
                     Case Is > 2
-                        vValorUltimoCentro = Left(vValorUltimoRegisto, AA.Length - 2) + 1
+                        vNumeroSemCentro = Left(vValorUltimoRegisto, vTextoUltimoRegisto.Length - 2) + 1
                 End Select
-                vCentroLocalNum = vValorUltimoCentro & Right("00" & vCentroLocal, 2)
+                vNovoRegisto = vNumeroSemCentro & Right("00" & vCentroLocal, 2)
             End If
         End If
-        Return vCentroLocalNum
+        Return vNovoRegisto
     End Function
 
     Public Function GetStringInsert(ByVal vArray As ArrayList, vTabela As String) As String
         Dim vRes As String = ""
-        Dim AA As String = ""
+        Dim vCampoValor As String = ""
         Dim vSplit(2) As String
         Dim vCampos As String = ""
         Dim vValores As String = ""
 
         For y = 0 To vArray.Count - 1
-            AA = vArray(y)
-            vSplit = AA.Split(vbTab)
+            vCampoValor = vArray(y)
+            vSplit = vCampoValor.Split(vbTab)
             If vCampos.Length > 0 Then
                 vCampos = vCampos & ", "
                 vValores = vValores & ", "
@@ -171,14 +171,14 @@ Module mGenericBD
     End Function
     Public Function GetStringInsertMySQL(ByVal vArray As ArrayList, vTabela As String) As String
         Dim vRes As String = ""
-        Dim AA As String = ""
+        Dim vCampoValor As String = ""
         Dim vSplit(2) As String
         Dim vCampos As String = ""
         Dim vValores As String = ""
 
         For y = 0 To vArray.Count - 1
-            AA = vArray(y)
-            vSplit = AA.Split(vbTab)
+            vCampoValor = vArray(y)
+            vSplit = vCampoValor.Split(vbTab)
             If vCampos.Length > 0 Then
                 vCampos = vCampos & ", "
                 vValores = vValores & ", "
@@ -194,14 +194,14 @@ Module mGenericBD
     Public Function GetStringUpdate(ByVal vArray As ArrayList, vTabela As String, vCondicao As String) As String
         Try
             Dim vRes As String
-            Dim AA As String
+            Dim vCampoValor As String
             Dim vSplit(2) As String
             Dim vUpdate As String
 
             vUpdate = ""
             For y = 0 To vArray.Count - 1
-                AA = vArray(y)
-                vSplit = AA.Split(vbTab)
+                vCampoValor = vArray(y)
+                vSplit = vCampoValor.Split(vbTab)
                 If vUpdate.Length > 0 Then
                     vUpdate = vUpdate & ", "
                 End If
