@@ -94,8 +94,7 @@ Public Class FrmAnaliseFaturacaoResumo
     ''' </summary>
     Private Function GetPercentagem(vValor As Decimal, vTotal As Decimal)
         Try
-            Dim vResult As Decimal = (vValor * 100) / vTotal
-            Return vResult
+            Return (vValor * 100) / vTotal
         Catch ex As Exception
             Return 0
         End Try

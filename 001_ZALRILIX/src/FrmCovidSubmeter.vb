@@ -68,7 +68,7 @@ Public Class FrmCovidSubmeter
 
             If Directory.Exists(vPath) Then
                 Dim Ficheiros() As String = Directory.GetFiles(vPath, "*.*", SearchOption.AllDirectories)
-                If Val(Ficheiros.Length) > 0 Then
+                If Ficheiros.Length > 0 Then
                     Resultado = True
                 End If
             End If
@@ -127,9 +127,9 @@ Public Class FrmCovidSubmeter
                                    "Confirma a operação?", MsgBoxStyle.YesNo, "Confirmação de operação")
                 End If
 
-                ' 6 is the Yes result. Any other answer reaches End, which stops the whole
-                ' application before anything is written.
-                If vResp <> 6 Then
+                ' Any answer other than Yes reaches End, which stops the whole application
+                ' before anything is written.
+                If vResp <> MsgBoxResult.Yes Then
                     End
                 Else
                     vMsg = "Certificado retirado pelo operador"

@@ -50,9 +50,6 @@ Public Class FrmMapaAulasFiltros
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim vCont As Integer
         Dim vId As String
-        Dim aArrayAnteriorAulas As New ArrayList
-        Dim aArrayAnteriorProfessores As New ArrayList
-        Dim aArrayAnteriorLocais As New ArrayList
 
         ' Aulas
         For vCont = 0 To TreeAulas.Nodes.Count - 1

@@ -44,7 +44,6 @@ Public Class FrmMapaAulasInscritos
     End Sub
 
     Private Sub CarregarDataSetInscritos(vIDG)
-        Dim vBindingSource As New BindingSource
         Dim vSQL As String
 
         Dim vComando As New OleDbCommand
@@ -67,7 +66,6 @@ Public Class FrmMapaAulasInscritos
     End Sub
 
     Private Sub CarregarDataSetEspera(vIDG)
-        Dim vBindingSource As New BindingSource
         Dim vSQL As String
 
         Dim vComando As New OleDbCommand

@@ -3,7 +3,6 @@ Imports System.Xml
 
 Public Class FrmSeries
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim TesteEncript As Boolean = True
         Dim XmltxtSend As String = ""
         XmltxtSend += "<S:Envelope xmlns:S='http://schemas.xmlsoap.org/soap/envelope/'>"
         XmltxtSend += "<S:Header>"

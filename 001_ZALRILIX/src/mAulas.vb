@@ -101,8 +101,7 @@ Module mAulas
             ' into the SQL text, not passed as a parameter.
             cmd.Parameters.AddWithValue("@CodigoCliente", vCli)
             cmd.Parameters.AddWithValue("@CodigoGrelha", vCodGrelha)
-            Dim valor As Integer = cmd.ExecuteScalar()
-            Return valor
+            Return cmd.ExecuteScalar()
         End Function
         ''' <summary>
         ''' Same check against app bookings. Only rows whose Estado is one of the listed codes are
@@ -116,8 +115,7 @@ Module mAulas
             Dim cmd As New OleDbCommand(Query, BaseDados.SQLconexao)
             cmd.Parameters.AddWithValue("@CodigoCliente", vCli)
             cmd.Parameters.AddWithValue("@CodigoGrelha", vCodGrelha)
-            Dim valor As Integer = cmd.ExecuteScalar()
-            Return valor
+            Return cmd.ExecuteScalar()
         End Function
         ''' <summary>
         ''' Counts active fixed reservations for this member and slot on any date.
@@ -129,8 +127,7 @@ Module mAulas
             Dim cmd As New OleDbCommand(Query, BaseDados.SQLconexao)
             cmd.Parameters.AddWithValue("@CodigoCliente", vCli)
             cmd.Parameters.AddWithValue("@CodigoGrelha", vCodGrelha)
-            Dim valor As Integer = cmd.ExecuteScalar()
-            Return valor
+            Return cmd.ExecuteScalar()
         End Function
         ''' <summary>
         ''' Inserts a reception booking using the slot fields loaded by GetDadosAula.
