@@ -333,14 +333,14 @@ Module mGeral
 
         Public Shared Function GravarImpressora(ByVal vTipoImpressora, ByVal vNomePrinter) As Boolean
             Dim varSQL As String
-            Dim userExiste As Integer = 0
+            Dim vRegistos As Integer = 0
             Try
                 Dim vTipoSQL As String = Replace(vTipoImpressora, "'", "''")
                 Dim vNomeSQL As String = Replace(vNomePrinter, "'", "''")
                 If AbrirBD() Then
                     varSQL = "select count(*) FROM SETTINGS WHERE lower(NOMEFUNCAO)=lower('" & vTipoSQL & "') AND id_Terminal=" & ZALRILIX.Terminal
-                    userExiste = Val(GetDadoBD(varSQL))
-                    If userExiste = 0 Then
+                    vRegistos = Val(GetDadoBD(varSQL))
+                    If vRegistos = 0 Then
                         varSQL = "insert into settings (nomefuncao, valor, id_Terminal) values ('" & vTipoSQL & "', '" & vNomeSQL & "'," & ZALRILIX.Terminal & ")"
                     Else
                         varSQL = "update settings set valor='" & vNomeSQL & "' where lower(NOMEFUNCAO)=lower('" & vTipoSQL & "') AND id_Terminal=" & ZALRILIX.Terminal
@@ -348,9 +348,9 @@ Module mGeral
                     Dim SqlInsereFuncao As New OleDbCommand
                     SqlInsereFuncao.Connection = SQLconexao
                     SqlInsereFuncao.CommandText = varSQL
-                    userExiste = SqlInsereFuncao.ExecuteNonQuery
+                    vRegistos = SqlInsereFuncao.ExecuteNonQuery
                     FecharBD()
-                    If userExiste > 0 Then
+                    If vRegistos > 0 Then
                         Return True
                     Else
                         Return False
@@ -586,34 +586,34 @@ Module mGeral
 
             tb.Load(cmdselect.ExecuteReader)
 
-            Dim vRpt As New FrmPrint
+            Dim vFrmPrint As New FrmPrint
             vNomeRpt.SetDataSource(tb)
 
             vNomeRpt.DataDefinition.FormulaFields("Titulo").Text = "'" & vTitulo & "'"
             vNomeRpt.DataDefinition.FormulaFields("Filtros").Text = "'" & vTituloFiltros & "'"
             vNomeRpt.DataDefinition.FormulaFields("Legenda").Text = "'" & vLegenda & "'"
 
-            vRpt.Text = vTitulo
-            vRpt.crViewer.ReportSource = vNomeRpt
+            vFrmPrint.Text = vTitulo
+            vFrmPrint.crViewer.ReportSource = vNomeRpt
             If vMostraTree Then
-                vRpt.crViewer.ToolPanelView = CrystalDecisions.Windows.Forms.ToolPanelViewType.GroupTree
+                vFrmPrint.crViewer.ToolPanelView = CrystalDecisions.Windows.Forms.ToolPanelViewType.GroupTree
             Else
-                vRpt.crViewer.ToolPanelView = CrystalDecisions.Windows.Forms.ToolPanelViewType.None
+                vFrmPrint.crViewer.ToolPanelView = CrystalDecisions.Windows.Forms.ToolPanelViewType.None
             End If
 
-            vRpt.crViewer.DisplayStatusBar = False
-            vRpt.crViewer.ShowGroupTreeButton = False
-            vRpt.crViewer.ShowLogo = False
-            vRpt.crViewer.ShowCloseButton = False
-            vRpt.crViewer.ShowPageNavigateButtons = False
-            vRpt.crViewer.ShowParameterPanelButton = False
-            vRpt.crViewer.ShowRefreshButton = False
-            vRpt.crViewer.ShowPageNavigateButtons = True
-            vRpt.crViewer.Zoom(120)
-            vRpt.crViewer.Refresh()
+            vFrmPrint.crViewer.DisplayStatusBar = False
+            vFrmPrint.crViewer.ShowGroupTreeButton = False
+            vFrmPrint.crViewer.ShowLogo = False
+            vFrmPrint.crViewer.ShowCloseButton = False
+            vFrmPrint.crViewer.ShowPageNavigateButtons = False
+            vFrmPrint.crViewer.ShowParameterPanelButton = False
+            vFrmPrint.crViewer.ShowRefreshButton = False
+            vFrmPrint.crViewer.ShowPageNavigateButtons = True
+            vFrmPrint.crViewer.Zoom(120)
+            vFrmPrint.crViewer.Refresh()
 
-            vRpt.WindowState = FormWindowState.Maximized
-            vRpt.Show()
+            vFrmPrint.WindowState = FormWindowState.Maximized
+            vFrmPrint.Show()
 
             Return True
         End Function
