@@ -427,7 +427,7 @@ Partial Module Servicos
     ''' <summary>
     ''' Always returns True, whatever the upload result.
     ''' </summary>
-    Public Function Service000907_1(vIdServico) As Object
+    Public Function Service4(vIdServico) As Object
 
 
         'carrega a lista com os settings
@@ -508,7 +508,7 @@ Partial Module Servicos
     ''' <summary>
     ''' Always returns True, whatever the upload result.
     ''' </summary>
-    Public Function Service000786_1(vIdServico) As Object
+    Public Function Service5(vIdServico) As Object
 
         'carrega a lista com os settings
         Dim ListSettings As ArrayList

@@ -80,9 +80,9 @@ Partial Module Servicos
                 Case 3
                     vOK = Service3(ServiceCode)
                 Case 4
-                    vOK = Service000907_1(ServiceCode)
+                    vOK = Service4(ServiceCode)
                 Case 5
-                    vOK = Service000786_1(ServiceCode)
+                    vOK = Service5(ServiceCode)
                 Case 6
                     vOK = ServicosMG.Expedicao(ServiceCode)
                 Case 7
@@ -94,7 +94,7 @@ Partial Module Servicos
                 Case 10
                     vOK = ServiceAtualizaRenraRen()
                 Case 11
-                    vOK = Service000540_1(ServiceCode)
+                    vOK = Service11(ServiceCode)
                 Case 12
                     vOK = ServiceTOC1(ServiceCode)
                 Case 13

@@ -232,7 +232,7 @@ Module ServicosAccess
     ''' Unlike the other two exports, the target folder and file name come from the service's own
     ''' encrypted settings, and nothing is uploaded.
     ''' </summary>
-    Function Service000540_1(vIdServico)
+    Function Service11(vIdServico)
         Dim pQuerySQL, pData, pSoma, pFieldDesc, ficheiro_zip, m_strTarefa As String
         Dim vDataReader As OleDbDataReader
         Dim cmdSQL As New OleDbCommand("", vConexao),
@@ -274,6 +274,6 @@ Module ServicosAccess
             vStreamWriter.Dispose()
         End Using
 
-        Service000540_1 = True
+        Service11 = True
     End Function
 End Module
