@@ -206,7 +206,7 @@ Partial Module Servicos
     End Class
 
     Partial Public Class Service36
-        Public Shared Function d(idService)
+        Public Shared Function EstatisticaMesesLivres(idService)
             Dim result As Boolean
             Dim strSQL As String
             strSQL = ""

@@ -136,11 +136,11 @@ Partial Module Servicos
                 Case 33
                     vOK = Service33(ServiceCode)
                 Case 34
-                    vOK = Service34.f(ServiceCode)
+                    vOK = Service34.IntegrarClientes(ServiceCode)
                 Case 35
                     vOK = Service35(ServiceCode)
                 Case 36
-                    vOK = Service36.d(ServiceCode)
+                    vOK = Service36.EstatisticaMesesLivres(ServiceCode)
                 Case 38
                     vOK = Service38.ExportaFaturas(ServiceCode)
             End Select

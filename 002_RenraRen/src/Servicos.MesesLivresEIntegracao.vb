@@ -101,7 +101,7 @@ Partial Module Servicos
         ''' <summary>
         ''' Integração do Sql para Myssql
         ''' </summary>
-        Public Shared Function f(ByVal idService) As Boolean
+        Public Shared Function IntegrarClientes(ByVal idService) As Boolean
             Try
                 Dim vTabelaSQL As String = ""
                 Dim vTabelaMysql As String = ""
