@@ -16,7 +16,7 @@ Partial Module Servicos
             Dim vSuccess As Boolean
             Dim vListSQL As New ArrayList
             Dim dataInicio As Date = "2000-01-01"
-            Dim sqlQueryDelete As String
+            Dim sqlQuery As String
             Dim queryId As String
             vSuccess = True
             Try
@@ -33,11 +33,11 @@ Partial Module Servicos
 
                 'DELETE
 
-                sqlQueryDelete = "delete from resultados where centro=" & pCentroLocal &
+                sqlQuery = "delete from resultados where centro=" & pCentroLocal &
             " and (id_query=1 or id_query=2 or id_query=3 or id_query=4 or id_query=41)"
                 ' The delete is first in the list, so this centre's old rows for ids 1, 2, 3, 4
                 ' and 41 are replaced by the inserts sent with it.
-                vListSQL.Add(sqlQueryDelete)
+                vListSQL.Add(sqlQuery)
 
                 'FIM - DELETE
 
@@ -50,11 +50,11 @@ Partial Module Servicos
                 totFinc = 0
                 totalInsc = 0
                 totalInscSemIVA = 0
-                Dim ordem0, ordem1, ordem41 As Long
+                Dim ordemQuery1, ordemQuery2, ordemQuery3 As Long
                 ' Nothing for a Long is 0, so the first row of each series gets ordem 1.
-                ordem0 = Nothing
-                ordem1 = Nothing
-                ordem41 = Nothing
+                ordemQuery1 = Nothing
+                ordemQuery2 = Nothing
+                ordemQuery3 = Nothing
 
                 Dim readerInscritos As OleDbDataReader
                 Dim cmdInscritos As New OleDbCommand
@@ -75,39 +75,37 @@ Partial Module Servicos
 
                 Dim vArray1 As New ArrayList
                 'INSCRITOS VALOR ANUAL
-                sqlQueryDelete = GetQuery(1)
+                sqlQuery = GetQuery(1)
 
-                cmdInscritos.CommandText = sqlQueryDelete
+                cmdInscritos.CommandText = sqlQuery
                 readerInscritos = cmdInscritos.ExecuteReader()
 
                 While readerInscritos.Read()
                     ' Each line is "yyyy-MM;valor;valortotSemIVA", with the amounts' commas stored
                     ' as dots.
-                    Dim sqlCommand1 As String = readerInscritos("ano") & "-" & Format(readerInscritos("mes"), "0#") & ";" &
-                                                Replace(readerInscritos("valor"), ",", ".") &
-                                                ";" & Replace(readerInscritos("valortotSemIVA"), ",", ".")
-                    vArray1.Add(sqlCommand1)
+                    vArray1.Add(readerInscritos("ano") & "-" & Format(readerInscritos("mes"), "0#") & ";" &
+                                Replace(readerInscritos("valor"), ",", ".") &
+                                ";" & Replace(readerInscritos("valortotSemIVA"), ",", "."))
                 End While
                 readerInscritos.Close()
                 'FIM - INSCRITOS VALOR ANUAL
 
                 'INSCRIÇÕES VALOR ANUAL
                 Dim vArray2 As New ArrayList
-                sqlQueryDelete = GetQuery(2)
-                cmdInscritos.CommandText = sqlQueryDelete
+                sqlQuery = GetQuery(2)
+                cmdInscritos.CommandText = sqlQuery
                 readerInscritos = cmdInscritos.ExecuteReader()
                 While readerInscritos.Read()
-                    Dim sqlCommand2 As String = readerInscritos("ano") & "-" & Format(readerInscritos("mes"), "0#") & ";" &
-                                                Replace(readerInscritos("valor"), ",", ".") &
-                                                ";" & Replace(readerInscritos("valortotSemIVA"), ",", ".")
-                    vArray2.Add(sqlCommand2)
+                    vArray2.Add(readerInscritos("ano") & "-" & Format(readerInscritos("mes"), "0#") & ";" &
+                                Replace(readerInscritos("valor"), ",", ".") &
+                                ";" & Replace(readerInscritos("valortotSemIVA"), ",", "."))
                 End While
                 readerInscritos.Close()
                 'FIM - INSCRIÇÕES VALOR ANUAL
 
                 'ASSOCIADOS - ATIVOS  serve para obter valor relativo a cada mês 
-                sqlQueryDelete = GetQuery(3)
-                cmdInscritos.CommandText = sqlQueryDelete
+                sqlQuery = GetQuery(3)
+                cmdInscritos.CommandText = sqlQuery
                 readerInscritos = cmdInscritos.ExecuteReader()
 
 
@@ -214,11 +212,11 @@ Partial Module Servicos
                                            Replace(totalInscSemIVA, ",", ".")
                                    )
 
-                        ' ordem0 numbers the id 1 rows, one per included month.
-                        ordem0 = ordem0 + 1
+                        ' ordemQuery1 numbers the id 1 rows, one per included month.
+                        ordemQuery1 = ordemQuery1 + 1
                         queryId = 1
-                        sqlQueryDelete = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vParamsIns & "', " & ordem0 & ")"
-                        vListSQL.Add(sqlQueryDelete)
+                        sqlQuery = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vParamsIns & "', " & ordemQuery1 & ")"
+                        vListSQL.Add(sqlQuery)
                         vParamsGraph = (readerInscritos("ano") & "," &
                                        readerInscritos("mes") & "," &
                                        mesPos & "," &
@@ -226,12 +224,12 @@ Partial Module Servicos
                                        readerInscritos("IdadeMenos16Pos") & "," &
                                        readerInscritos("IdadeMenos16Neg")
                                        )
-                        ' ordem1 runs across months and age groups. Each month adds eight rows, so
+                        ' ordemQuery2 runs across months and age groups. Each month adds eight rows, so
                         ' the first month uses 1 to 8 and the second 9 to 16.
-                        ordem1 = ordem1 + 1
+                        ordemQuery2 = ordemQuery2 + 1
                         queryId = 2
-                        sqlQueryDelete = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vParamsGraph & "', " & ordem1 & ")"
-                        vListSQL.Add(sqlQueryDelete)
+                        sqlQuery = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vParamsGraph & "', " & ordemQuery2 & ")"
+                        vListSQL.Add(sqlQuery)
                         vParamsGraph = (readerInscritos("ano") & "," &
                                readerInscritos("mes") & "," &
                                mesPos & "," &
@@ -239,10 +237,10 @@ Partial Module Servicos
                                readerInscritos("Idade1621Pos") & "," &
                                readerInscritos("Idade1621Neg")
                                )
-                        ordem1 = ordem1 + 1
+                        ordemQuery2 = ordemQuery2 + 1
                         queryId = 2
-                        sqlQueryDelete = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vParamsGraph & "', " & ordem1 & ")"
-                        vListSQL.Add(sqlQueryDelete)
+                        sqlQuery = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vParamsGraph & "', " & ordemQuery2 & ")"
+                        vListSQL.Add(sqlQuery)
                         vParamsGraph = (readerInscritos("ano") & "," &
                                readerInscritos("mes") & "," &
                                mesPos & "," &
@@ -250,10 +248,10 @@ Partial Module Servicos
                                readerInscritos("Idade2130Pos") & "," &
                                readerInscritos("Idade2130Neg")
                                )
-                        ordem1 = ordem1 + 1
+                        ordemQuery2 = ordemQuery2 + 1
                         queryId = 2
-                        sqlQueryDelete = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vParamsGraph & "', " & ordem1 & ")"
-                        vListSQL.Add(sqlQueryDelete)
+                        sqlQuery = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vParamsGraph & "', " & ordemQuery2 & ")"
+                        vListSQL.Add(sqlQuery)
                         vParamsGraph = (readerInscritos("ano") & "," &
                                readerInscritos("mes") & "," &
                                mesPos & "," &
@@ -261,10 +259,10 @@ Partial Module Servicos
                                readerInscritos("Idade3140Pos") & "," &
                                readerInscritos("Idade3140Neg")
                                )
-                        ordem1 = ordem1 + 1
+                        ordemQuery2 = ordemQuery2 + 1
                         queryId = 2
-                        sqlQueryDelete = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vParamsGraph & "', " & ordem1 & ")"
-                        vListSQL.Add(sqlQueryDelete)
+                        sqlQuery = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vParamsGraph & "', " & ordemQuery2 & ")"
+                        vListSQL.Add(sqlQuery)
                         vParamsGraph = (readerInscritos("ano") & "," &
                                readerInscritos("mes") & "," &
                                mesPos & "," &
@@ -272,10 +270,10 @@ Partial Module Servicos
                                readerInscritos("Idade4150Pos") & "," &
                                readerInscritos("Idade4150Neg")
                                )
-                        ordem1 = ordem1 + 1
+                        ordemQuery2 = ordemQuery2 + 1
                         queryId = 2
-                        sqlQueryDelete = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vParamsGraph & "', " & ordem1 & ")"
-                        vListSQL.Add(sqlQueryDelete)
+                        sqlQuery = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vParamsGraph & "', " & ordemQuery2 & ")"
+                        vListSQL.Add(sqlQuery)
                         vParamsGraph = (readerInscritos("ano") & "," &
                                readerInscritos("mes") & "," &
                                mesPos & "," &
@@ -283,10 +281,10 @@ Partial Module Servicos
                                readerInscritos("Idade5160Pos") & "," &
                                readerInscritos("Idade5160Neg")
                                )
-                        ordem1 = ordem1 + 1
+                        ordemQuery2 = ordemQuery2 + 1
                         queryId = 2
-                        sqlQueryDelete = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vParamsGraph & "', " & ordem1 & ")"
-                        vListSQL.Add(sqlQueryDelete)
+                        sqlQuery = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vParamsGraph & "', " & ordemQuery2 & ")"
+                        vListSQL.Add(sqlQuery)
                         vParamsGraph = (readerInscritos("ano") & "," &
                                readerInscritos("mes") & "," &
                                mesPos & "," &
@@ -294,10 +292,10 @@ Partial Module Servicos
                                readerInscritos("Idade6170Pos") & "," &
                                readerInscritos("Idade6170Neg")
                                )
-                        ordem1 = ordem1 + 1
+                        ordemQuery2 = ordemQuery2 + 1
                         queryId = 2
-                        sqlQueryDelete = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vParamsGraph & "', " & ordem1 & ")"
-                        vListSQL.Add(sqlQueryDelete)
+                        sqlQuery = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vParamsGraph & "', " & ordemQuery2 & ")"
+                        vListSQL.Add(sqlQuery)
                         vParamsGraph = (readerInscritos("ano") & "," &
                                readerInscritos("mes") & "," &
                                mesPos & "," &
@@ -305,29 +303,29 @@ Partial Module Servicos
                                readerInscritos("IdadeMais70Pos") & "," &
                                readerInscritos("IdadeMais70Neg")
                                )
-                        ordem1 = ordem1 + 1
+                        ordemQuery2 = ordemQuery2 + 1
                         queryId = 2
-                        sqlQueryDelete = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vParamsGraph & "', " & ordem1 & ")"
-                        vListSQL.Add(sqlQueryDelete)
+                        sqlQuery = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vParamsGraph & "', " & ordemQuery2 & ")"
+                        vListSQL.Add(sqlQuery)
                     End If
                 End While
                 readerInscritos.Close()
                 'FIM - atletas, inscritos ativos
 
-                sqlQueryDelete = "update atletas SET sexo='F', SINC=0, CENTRO=" & pCentroLocal &
+                sqlQuery = "update atletas SET sexo='F', SINC=0, CENTRO=" & pCentroLocal &
                                         " WHERE SEXO IS NULL And CENTROLOCAL=" & pCentroLocal
 
                 ' This runs at once on the local connection, outside the remote transaction, so it
                 ' stays applied even if that transaction later fails. It must run before
                 ' GetQuery(4) so that members with no sex recorded are counted as female.
-                cmdInscritos.CommandText = sqlQueryDelete
+                cmdInscritos.CommandText = sqlQuery
                 cmdInscritos.ExecuteNonQuery()
 
 
                 'Total Feminino/Masculino
                 Dim strSexo As String = ""
-                sqlQueryDelete = GetQuery(4)
-                cmdInscritos.CommandText = sqlQueryDelete
+                sqlQuery = GetQuery(4)
+                cmdInscritos.CommandText = sqlQuery
                 readerInscritos = cmdInscritos.ExecuteReader()
 
                 While readerInscritos.Read()
@@ -338,18 +336,18 @@ Partial Module Servicos
                         strSexo = "Masculino"
                     End If
                     vParamsIns = strSexo & ", " & readerInscritos("TotalSexo")
-                    ' ordem41 numbers the id 3 gender rows, starting at 1.
-                    ordem41 = ordem41 + 1
+                    ' ordemQuery3 numbers the id 3 gender rows, starting at 1.
+                    ordemQuery3 = ordemQuery3 + 1
                     queryId = 3
-                    sqlQueryDelete = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vParamsIns & "', " & ordem41 & ")"
-                    vListSQL.Add(sqlQueryDelete)
+                    sqlQuery = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vParamsIns & "', " & ordemQuery3 & ")"
+                    vListSQL.Add(sqlQuery)
                 End While
                 readerInscritos.Close()
                 'FIM - Total Feminino/Masculino
 
 
-                sqlQueryDelete = GetQuery(5)
-                cmdInscritos.CommandText = sqlQueryDelete
+                sqlQuery = GetQuery(5)
+                cmdInscritos.CommandText = sqlQuery
                 readerInscritos = cmdInscritos.ExecuteReader()
 
                 'Idades
@@ -371,11 +369,11 @@ Partial Module Servicos
 
                 Dim vOrdem As String = "1"
                 queryId = 4
-                sqlQueryDelete = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vParamsIns & "', " & vOrdem & ")"
-                vListSQL.Add(sqlQueryDelete)
+                sqlQuery = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vParamsIns & "', " & vOrdem & ")"
+                vListSQL.Add(sqlQuery)
                 'Idades
-                sqlQueryDelete = GetQuery(5)
-                cmdInscritos.CommandText = sqlQueryDelete
+                sqlQuery = GetQuery(5)
+                cmdInscritos.CommandText = sqlQuery
                 readerInscritos = cmdInscritos.ExecuteReader()
 
                 ' The detail rows go under id 41, apart from the summary row of id 4.
@@ -386,48 +384,48 @@ Partial Module Servicos
                     ' age groups, then the total.
                     vOrdem = "1"
                     vTexto = "Idade < 16," & readerInscritos("Total0015")
-                    sqlQueryDelete = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vTexto & "', " & vOrdem & ")"
-                    vListSQL.Add(sqlQueryDelete)
+                    sqlQuery = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vTexto & "', " & vOrdem & ")"
+                    vListSQL.Add(sqlQuery)
 
                     vOrdem = "2"
                     vTexto = "Idade 16-20," & readerInscritos("Total1620")
-                    sqlQueryDelete = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vTexto & "', " & vOrdem & ")"
-                    vListSQL.Add(sqlQueryDelete)
+                    sqlQuery = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vTexto & "', " & vOrdem & ")"
+                    vListSQL.Add(sqlQuery)
 
                     vOrdem = "3"
                     vTexto = "Idade 21-30," & readerInscritos("Total2130")
-                    sqlQueryDelete = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vTexto & "', " & vOrdem & ")"
-                    vListSQL.Add(sqlQueryDelete)
+                    sqlQuery = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vTexto & "', " & vOrdem & ")"
+                    vListSQL.Add(sqlQuery)
 
                     vOrdem = "4"
                     vTexto = "Idade 31-40," & readerInscritos("Total3140")
-                    sqlQueryDelete = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vTexto & "', " & vOrdem & ")"
-                    vListSQL.Add(sqlQueryDelete)
+                    sqlQuery = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vTexto & "', " & vOrdem & ")"
+                    vListSQL.Add(sqlQuery)
 
                     vOrdem = "5"
                     vTexto = "Idade 41-50," & readerInscritos("Total4150")
-                    sqlQueryDelete = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vTexto & "', " & vOrdem & ")"
-                    vListSQL.Add(sqlQueryDelete)
+                    sqlQuery = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vTexto & "', " & vOrdem & ")"
+                    vListSQL.Add(sqlQuery)
 
                     vOrdem = "6"
                     vTexto = "Idade 51-60," & readerInscritos("Total5160")
-                    sqlQueryDelete = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vTexto & "', " & vOrdem & ")"
-                    vListSQL.Add(sqlQueryDelete)
+                    sqlQuery = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vTexto & "', " & vOrdem & ")"
+                    vListSQL.Add(sqlQuery)
 
                     vOrdem = "7"
                     vTexto = "Idade 61-70," & readerInscritos("Total6170")
-                    sqlQueryDelete = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vTexto & "', " & vOrdem & ")"
-                    vListSQL.Add(sqlQueryDelete)
+                    sqlQuery = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vTexto & "', " & vOrdem & ")"
+                    vListSQL.Add(sqlQuery)
 
                     vOrdem = "8"
                     vTexto = "Idade > 70," & readerInscritos("Total7100")
-                    sqlQueryDelete = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vTexto & "', " & vOrdem & ")"
-                    vListSQL.Add(sqlQueryDelete)
+                    sqlQuery = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vTexto & "', " & vOrdem & ")"
+                    vListSQL.Add(sqlQuery)
 
                     vOrdem = "9"
                     vTexto = "Total," & readerInscritos("Total")
-                    sqlQueryDelete = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vTexto & "', " & vOrdem & ")"
-                    vListSQL.Add(sqlQueryDelete)
+                    sqlQuery = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vTexto & "', " & vOrdem & ")"
+                    vListSQL.Add(sqlQuery)
                 End While
                 readerInscritos.Close()
                 'FIM - Idades
@@ -445,8 +443,8 @@ Partial Module Servicos
                 ' If any step throws, the transaction call is never reached and the run returns
                 ' False. The message overwrites Error.txt in the application folder on each
                 ' failure.
-                Dim message As String = "Error.txt"
-                Dim writer As StreamWriter = New StreamWriter(My.Application.Info.DirectoryPath & "\" & message)
+                Dim vFicheiro As String = "Error.txt"
+                Dim writer As StreamWriter = New StreamWriter(My.Application.Info.DirectoryPath & "\" & vFicheiro)
                 writer.WriteLine(ex.Message.ToString())
                 writer.Close()
                 writer.Dispose()
