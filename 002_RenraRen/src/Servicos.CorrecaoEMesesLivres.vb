@@ -213,9 +213,9 @@ Partial Module Servicos
             Dim myreader As OleDbDataReader
             Dim mycmd As New OleDbCommand
             mycmd.Connection = vConexao
-            ' v1 is indexed by month 1 to 12. It holds the previous year's count for the same
-            ' month and stays 0 throughout the first year.
-            Dim v1(13) As Integer
+            ' vTotalAnoAnterior is indexed by month 1 to 12. It holds the previous year's count for
+            ' the same month and stays 0 throughout the first year.
+            Dim vTotalAnoAnterior(13) As Integer
 
             strSQL = strSQL & "select top 1 data from recibos where CentroLocal=" & pCentroLocal & " and numero>0 order by data"
             mycmd.CommandText = strSQL
@@ -233,10 +233,10 @@ Partial Module Servicos
             ' follow therefore replace the previously published set instead of adding to it.
             strSQL = "delete from resultados where centro=" & pCentroLocal & " and id_query=" & idQuery
             Arraymy.Add(strSQL)
-            Dim mesa, mesExtenso As String
+            Dim mesNome, mesExtenso As String
 
             For x As Integer = 1 To 12
-                v1(x) = 0
+                vTotalAnoAnterior(x) = 0
             Next
 
             ' Every month of the current year is published, including months that have not
@@ -276,24 +276,24 @@ Partial Module Servicos
                     strSQL = strSQL & " GROUP BY pagamentos_totais.cliente"
                     strSQL = strSQL & ") As myQuery;"
                     mycmd.CommandText = strSQL
-                    Dim v2 As Integer = mycmd.ExecuteScalar
+                    Dim vTotalMes As Integer = mycmd.ExecuteScalar
 
-                    mesa = GetMesExtenso(i, 2)
+                    mesNome = GetMesExtenso(i, 2)
                     mesExtenso = GetMesExtenso(i, 2)
 
                     ' Row layout is: timestamp, year, month, month name, this month's count, month
                     ' name again, and the same month of the previous year.
-                    lista = Now & "," & ano & "," & i & "," & mesa & "," & v2 & "," & mesExtenso & "," & v1(i)
+                    lista = Now & "," & ano & "," & i & "," & mesNome & "," & vTotalMes & "," & mesExtenso & "," & vTotalAnoAnterior(i)
                     ' ordem starts at 0 and is incremented before each insert, so the first row
                     ' gets 1. Numbering continues across years.
                     ordem = ordem + 1
                     strsqlMySql = "insert into resultados (id_query, centro, resultado, ordem) values (" & idQuery & ", " & pCentroLocal & ", '" & lista & "', " & ordem & ")"
                     Arraymy.Add(strsqlMySql)
 
-                    ' v1 is updated only after the row is built. The row therefore carries last
-                    ' year's value, and this year's value moves on to the same month of the next
-                    ' year.
-                    v1(i) = v2
+                    ' vTotalAnoAnterior is updated only after the row is built. The row therefore
+                    ' carries last year's value, and this year's value moves on to the same month of
+                    ' the next year.
+                    vTotalAnoAnterior(i) = vTotalMes
                 Next
             Next
 

@@ -224,8 +224,8 @@ Partial Module Servicos
                                        readerInscritos("IdadeMenos16Pos") & "," &
                                        readerInscritos("IdadeMenos16Neg")
                                        )
-                        ' ordemQuery2 runs across months and age groups. Each month adds eight rows, so
-                        ' the first month uses 1 to 8 and the second 9 to 16.
+                        ' ordemQuery2 runs across months and age groups. Each month adds eight rows,
+                        ' so the first month uses 1 to 8 and the second 9 to 16.
                         ordemQuery2 = ordemQuery2 + 1
                         queryId = 2
                         sqlQuery = "insert into resultados (id_query, centro, resultado, ordem) values (" & queryId & ", " & pCentroLocal & ", '" & vParamsGraph & "', " & ordemQuery2 & ")"

@@ -43,7 +43,7 @@ Partial Module Servicos
             Dim SQL As String
             Dim ListSettings As ArrayList
             Dim MaximoFicheiros As Integer
-            Dim NomeTerminalZALRILIX As String
+            Dim PathZALRILIX As String
             Dim PathServidor As String
 
             Dim vDebug As Boolean
@@ -56,7 +56,7 @@ Partial Module Servicos
 
             ListSettings = CarregarListSettings(vIdServico)
             MaximoFicheiros = Val(LerListSettings(ListSettings, "MaximoFicheiros"))
-            NomeTerminalZALRILIX = LerListSettings(ListSettings, "PathZALRILIX")
+            PathZALRILIX = LerListSettings(ListSettings, "PathZALRILIX")
             PathServidor = LerListSettings(ListSettings, "PathServidor")
 
             SQL = ""
@@ -114,7 +114,7 @@ Partial Module Servicos
             dsRecibos.Tables(0).Clear()
 
             If vNumDoc.Length > 0 Then
-                SendDocsZALRILIX(vSerieRef, vTipoDocumento, vNumDoc, NomeTerminalZALRILIX, PathServidor)
+                SendDocsZALRILIX(vSerieRef, vTipoDocumento, vNumDoc, PathZALRILIX, PathServidor)
             End If
 
             Return True

@@ -425,32 +425,32 @@ Partial Module Servicos
         Try
             Dim vCScomando As New OleDbCommand
             vCScomando.Connection = vConexao
-            Dim vCSstring31 As String
+            Dim vCSstring As String
             Dim vtipo As String, vCodigo As String, vPosicao As String
             Dim vCicloDia As String
 
             'Acedo ao programa de treino para o cliente, para ver se o programa tem exercicios e adiciono
-            vCSstring31 = " SELECT * FROM FichaTreinoTemplateExercicios WHERE Eliminado=0 and id_FTTCab= " & vIDtemplate & " order by CicloDia, ordenacao"
-            vCScomando.CommandText = vCSstring31
-            Dim registo31 As OleDbDataReader = vCScomando.ExecuteReader
-            While registo31.Read
-                vtipo = registo31("tipo")
-                vCodigo = registo31("id_Exercicio")
-                vPosicao = registo31("Ordenacao")
-                vCicloDia = registo31("CicloDia")
+            vCSstring = " SELECT * FROM FichaTreinoTemplateExercicios WHERE Eliminado=0 and id_FTTCab= " & vIDtemplate & " order by CicloDia, ordenacao"
+            vCScomando.CommandText = vCSstring
+            Dim registo As OleDbDataReader = vCScomando.ExecuteReader
+            While registo.Read
+                vtipo = registo("tipo")
+                vCodigo = registo("id_Exercicio")
+                vPosicao = registo("Ordenacao")
+                vCicloDia = registo("CicloDia")
                 ' Rows whose tipo is not 0, 1 or 2 are skipped.
                 Select Case vtipo
                     Case "0"                ' Inserção de exercicios Cardiovasculares
                         ' The open reader is passed so the helper can read the rest of the current
                         ' template row.
-                        ExerciciosCardio(vCicloDia, vFichaT, vCodigo, vPosicao, vIDuser, registo31, pCentroLocal)
+                        ExerciciosCardio(vCicloDia, vFichaT, vCodigo, vPosicao, vIDuser, registo, pCentroLocal)
                     Case "1"                ' Inserção de exercicios de musculação
-                        ExerciciosMusculacao(vCicloDia, vFichaT, vCodigo, vPosicao, vIDuser, registo31, pCentroLocal)
+                        ExerciciosMusculacao(vCicloDia, vFichaT, vCodigo, vPosicao, vIDuser, registo, pCentroLocal)
                     Case "2"            ' Inserção de exercicios de flexibilidade
-                        ExerciciosFlexibilidade(vCicloDia, vFichaT, vCodigo, vPosicao, vIDuser, registo31, pCentroLocal)
+                        ExerciciosFlexibilidade(vCicloDia, vFichaT, vCodigo, vPosicao, vIDuser, registo, pCentroLocal)
                 End Select
             End While
-            registo31.Close()
+            registo.Close()
             Return True
         Catch ex As Exception
             Return False
