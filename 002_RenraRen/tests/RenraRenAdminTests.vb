@@ -1,8 +1,8 @@
 Imports System.Windows.Forms
 Imports RenraRen
 
-' RenraRen's admin jobs RA1-RA5 as they are used from Base (its buttons open the forms, which read
-' Base's lists), and ServiceManager's due rule (RA6). The rows are the tests' own, in units
+' RenraRen's admin forms as they are used from Base (its buttons open the forms, which read
+' Base's lists), and ServiceManager's due rule. The rows are the tests' own, in units
 ' 9001/9002 and accounts named rr_teste_*, and are removed at the end.
 Public Class RenraRenAdminTests
 
@@ -77,30 +77,30 @@ Public Class RenraRenAdminTests
     End Function
 
     <Fact>
-    Public Sub RA1_InserirConta_GravaAContaEBaseMostraA()
+    Public Sub InserirConta_GravaAContaEBaseMostraA()
         Dim vBase = AbrirBase()
         Try
             ClicarEResponder(Of frmInserirConta)(vBase.btInserirConta,
                 Sub(f)
-                    f.TextBox1.Text = "rr_teste_ra1"
-                    f.TextBox2.Text = "GRP_RA1"
+                    f.TextBox1.Text = "rr_teste_conta"
+                    f.TextBox2.Text = "GRP_CONTA"
                     f.Button1.PerformClick()
                 End Sub)
 
-            Assert.Equal("GRP_RA1", TestDb.Scalar("renraren", "select grupo from contas where nomebd='rr_teste_ra1'"))
-            Assert.Contains(vBase.ListViewContas.Items.Cast(Of ListViewItem), Function(i) i.SubItems(1).Text = "rr_teste_ra1")
+            Assert.Equal("GRP_CONTA", TestDb.Scalar("renraren", "select grupo from contas where nomebd='rr_teste_conta'"))
+            Assert.Contains(vBase.ListViewContas.Items.Cast(Of ListViewItem), Function(i) i.SubItems(1).Text = "rr_teste_conta")
         Finally
             vBase.Close()
-            TestDb.Exec("renraren", "delete from contas where nomebd='rr_teste_ra1'")
+            TestDb.Exec("renraren", "delete from contas where nomebd='rr_teste_conta'")
         End Try
     End Sub
 
     <Fact>
-    Public Sub RA2_InserirUser_GravaOUtilizadorDaContaComOsProdutosMarcados()
+    Public Sub InserirUser_GravaOUtilizadorDaContaComOsProdutosMarcados()
         Dim vBase = AbrirBase()
         Try
             TestDb.Exec("renraren", "insert into produtos (NomeProduto) values ('rr_teste_p1'), ('rr_teste_p2')")
-            Dim vIdConta = EscolherContaTeste(vBase, "rr_teste_ra2")
+            Dim vIdConta = EscolherContaTeste(vBase, "rr_teste_user")
 
             ClicarEResponder(Of frmInserirUser)(vBase.btInserirUser,
                 Sub(f)
@@ -122,19 +122,19 @@ Public Class RenraRenAdminTests
             vBase.Close()
             TestDb.Exec("renraren", "delete up from users_produtos up inner join users u on u.ID_User=up.id_user where u.login='rr_teste_login';" &
                         " delete from users where login='rr_teste_login'; delete from produtos where NomeProduto like 'rr_teste_%';" &
-                        " delete from contas where grupo='rr_teste_ra2'")
+                        " delete from contas where grupo='rr_teste_user'")
         End Try
     End Sub
 
     <Fact>
-    Public Sub RA3_AlterarSetting_AbrePreenchidaEGravaOValorEncriptado()
+    Public Sub AlterarSetting_AbrePreenchidaEGravaOValorEncriptado()
         Dim vBase = AbrirBase()
         Try
             LimparUnidades()
             Dim vIdRun = InserirServico(33, vUnidade, 0, 1440, #1/1/2000#)
             TestDb.Exec("renraren_unit", "insert into servicesettings (Id_ServiceRun, NomeSetting, Valor) values (@p0, 'Servidor', 'antigo')", vIdRun)
             Dim vIdSetting As Integer = TestDb.Scalar("renraren_unit", "select max(ID_ServiceSettings) from servicesettings where Id_ServiceRun=@p0", vIdRun)
-            EscolherContaTeste(vBase, "rr_teste_ra3")
+            EscolherContaTeste(vBase, "rr_teste_setting")
             Escolher(vBase.ListViewServicos, 0, vIdRun.ToString)
             Escolher(vBase.ListViewSettings, 0, vIdSetting.ToString)
 
@@ -151,19 +151,19 @@ Public Class RenraRenAdminTests
         Finally
             vBase.Close()
             LimparUnidades()
-            TestDb.Exec("renraren", "delete from contas where grupo='rr_teste_ra3'")
+            TestDb.Exec("renraren", "delete from contas where grupo='rr_teste_setting'")
         End Try
     End Sub
 
     ' The first key creates service 16 for the unit with Chave and an empty ChaveExecutada; a new
     ' key replaces Chave and clears ChaveExecutada, on the same rows.
     <Fact>
-    Public Sub RA4_Chave_CriaOServico16DaUnidadeESubstituiAChave()
+    Public Sub ChaveDeAtivacao_CriaOServico16DaUnidadeESubstituiAChave()
         Dim vBase = AbrirBase()
         Try
             LimparUnidades()
             InserirServico(7, vUnidade, 0, 1440, #1/1/2000#)
-            EscolherContaTeste(vBase, "rr_teste_ra4")
+            EscolherContaTeste(vBase, "rr_teste_chave")
             For Each vChave In {"CHAVE-TESTE-1", "CHAVE-TESTE-2"}
                 ClicarEResponder(Of frmChave)(vBase.btChave,
                     Sub(f)
@@ -185,18 +185,18 @@ Public Class RenraRenAdminTests
         Finally
             vBase.Close()
             LimparUnidades()
-            TestDb.Exec("renraren", "delete from contas where grupo='rr_teste_ra4'")
+            TestDb.Exec("renraren", "delete from contas where grupo='rr_teste_chave'")
         End Try
     End Sub
 
     <Fact>
-    Public Sub RA5_AplicarHora_PoeAHoraNaLastExecuteDoServicoEscolhido()
+    Public Sub AplicarHora_PoeAHoraNaLastExecuteDoServicoEscolhido()
         Dim vBase = AbrirBase()
         Try
             LimparUnidades()
             Dim vIdRun = InserirServico(7, vUnidade, 0, 1440, #1/1/2000#)
             Dim vOutro = InserirServico(8, vUnidade, 0, 1440, #1/1/2000#)
-            EscolherContaTeste(vBase, "rr_teste_ra5")
+            EscolherContaTeste(vBase, "rr_teste_hora")
             Escolher(vBase.ListViewServicos, 0, vIdRun.ToString)
             Dim vHora As Date = Today.AddHours(3).AddMinutes(15)
 
@@ -211,7 +211,7 @@ Public Class RenraRenAdminTests
         Finally
             vBase.Close()
             LimparUnidades()
-            TestDb.Exec("renraren", "delete from contas where grupo='rr_teste_ra5'")
+            TestDb.Exec("renraren", "delete from contas where grupo='rr_teste_hora'")
         End Try
     End Sub
 
@@ -220,7 +220,7 @@ Public Class RenraRenAdminTests
     ' another unit's are left as they were. A tick before, while this installation's database could not
     ' be opened, runs nothing and leaves the log file free for the next tick.
     <Fact>
-    Public Sub RA6_ServiceManager_CorreEMarcaSoOsServicosDevidosDestaUnidade()
+    Public Sub ServiceManager_CorreEMarcaSoOsServicosDevidosDestaUnidade()
         Dim vCentroAntes = Main.pCentroLocal
         Dim vRecetor As New RecetorHttp("/kpi/")
         Try
@@ -237,12 +237,12 @@ Public Class RenraRenAdminTests
             Dim vConfig As New System.Xml.XmlDocument
             vConfig.Load(Main.pDirectorio & "/Config.xml")
             vConfig.SelectSingleNode("Settings/Global/NomeBDMySQLLocal").InnerText = Main.Encripta("renraren_nao_existe")
-            Directory.CreateDirectory("/tmp/hc-ra6")
-            vConfig.Save("/tmp/hc-ra6/Config.xml")
-            Main.pDirectorio = "/tmp/hc-ra6"
+            Directory.CreateDirectory("/tmp/hc-servicemanager")
+            vConfig.Save("/tmp/hc-servicemanager/Config.xml")
+            Main.pDirectorio = "/tmp/hc-servicemanager"
             Servicos.ServiceManager()
             Main.pDirectorio = Global.RenraRen.My.MyProject.Application.Info.DirectoryPath
-            Directory.Delete("/tmp/hc-ra6", True)
+            Directory.Delete("/tmp/hc-servicemanager", True)
 
             Servicos.ServiceManager()
 
