@@ -1,6 +1,6 @@
 Module ServicosMG
 
-    Public Function CriarFaturaRecorrente(i As Object)
+    Public Function CriarFaturaRecorrente(vIdServico As Object)
         Dim vSQL As String = ""
         Dim vReader As OleDb.OleDbDataReader
 
@@ -22,7 +22,7 @@ Module ServicosMG
         Loop
         vReader.Close()
 
-        Dim vcabDoc As Long = -1
+        Dim vIDprocesso As Long = -1
         Dim vArrayLinhas As New ArrayList
         Dim vLinha As String = ""
         Dim vTotalLinha As Double
@@ -80,16 +80,16 @@ Module ServicosMG
             End If
 
             ' A group is flushed when the process changes, or after every single row of an
-            ' amortising process. Amortising invoices therefore always hold one line. vcabDoc
+            ' amortising process. Amortising invoices therefore always hold one line. vIDprocesso
             ' starts at -1, so the first row never flushes.
-            If (vReader("ID_Parcelares") <> vcabDoc And vcabDoc > -1) Or vAmortiza = True Then
+            If (vReader("ID_Parcelares") <> vIDprocesso And vIDprocesso > -1) Or vAmortiza = True Then
                 If vAmortiza Then
                     'isto serve para as amortizações
-                    ReplicarFaturaJuros(vArrayLinhas, vcabDoc, vYearSerie, vValorTotalSemIVA, vValorTotalIVA, vValorTotalComIVA)
+                    ReplicarFaturaJuros(vArrayLinhas, vIDprocesso, vYearSerie, vValorTotalSemIVA, vValorTotalIVA, vValorTotalComIVA)
                 Else
                     ' vYearSerie still holds the year of the group's last row (it moves to this
                     ' row's year after the flush), so the group is numbered in its own year's series.
-                    ReplicarFatura(vArrayLinhas, vcabDoc, vYearSerie, vValorTotalSemIVA, vValorTotalIVA, vValorTotalComIVA)
+                    ReplicarFatura(vArrayLinhas, vIDprocesso, vYearSerie, vValorTotalSemIVA, vValorTotalIVA, vValorTotalComIVA)
                 End If
                 vArrayLinhas.Clear()
                 vValorTotalSemIVA = 0
@@ -120,7 +120,7 @@ Module ServicosMG
             vDataFimPeriodoFaturado = DateAdd(DateInterval.Day, -1, vDataFimPeriodoFaturado)
 
             vLinha = ""
-            vcabDoc = vReader("ID_Parcelares")
+            vIDprocesso = vReader("ID_Parcelares")
 
             ' Tab-separated layout read by index in ReplicarFatura, ReplicarFaturaJuros and
             ' InserirCabDoc: 0 process, 1 client, 2 article, 3 qty, 4 price, 5 VAT rate, 6 VAT
@@ -180,9 +180,9 @@ Module ServicosMG
         If vArrayLinhas.Count > 0 Then
             If vAmortiza Then
                 'isto serve para as amortizações
-                ReplicarFaturaJuros(vArrayLinhas, vcabDoc, vYearSerie, vValorTotalSemIVA, vValorTotalIVA, vValorTotalComIVA)
+                ReplicarFaturaJuros(vArrayLinhas, vIDprocesso, vYearSerie, vValorTotalSemIVA, vValorTotalIVA, vValorTotalComIVA)
             Else
-                ReplicarFatura(vArrayLinhas, vcabDoc, vYearSerie, vValorTotalSemIVA, vValorTotalIVA, vValorTotalComIVA)
+                ReplicarFatura(vArrayLinhas, vIDprocesso, vYearSerie, vValorTotalSemIVA, vValorTotalIVA, vValorTotalComIVA)
             End If
 
         End If
@@ -619,7 +619,7 @@ Module ServicosMG
         vCmd.Connection = vConexao
 
         Dim vReader As OleDb.OleDbDataReader
-        Dim vleg As String = ""
+        Dim vHashAnterior As String = ""
         Dim vFields As String = ""
         Dim vHash As String = ""
         Dim vhashControl As String = ""
@@ -639,7 +639,7 @@ Module ServicosMG
         Dim vIDentidade As String = vArray(0)
         Dim vDataValidade As Date = DateTime.ParseExact(vArray(8), "dd-MM-yyyy", Nothing)
 
-        Dim vMySQL As String
+        Dim vSQL As String
         Dim vTime As String
         Dim vDataHoraAsStr As String
         Dim vArrayFields As New ArrayList
@@ -650,13 +650,13 @@ Module ServicosMG
         ' 1, the earliest date stays 1 January of the year and the previous hash is "". Numbering
         ' assumes no other writer adds a type-1 document to this series between this read and the
         ' insert below.
-        vMySQL = "SELECT top 1 * FROM CabDoc Where id_TipoDoc=1 and Serie=" & vYearMesSerie & " order by numdoc desc"
-        vCmd.CommandText = vMySQL
+        vSQL = "SELECT top 1 * FROM CabDoc Where id_TipoDoc=1 and Serie=" & vYearMesSerie & " order by numdoc desc"
+        vCmd.CommandText = vSQL
         vReader = vCmd.ExecuteReader
         Do While vReader.Read
             vNumDoc = CLng(vReader("numdoc"))
             vDataMinValidade = CDate(vReader("data"))
-            vleg = "" & vReader("hash")
+            vHashAnterior = "" & vReader("hash")
         Loop
         vReader.Close()
 
@@ -679,7 +679,7 @@ Module ServicosMG
 
         vFields = vDataValidade.ToString("yyyy-MM-dd") & ";" &
               vDataValidade.ToString("yyyy-MM-dd") & "T" & vTime & ";" &
-        "FT " & vYearMesSerie & "/" & vNumDoc & ";" & Replace(vValorTotalComIVA, ",", ".") & ";" & vleg
+        "FT " & vYearMesSerie & "/" & vNumDoc & ";" & Replace(vValorTotalComIVA, ",", ".") & ";" & vHashAnterior
 
         ' The signed text is "date;dateTtime;FT series/number;total;previous hash", for example
         ' "2024-03-20;2024-03-20T10:15:00;FT 202401/8;123.5;" followed by the last hash of the

@@ -155,8 +155,8 @@ Module XML
         End With
 
 
-        Dim cellFormat2 As DocumentFormat.OpenXml.Spreadsheet.CellFormat = New DocumentFormat.OpenXml.Spreadsheet.CellFormat()
-        With cellFormat2
+        Dim cellFormatData As DocumentFormat.OpenXml.Spreadsheet.CellFormat = New DocumentFormat.OpenXml.Spreadsheet.CellFormat()
+        With cellFormatData
             ' Built-in number format 14 is the short date format.
             .NumberFormatId = New UInt32Value() With {
                                 .Value = 14
@@ -189,7 +189,7 @@ Module XML
         '1
         Cfs.Append(cellFormatDefault)
         '2
-        Cfs.Append(cellFormat2)
+        Cfs.Append(cellFormatData)
 
         Dim Estilo As DocumentFormat.OpenXml.Spreadsheet.Stylesheet = New Stylesheet()
         Estilo.Append(fts)
