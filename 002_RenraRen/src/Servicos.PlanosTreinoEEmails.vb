@@ -336,8 +336,7 @@ Partial Module Servicos
         Dim vId As String = LerListSettings(vListC, "IdUnidade")
         Console.WriteLine(vUserFK)
         Console.WriteLine(vId)
-        Dim vResultado As Boolean = FitnessKPI.FKPI_Main(vUserFK, vPwdFK, vId, vUrl)
-        Return vResultado
+        Return FitnessKPI.FKPI_Main(vUserFK, vPwdFK, vId, vUrl)
     End Function
 
     Private Function InserirCabTreino(vIDcliente, vIDtemplate, vIDuser, pCentroLocal) As String
