@@ -494,20 +494,20 @@ Partial Module Servicos
     ''' Only the listed letters are replaced, and the acute accent sign becomes a space. Other
     ''' accented letters such as "à" or "õ" pass through unchanged.
     ''' </summary>
-    Private Function RetirarAcentos(vFormaPagamentoTratado) As String
-        vFormaPagamentoTratado = Replace(vFormaPagamentoTratado, "´", " ")
-        vFormaPagamentoTratado = Replace(vFormaPagamentoTratado, "Á", "A")
-        vFormaPagamentoTratado = Replace(vFormaPagamentoTratado, "á", "a")
-        vFormaPagamentoTratado = Replace(vFormaPagamentoTratado, "Ê", "E")
-        vFormaPagamentoTratado = Replace(vFormaPagamentoTratado, "ê", "e")
-        vFormaPagamentoTratado = Replace(vFormaPagamentoTratado, "É", "E")
-        vFormaPagamentoTratado = Replace(vFormaPagamentoTratado, "é", "e")
-        vFormaPagamentoTratado = Replace(vFormaPagamentoTratado, "Ã", "A")
-        vFormaPagamentoTratado = Replace(vFormaPagamentoTratado, "ã", "a")
-        vFormaPagamentoTratado = Replace(vFormaPagamentoTratado, "Ç", "C")
-        vFormaPagamentoTratado = Replace(vFormaPagamentoTratado, "ç", "c")
+    Private Function RetirarAcentos(vTexto) As String
+        vTexto = Replace(vTexto, "´", " ")
+        vTexto = Replace(vTexto, "Á", "A")
+        vTexto = Replace(vTexto, "á", "a")
+        vTexto = Replace(vTexto, "Ê", "E")
+        vTexto = Replace(vTexto, "ê", "e")
+        vTexto = Replace(vTexto, "É", "E")
+        vTexto = Replace(vTexto, "é", "e")
+        vTexto = Replace(vTexto, "Ã", "A")
+        vTexto = Replace(vTexto, "ã", "a")
+        vTexto = Replace(vTexto, "Ç", "C")
+        vTexto = Replace(vTexto, "ç", "c")
 
-        Return vFormaPagamentoTratado
+        Return vTexto
 
     End Function
 
