@@ -80,9 +80,9 @@ Partial Module Servicos
                 Case 3
                     vOK = Service3(ServiceCode)
                 Case 4
-                    vOK = Service000907_1(ServiceCode)
+                    vOK = Service4(ServiceCode)
                 Case 5
-                    vOK = Service000786_1(ServiceCode)
+                    vOK = Service5(ServiceCode)
                 Case 6
                     vOK = ServicosMG.Expedicao(ServiceCode)
                 Case 7
@@ -94,7 +94,7 @@ Partial Module Servicos
                 Case 10
                     vOK = ServiceAtualizaRenraRen()
                 Case 11
-                    vOK = Service000540_1(ServiceCode)
+                    vOK = Service11(ServiceCode)
                 Case 12
                     vOK = ServiceTOC1(ServiceCode)
                 Case 13
@@ -136,11 +136,11 @@ Partial Module Servicos
                 Case 33
                     vOK = Service33(ServiceCode)
                 Case 34
-                    vOK = Service34.f(ServiceCode)
+                    vOK = Service34.IntegrarClientes(ServiceCode)
                 Case 35
                     vOK = Service35(ServiceCode)
                 Case 36
-                    vOK = Service36.d(ServiceCode)
+                    vOK = Service36.EstatisticaMesesLivres(ServiceCode)
                 Case 38
                     vOK = Service38.ExportaFaturas(ServiceCode)
             End Select
